@@ -1,0 +1,9 @@
+namespace HealthCare.Services
+{
+    public static class UrlApps
+    {
+        public const string UrlADM = "https://admapi.clinic-erp.example/";
+        public const string UrlLANRANEX = "https://clientapi.clinic-erp.example/";
+        public const string UrlAPI = "https://mbapi.clinic-erp.example/internalMB/ExcutiveAPI";
+    }
+}

@@ -1,0 +1,13 @@
+namespace HealthCare.Views.Account;
+
+public partial class MedicalCardView : ContentPage
+{
+    /// <summary>
+    /// Builds the page from its XAML; the binding context is supplied elsewhere, since none is
+    /// assigned here.
+    /// </summary>
+    public MedicalCardView()
+    {
+        InitializeComponent();
+    }
+}
