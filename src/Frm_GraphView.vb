@@ -57,28 +57,28 @@ Public Class Graph
             Case 1          '横軸左下　原点から１本、直線を書く
                 MyPen.Color = cl  'グラフ表示のときGraphのときはpen色入れる
                 ' y = 0 here is data value 0, which is on the bottom edge only when ymin is 0.
-                g.DrawLine(MyPen, kx * x1, ky * 0, kx * x2, ky * 0)'横線書
-                g.DrawLine(MyPen, kx * x1, ky * y1, kx * x1, ky * y2)'縦線書
+                g.DrawLine(MyPen, CSng(kx * x1), ky * 0, CSng(kx * x2), ky * 0)'横線書
+                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * x1), CSng(ky * y2))'縦線書
                 Exit Sub
             Case 2          '横軸左上　天高から降りて行く
                 MyPen.Color = cl  'グラフのときpen色入れる
-                g.DrawLine(MyPen, kx * x1, ky * y1, kx * (x2 - 1), ky * y1)'横線書
-                g.DrawLine(MyPen, kx * x1, ky * y2, kx * x1, ky * y1)'縦線書
+                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * (x2 - 1)), CSng(ky * y1))'横線書
+                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x1), CSng(ky * y1))'縦線書
             Case 3          '比較グラフ　前年度グラフがあり
                 MyPen.Color = cl  'グラフのときpen色入れる
-                g.DrawLine(MyPen, kx * x1, ky * y2, kx * x2, ky * y2)'横線書
-                g.DrawLine(MyPen, kx * x1, ky * y2, kx * x1, ky * y1)'縦線書
+                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x2), CSng(ky * y2))'横線書
+                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x1), CSng(ky * y1))'縦線書
             Case 4          '全て原点に向かいグラフが書いてある
                 MyPen.Color = cl
-                g.DrawLine(MyPen, kx * x1, ky * 0, kx * x2, ky * 0) '横線書
-                g.DrawLine(MyPen, kx * 0, ky * y1, kx * 0, ky * y2) '縦線書
+                g.DrawLine(MyPen, CSng(kx * x1), ky * 0, CSng(kx * x2), ky * 0) '横線書
+                g.DrawLine(MyPen, kx * 0, CSng(ky * y1), kx * 0, CSng(ky * y2)) '縦線書
 
         End Select
     End Sub
     Public Sub PutAPoint(ByVal x As Double, ByVal y As Double, _
                             ByVal cl As Color)
         MyBrush.Color = cl
-        g.FillRectangle(MyBrush, kx * x, ky * y, 1, 1)
+        g.FillRectangle(MyBrush, CSng(kx * x), CSng(ky * y), 1, 1)
         ' Sets where the next LineTo starts; before any PutAPoint or Line that start is 0, 0.
         xOld = x
         yOld = y
@@ -91,7 +91,7 @@ Public Class Graph
         MyPen.Color = cl
 
         ChangeMyPen(pStyle, pWidth)
-        g.DrawLine(MyPen, kx * xOld, ky * yOld, kx * x, ky * y)
+        g.DrawLine(MyPen, kx * xOld, ky * yOld, CSng(kx * x), CSng(ky * y))
 
         xOld = x
         yOld = y
@@ -105,7 +105,7 @@ Public Class Graph
                             Optional ByVal pWidth As Integer = 1)
         MyPen.Color = cl
         ChangeMyPen(pStyle, pWidth)
-        g.DrawLine(MyPen, kx * x1, ky * y1, kx * x2, ky * y2)
+        g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
 
         xOld = x2
         yOld = y2
@@ -144,7 +144,7 @@ Public Class Graph
                           Optional ByVal pStyle As Integer = 0, _
                           Optional ByVal pWidth As Integer = 1)
         ' x2 and y2 are the width and height, not a corner; the rectangle grows upward from y1.
-        g.FillRectangle(cl, kx * x1, ky * y1, kx * x2, ky * y2)
+        g.FillRectangle(cl, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
 
     End Sub
     '1.rectangleへグラーディエント
@@ -153,7 +153,7 @@ Public Class Graph
                           ByVal cl As System.Drawing.Drawing2D.LinearGradientBrush, _
                           Optional ByVal pStyle As Integer = 0, _
                           Optional ByVal pWidth As Integer = 1)
-        g.FillRectangle(cl, kx * x1, ky * y1, kx * x2, ky * y2)
+        g.FillRectangle(cl, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
 
     End Sub
     Public Sub BackColor(ByRef pic As PictureBox, _
@@ -221,7 +221,7 @@ Public Class Graph2
             Case 5          '矩形四角　左下座標は(x1,y1)、長座は(x2,y2-x1,y1)
                 ' Takes two corners; the pen keeps the color of the previous call, as none is set
                 ' here.
-                g.DrawRectangle(MyPen, kx * x1, ky * y1, kx * (x2 - x1), ky * (y2 - y1))
+                g.DrawRectangle(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * (x2 - x1)), CSng(ky * (y2 - y1)))
         End Select
     End Sub
 

@@ -227,7 +227,7 @@ ErrHandle:
             '///////////////////////////////////////////////////////////////////////////////
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 Dim WC As New System.Net.WebClient()
-                WC.DownloadFile("http://updates.example/info/hcrInfo.dls", g_sInfoPath)
+                WC.DownloadFile(ReadIniStr("hcrInfo", "url", "http://updates.example/info/hcrInfo.dls"), g_sInfoPath)
                 WC.Dispose()
             End If
 

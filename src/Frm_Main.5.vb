@@ -58,7 +58,7 @@ Partial Public Class Frm_Main
         rsA.Close()
 
         '一式DB書き込み
-        strSQL = "SELECT * FROM 履歴テーブル WHERE Insdkey = " & g_Insdkey & " AND 年 = " & Format(DtePic_Date.Value, "yyyy") & "AND 月 = " & Format(DtePic_Date.Value, "MM") & "AND 日 = " & Format(DtePic_Date.Value, "dd")
+        strSQL = "SELECT * FROM 履歴テーブル WHERE Insdkey = " & g_Insdkey & " AND 年 = " & Format(DtePic_Date.Value, "yyyy") & " AND 月 = " & Format(DtePic_Date.Value, "MM") & " AND 日 = " & Format(DtePic_Date.Value, "dd")
         ' A history row is identified by user and the year, month and day columns, so there is at
         ' most one row per day. Saving again on the same date overwrites that row.
         rsA.Open(strSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)

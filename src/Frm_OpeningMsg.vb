@@ -15,8 +15,9 @@ Public Class Frm_OpeningMsg
 #Region "Vectorへ投票するためのIE"
 
     ' ネットにつながっているかどうか調べる
-    <DllImport("wininet.dll")> _
+    'wininet.dllの代わりにネットワークの有無を返す
     Public Shared Function InternetGetConnectedState(ByRef lpdwFlags As Integer, ByVal dwReserved As Integer) As Boolean
+        Return System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
     End Function
 
 #End Region

@@ -156,13 +156,9 @@ Public Class Frm_Print
         Dim img As New Bitmap(ctrl.ClientRectangle.Width, _
             ctrl.ClientRectangle.Height, g)
         Dim mg As Graphics = Graphics.FromImage(img)
-        Dim dc1 As IntPtr = g.GetHdc()
-        Dim dc2 As IntPtr = mg.GetHdc()
-        ' SRCCOPY copies the window's client pixels as they are. A window covering the form at
-        ' this moment would appear in the image.
-        BitBlt(dc2, 0, 0, img.Width, img.Height, dc1, 0, 0, SRCCOPY)
-        g.ReleaseHdc(dc1)
-        mg.ReleaseHdc(dc2)
+        ' The window's client pixels are copied from the screen as they are. A window covering the
+        ' form at this moment would appear in the image.
+        mg.CopyFromScreen(ctrl.PointToScreen(Point.Empty), Point.Empty, img.Size)
         mg.Dispose()
         g.Dispose()
         Return img

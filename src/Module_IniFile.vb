@@ -1,20 +1,62 @@
 Namespace HealthCare
 Module Module_IniFile
-    'ini読み込みAPI
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" ( _
+    'ini読み込み（kernel32 GetPrivateProfileStringの代わりにファイルを直接読む）
+    Public Function GetPrivateProfileString( _
         ByVal lpApplicationName As String, _
         ByVal lpKeyName As String, _
         ByVal lpDefault As String, _
-        ByVal lpReturnedString As String, _
+        ByRef lpReturnedString As String, _
         ByVal nSize As Integer, _
         ByVal lpFileName As String) As Integer
+        Dim sSec As String = ""
+        lpReturnedString = lpDefault
+        If IO.File.Exists(lpFileName) Then
+            For Each sLine As String In IO.File.ReadAllLines(lpFileName)
+                If sLine.Trim().StartsWith("[") Then
+                    sSec = sLine.Trim().Trim("[]".ToCharArray())
+                ElseIf StrComp(sSec, lpApplicationName, CompareMethod.Text) = 0 AndAlso sLine.Contains("=") AndAlso _
+                       StrComp(sLine.Split("="c)(0).Trim(), lpKeyName, CompareMethod.Text) = 0 Then
+                    lpReturnedString = sLine.Substring(sLine.IndexOf("=") + 1).Trim(" "c)
+                    Exit For
+                End If
+            Next
+        End If
+        lpReturnedString = Microsoft.VisualBasic.Left(lpReturnedString, nSize - 1)
+        Return lpReturnedString.Length
+    End Function
 
-    'ini書き込みAPI
-    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" ( _
+    'ini書き込み（kernel32 WritePrivateProfileStringの代わりにファイルを直接書く、lpStringがNothingでキー削除）
+    Public Function WritePrivateProfileString( _
     ByVal lpAppName As String, _
     ByVal lpKeyName As String, _
     ByVal lpString As String, _
     ByVal lpFileName As String) As Integer
+        Dim lines As New List(Of String)
+        Dim sSec As String = ""
+        Dim iSec As Integer = -1
+        Dim iKey As Integer = -1
+        If IO.File.Exists(lpFileName) Then lines.AddRange(IO.File.ReadAllLines(lpFileName))
+        For i As Integer = 0 To lines.Count - 1
+            If lines(i).Trim().StartsWith("[") Then
+                sSec = lines(i).Trim().Trim("[]".ToCharArray())
+                If StrComp(sSec, lpAppName, CompareMethod.Text) = 0 Then iSec = i
+            ElseIf StrComp(sSec, lpAppName, CompareMethod.Text) = 0 AndAlso _
+                   StrComp(lines(i).Split("="c)(0).Trim(), lpKeyName, CompareMethod.Text) = 0 Then
+                iKey = i
+            End If
+        Next
+        If iKey >= 0 Then
+            If lpString Is Nothing Then lines.RemoveAt(iKey) Else lines(iKey) = lpKeyName & "=" & lpString
+        ElseIf lpString IsNot Nothing Then
+            If iSec < 0 Then
+                lines.Add("[" & lpAppName & "]")
+                iSec = lines.Count - 1
+            End If
+            lines.Insert(iSec + 1, lpKeyName & "=" & lpString)
+        End If
+        IO.File.WriteAllLines(lpFileName, lines)
+        Return 1
+    End Function
 
     'iniファイル読み込み =================================================
     '引数:

@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.Text;
 using System.Net.Http.Headers;
 using System.Net.Http;
-using HealthCare.Helper;
 using Microsoft.Maui.Storage;
 using System.Threading.Tasks;
 namespace HealthCare.Services

@@ -4,6 +4,6 @@ namespace HealthCare.Services
     {
         public const string UrlADM = "https://admapi.clinic-erp.example/";
         public const string UrlLANRANEX = "https://clientapi.clinic-erp.example/";
-        public const string UrlAPI = "https://mbapi.clinic-erp.example/internalMB/ExcutiveAPI";
+        public static readonly string UrlAPI = Environment.GetEnvironmentVariable("HEALTHCARE_API") ?? "https://mbapi.clinic-erp.example/internalMB/ExcutiveAPI";
     }
 }

@@ -1,13 +1,11 @@
 using HealthCare.Data;
 using HealthCare.Models;
-using HealthCare.Pages.Account;
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
 using System.Security.Cryptography;
 using System.Threading.Tasks;
 using System.Web;
-using static Android.Provider.Contacts;
 
 namespace HealthCare.Services.Account
 {
@@ -32,7 +30,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
             if (result.Data != null)
             {
                 ADM_Patients_Info data = JsonConvert.DeserializeObject<ADM_Patients_Info>(result.Data[0]);
@@ -53,7 +51,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
             if (result.Data != null && result.Data.Count > 0)
             {
                 Patient_Info_ById data = JsonConvert.DeserializeObject<Patient_Info_ById>(result.Data[0]);
@@ -74,7 +72,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            var result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result != null && result.Data != null)
             {
@@ -103,7 +101,7 @@ namespace HealthCare.Services.Account
 
 
             Result_ApiReposive<string> result = null;
-            result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json_main);
+            result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
 
             if (result == null)
             {
@@ -134,7 +132,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject { url = url, json = "" };
             string jsonString = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", get_way_result.header, jsonString);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", get_way_result.header, jsonString);
             if (result.Code == 200)
             {
                 if (result.Data.Count > 0)
@@ -174,7 +172,7 @@ namespace HealthCare.Services.Account
 
 
                 Result_ApiReposive<string> result = null;
-                result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json_main);
+                result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
 
                 if (result == null)
                 {
@@ -210,7 +208,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
 
             if (result.Data != null)
@@ -230,7 +228,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = json };
             string json_main = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json_main);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
 
             if (result != null)
             {
@@ -256,7 +254,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result != null)
             {
@@ -281,7 +279,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<List<string>>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<List<string>>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result.Data != null && result.Data.Count > 0)
             {

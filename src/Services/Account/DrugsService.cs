@@ -26,7 +26,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result != null && result.Data != null)
             {
@@ -45,7 +45,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result != null && result.Data != null)
             {
@@ -64,7 +64,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            var result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result.Data != null)
             {

@@ -20,7 +20,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            var result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             if (result.Data != null)
             {
@@ -39,7 +39,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            var result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
             return result.Data;
         }
@@ -53,7 +53,7 @@ namespace HealthCare.Services.Account
             APIObject obj = new APIObject() { url = url, json = "" };
             string json = JsonConvert.SerializeObject(obj);
 
-            var result = await MainFunction<string>.CallApi("https://api.gateway.example/internalMB/ExcutiveAPI", "POST", result_get_way.header, json);
+            var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
             return result.Data;
         }
     }

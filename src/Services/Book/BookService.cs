@@ -110,7 +110,7 @@ namespace HealthCare.Services.Book
                 string api = g1.url  + "Booking_Info/PutListMB";
                 string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = JsonConvert.SerializeObject(data_input) });
 
-                Result_ApiReposive<string> GET_Data_Book = await MainFunction<OPD_Patients_Info>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", g1.header, Data_api);
+                Result_ApiReposive<string> GET_Data_Book = await MainFunction<OPD_Patients_Info>.CallApi(UrlApps.UrlAPI, "POST", g1.header, Data_api);
                 Booking_Info info = new Booking_Info();
                 if (GET_Data_Book.Status == "Success")
                 {
@@ -144,7 +144,7 @@ namespace HealthCare.Services.Book
                     string api1 = g1.url  + "History_Booking/PutListMB";
                     string Data_api1 = JsonConvert.SerializeObject(new APIObject { url = api1, json = json });
 
-                    Result_ApiReposive<string> GET_Data_Book1 = await MainFunction<History_Booking>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", g1.header, Data_api1);
+                    Result_ApiReposive<string> GET_Data_Book1 = await MainFunction<History_Booking>.CallApi(UrlApps.UrlAPI, "POST", g1.header, Data_api1);
                     // If the SHC save worked but this call fails with a code other than 1 or 2, rs
                     // stays empty. The SHC booking is not rolled back.
                     if (GET_Data_Book1.Status == "Success")
@@ -203,7 +203,7 @@ namespace HealthCare.Services.Book
                 string api = g1.url + "Booking_Info/ChangeStatus_RemoveMB?Id=" + id_book.ToString();
                 string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = (null) });
 
-                Result_ApiReposive<string> GET_Data_Book = await MainFunction<Booking_Info>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", g1.header, Data_api);
+                Result_ApiReposive<string> GET_Data_Book = await MainFunction<Booking_Info>.CallApi(UrlApps.UrlAPI, "POST", g1.header, Data_api);
                 if (GET_Data_Book.Code == 200)
                 {
                     if (GET_Data_Book.Data.Count > 0)
@@ -258,7 +258,7 @@ namespace HealthCare.Services.Book
             string api = g1.url + "Booking_Info/Get_History_BookingMB?key=" + data_user[0].UserId;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
 
-            Result_ApiReposive<string> GET_Data_Book = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", g1.header, Data_api);
+            Result_ApiReposive<string> GET_Data_Book = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", g1.header, Data_api);
             if (GET_Data_Book.Data != null)
             {
                 foreach (var item in GET_Data_Book.Data)
@@ -313,7 +313,7 @@ namespace HealthCare.Services.Book
                 GetWayResult g1 = await apiGetWay.GetURL("SHC", "");
                 string data = JsonConvert.SerializeObject(new call_api { url = g1.url + "Booking_Info_Relative/GetBy_IdBookingMB?key=" + id_book, json = "" });
 
-                Result_ApiReposive<string> GET_Data_Book = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", g1.header, data);
+                Result_ApiReposive<string> GET_Data_Book = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", g1.header, data);
                 // This async void call is not awaited, so the clear can run at the same time as,
                 // or after, the saves below.
                 Delete_Item_Info_Family();
@@ -391,7 +391,7 @@ namespace HealthCare.Services.Book
             string api = result.url + "Labor_Contract_Package/GetPackageInfoByPackageCode?packageCode=" + ma_goi_kham;
             string data = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
 
-            Result_ApiReposive<string> data_getway = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, data);
+            Result_ApiReposive<string> data_getway = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, data);
             if (data_getway != null )
             {
                 if( data_getway.Data.Count > 0 )

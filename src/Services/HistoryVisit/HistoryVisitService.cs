@@ -37,7 +37,7 @@ namespace HealthCare.Services.HistoryVisit
                 {
                     string api = url + "IMG_Info_Detail/GetImgDetailByVisitCode?visitcode=" + visit_code; ;
                     string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", header, Data_api);
+                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", header, Data_api);
                     if (data != null && data.Data != null)
                     {
                         // The image cache is cleared only after a reply arrives, so a failed call
@@ -60,7 +60,7 @@ namespace HealthCare.Services.HistoryVisit
 
                     string api = c.url + "Patients_Visit_Services/GetList_ByVisit?id_visit=" + id_visit;
                     string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", c.header, Data_api);
+                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", c.header, Data_api);
                     // A 200 reply with an empty list and a 204 reply are both reported as Code 0
                     // with a not-found message. Only other codes give Code 1.
                     if (data != null && data.Code == 200)
@@ -122,7 +122,7 @@ namespace HealthCare.Services.HistoryVisit
             Items_SA_DT rs = new Items_SA_DT();
             string api = result.url  + "Patient_Visit_LIS/GetDataPrintResult4?key=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 // A non-null but empty list makes Data[0] throw. That exception is not caught
@@ -143,7 +143,7 @@ namespace HealthCare.Services.HistoryVisit
             GetWayResult result = await aPIGetWay.GetURL("IMG", "");
             string api = result.url + "IMG_Info_Detail/Get_ImageInfo_by_Array?ArrayIMG_Info=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
 
@@ -159,7 +159,7 @@ namespace HealthCare.Services.HistoryVisit
             Item_DT_KX_TL rs = new Item_DT_KX_TL();
             string api = result.url + "Patient_Visit_LIS/GetDataPrintResult5?key=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 rs = JsonConvert.DeserializeObject<Item_DT_KX_TL>(data.Data[0]);
@@ -175,7 +175,7 @@ namespace HealthCare.Services.HistoryVisit
             GetPatientInfoLis_DT rs = new GetPatientInfoLis_DT();
             string api = result.url + "Patient_Visit_LIS/GetPatientInfoLis_DT_MB?PatientVisitId=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 rs = JsonConvert.DeserializeObject<GetPatientInfoLis_DT>(data.Data[0]);
@@ -194,7 +194,7 @@ namespace HealthCare.Services.HistoryVisit
             GetByImgInfoId rs = new GetByImgInfoId();
             string api = result.url + "IMG_Info_Detail/GetByImgInfoId1?key=" + id.ToString();
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 rs = JsonConvert.DeserializeObject<GetByImgInfoId>(data.Data[0]);
@@ -211,7 +211,7 @@ namespace HealthCare.Services.HistoryVisit
             List<string> rs = new List<string>();
             string api = result.url + "HistoryShare/GetList_ByVisit?visit_code=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 return data.Data;
@@ -228,7 +228,7 @@ namespace HealthCare.Services.HistoryVisit
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
             // The type argument here differs from the other calls, but the result is still read as
             // a list of strings.
-            Result_ApiReposive<string> data = await MainFunction<List<string>>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<List<string>>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 return data.Data;
@@ -245,7 +245,7 @@ namespace HealthCare.Services.HistoryVisit
             
             string api = result.url + "LAB_Result/GetListTestCode_MB";
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<List<string>>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<List<string>>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 return data.Data;
@@ -259,7 +259,7 @@ namespace HealthCare.Services.HistoryVisit
             List<string> rs = new List<string>();
             string api = result.url + "Patients_Visit_Services/GetPatientAndServiceKLLK?visitidlist=" + patient_visit_id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-            Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, Data_api);
+            Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
             if (data != null && data.Data != null)
             {
                 return data.Data;

@@ -62,7 +62,7 @@ namespace HealthCare.Services.Login
 
                 using (var client = new System.Net.Http.HttpClient())
                 {
-                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
                     if (data.Code == 200 && data.Data?.Count > 0)
                     {
                         ResultLogin item = JsonConvert.DeserializeObject<ResultLogin>(data.Data[0]);
@@ -146,7 +146,7 @@ namespace HealthCare.Services.Login
             var data = JsonConvert.SerializeObject(new guiotp_quenpass { username = sdt });
             string j_api = getWay.url + "Patients_Info/EventSendOTPMB";
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = data });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Code == 200)
             {
                 if (result.Data?.Count > 0)
@@ -180,7 +180,7 @@ namespace HealthCare.Services.Login
             GetWayResult getWay = await aPIGetWay.GetURL("ADM", "");
             string j_api = getWay.url + "Patients_Info/ReSendOTPMB?id=" + id;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Code == 200)
             {
                 if (result.Data?.Count > 0)
@@ -212,7 +212,7 @@ namespace HealthCare.Services.Login
             GetWayResult getWay = await aPIGetWay.GetURL("ADM", "");
             string j_api = getWay.url + "Patients_Info/ReSendNewOTPMB?id=" + id;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Code == 200)
             {
                 if (result.Data?.Count > 0)
@@ -246,7 +246,7 @@ namespace HealthCare.Services.Login
                 GetWayResult getWay = await aPIGetWay.GetURL("ADM", "");
                 string j_api = getWay.url + "Patients_Info/EventRegisterMB";
                 var param_api = JsonConvert.SerializeObject(new APIObject { url = j_api, json = json });
-                Result_ApiReposive<string> data = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param_api);
+                Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param_api);
                 if (data.Code == 200)
                 {
                     if (data.Data?.Count > 0)
@@ -290,7 +290,7 @@ namespace HealthCare.Services.Login
             string j_api = getWay.url + "Patients_Info/ConfirmOTPMB?id=" + id + "&otp=" + otp;
             var param_api = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
 
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param_api);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param_api);
             if (result.Code == 200)
             {
                 if (result.Data?.Count > 0)
@@ -326,7 +326,7 @@ namespace HealthCare.Services.Login
             string json = JsonConvert.SerializeObject(pati);
             string j_api = getWay.url + "Patients_Info/Event_ActiveMB";
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = json });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Code == 200)
             {
                 if (result.Data?.Count > 0)
@@ -363,7 +363,7 @@ namespace HealthCare.Services.Login
             GetWayResult getWay = await aPIGetWay.GetURL("ADM", "");
             string j_api = getWay.url + "Patients_Info/CheckPatientInfoMB?key=" + sdt;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null )
             {
                 return result.Message;
@@ -379,7 +379,7 @@ namespace HealthCare.Services.Login
             GetWayResult getWay = await aPIGetWay.GetURL("OPD", "");
             string j_api = getWay.url + "Patients_Visit/GetBmiInfoByValue?bmivalue=" + bmivalue;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null)
             {
                 var obj = JsonConvert.DeserializeObject<BmiInfoByValue>(result.Data[0]);
@@ -396,7 +396,7 @@ namespace HealthCare.Services.Login
             GetWayResult getWay = await aPIGetWay.GetURL("ADM", "");
             string j_api = getWay.url + "Patients_Info/CheckPatientInfoMB?key=" + sdt;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null )
             {
                 return result.Data[0];

@@ -48,7 +48,7 @@ namespace HealthCare.Services.Main
             GetWayResult getWay = await aPIGetWay.GetURL("OPD", "");
             string j_api = getWay.url + "Patients_Info/GetByPatientsCodeMB?key=" + data_user[0].UserName;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<OPD_Patients_Info>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<OPD_Patients_Info>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null)
             {
                 var obj = JsonConvert.DeserializeObject<OPD_Patients_Info>(result.Data[0]);
@@ -116,7 +116,7 @@ namespace HealthCare.Services.Main
             var obj = JsonConvert.SerializeObject(data);
             string j_api = getWay.url + "Patients_Info/UpdatePatient_HealthHistoryMB";
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = obj });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Code == 200)
             {
                 return "Đã cập nhật ";

@@ -19,7 +19,7 @@ namespace HealthCare.Services.MedicalSpecialist
 			GetWayResult getWay = await aPIGetWay.GetURL("BIR", "");
 			string j_api = getWay.url + String.Format("Specialist_Info/GetTableSpecialist_MB");
 			var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-			Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+			Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
 			if (result != null && result.Data != null && result.Data.Count > 0)
 			{
 				return result.Data;

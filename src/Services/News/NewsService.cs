@@ -18,7 +18,7 @@ namespace HealthCare.Services.News
             GetWayResult getWay = await aPIGetWay.GetURL("BIR", "");
             string j_api = getWay.url + "EventGroup/GetTableEventGroup_MB";
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null && result.Data.Count > 0)
             {
                 return result.Data;
@@ -34,7 +34,7 @@ namespace HealthCare.Services.News
             GetWayResult getWay = await aPIGetWay.GetURL("BIR", "");
             string j_api = getWay.url + "EventNew_Info/GetTableEventNewInfo_MB";
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
-            Result_ApiReposive<string> result = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", getWay.header, param);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null && result.Data.Count > 0)
             {
                 return result.Data;

@@ -33,7 +33,7 @@ namespace HealthCare.Services.Notifications
             string url = Methods.url + "Patients_Info/EventPushNotificationsMB?deviceToken=" + deviceToken;
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            await HealthCare.Services.MainFunction<string>.CallApi("https://mbapi.clinicgate.example/internalMB/ExcutiveAPI", "POST", Methods.header, jsondata);
+            await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
         }
     }
 }

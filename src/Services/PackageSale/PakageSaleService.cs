@@ -25,7 +25,7 @@ namespace HealthCare.Services.PackageSale
             string url = Methods.url + string.Format($"PackageSale_Info/GetPackageSaleList");
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi("https://mbapi.clinicgate.example/internalMB/ExcutiveAPI", "POST", Methods.header, jsondata);
+            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
 
             if (result != null && result.Data != null && result.Data.Count > 0)
             {
@@ -40,7 +40,7 @@ namespace HealthCare.Services.PackageSale
             string url = Methods.url + string.Format($"PackageSale_Info/GetPackageSaleBannerByPackageSaleIdMB?packageSaleId={id}");
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi("https://mbapi.clinicgate.example/internalMB/ExcutiveAPI", "POST", Methods.header, jsondata);
+            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
 
             if (result != null && result.Data != null && result.Data.Count > 0)
             {

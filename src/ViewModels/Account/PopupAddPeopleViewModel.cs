@@ -4,7 +4,6 @@ using HealthCare.Models;
 using HealthCare.Services.Account;
 using HealthCare.Services.Login;
 using HealthCare.Views.Login;
-using HealthCare.Views.Modules.Account;
 using Microsoft.Maui.Networking;
 using Newtonsoft.Json;
 using System;

@@ -4,7 +4,6 @@ using Newtonsoft.Json;
 using HealthCare.Models;
 using HealthCare.Services.HistoryVisit;
 using HealthCare.Views.FileUser;
-using HealthCare.Views.PatientRecord;
 using System;
 using System.Collections.Generic;
 using System.Threading.Tasks;

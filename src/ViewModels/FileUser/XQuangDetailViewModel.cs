@@ -1,6 +1,5 @@
 using CommunityToolkit.Mvvm.ComponentModel;
 using Microsoft.Maui.ApplicationModel.Communication;
-using HealthCare.Views.PatientRecord;
 using System;
 using System.Windows.Input;
 using Application = Microsoft.Maui.Controls.Application;

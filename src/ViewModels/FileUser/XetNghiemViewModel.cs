@@ -1,7 +1,6 @@
 using CommunityToolkit.Maui.Alerts;
 using HealthCare.Models;
 using HealthCare.Services.HistoryVisit;
-using HealthCare.Views.PatientRecord;
 using Microsoft.Maui.Networking;
 using Newtonsoft.Json;
 using System;

@@ -9,7 +9,6 @@ using HealthCare.Services.Login;
 using HealthCare.Services.Main;
 using HealthCare.Services.MedicalSpecialist;
 using HealthCare.Services.News;
-using HealthCare.Utils;
 using HealthCare.ViewModels.Book.Doctor;
 using HealthCare.Views;
 using HealthCare.Views.Book;

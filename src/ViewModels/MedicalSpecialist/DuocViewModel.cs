@@ -1,4 +1,3 @@
-using HealthCare.Controls;
 
 namespace HealthCare.ViewModels.MedicalSpecialist
 {

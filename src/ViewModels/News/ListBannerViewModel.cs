@@ -1,9 +1,6 @@
 using CommunityToolkit.Maui.Alerts;
 using CommunityToolkit.Maui.Core;
 using HealthCare.Models;
-using HealthCare.Services.Models;
-using HealthCare.Services.ServicePackage;
-using HealthCare.Services.Files;
 using Microsoft.Maui.Controls;
 using Microsoft.Maui.Networking;
 using System.Windows.Input;

@@ -1,7 +1,5 @@
 using Microsoft.Maui.Controls;
 using System.Windows.Input;
-using HealthCare.Views.Patient;
-using HealthCare.Services.Models;
 using HealthCare.Models;
 
 

@@ -1,7 +1,6 @@
 using Microsoft.Maui.Controls;
 using System.Windows.Input;
 using Microsoft.Maui.ApplicationModel;
-using HealthCare.Helpers;
 using FirebaseAdmin.Messaging;
 using System.Collections.Generic;
 using HealthCare.Models;

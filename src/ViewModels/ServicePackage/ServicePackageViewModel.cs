@@ -1,7 +1,5 @@
 using System.ComponentModel;
 using Microsoft.Maui.Networking;
-using HealthCare.Services.Models;
-using HealthCare.Services.ServicePackage;
 using System.Windows.Input;
 using HealthCare.Views.ServicePackage;
 using CommunityToolkit.Maui.Alerts;

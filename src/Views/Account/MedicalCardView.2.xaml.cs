@@ -1,10 +1,8 @@
-using HealthCare.Models.Account;
 using HealthCare.Services;
 using HealthCare.Services.Account;
 using Microsoft.Maui.Controls.PlatformConfiguration;
 using Microsoft.Maui.Controls.Shapes;
 using Microsoft.Maui.Platform;
-using MedicalCardModel = HealthCare.Models.Account.MedicalCard; // Đổi tên bí danh
 namespace HealthCare.Views.Account;
 
 public partial class MedicalCardView : ContentPage

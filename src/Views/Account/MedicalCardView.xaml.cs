@@ -1,3 +1,5 @@
+using HealthCare.ViewModels.Account;
+
 namespace HealthCare.Views.Account;
 
 public partial class MedicalCardView : ContentPage
@@ -9,5 +11,11 @@ public partial class MedicalCardView : ContentPage
     public MedicalCardView()
     {
         InitializeComponent();
+    }
+
+    public MedicalCardView(List<string> list_data) : this()
+    {
+        ListDataMedicalView.ItemTemplate = CreateMedicalCardTemplate();
+        BindingContext = new MedicalCardViewModel(list_data);
     }
 }

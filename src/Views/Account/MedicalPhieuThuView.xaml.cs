@@ -1,5 +1,4 @@
 using HealthCare.Models;
-using HealthCare.Resources.Base;
 using HealthCare.ViewModels.Account;
 
 namespace HealthCare.Views.Account;

@@ -1,16 +1,6 @@
 using CommunityToolkit.Maui.Converters;
 using CommunityToolkit.Maui.Views;
-using HealthCare.ModelViews.BacSi;
-using HealthCare.ModelViews.Banner;
-using HealthCare.ModelViews.ChuyenKhoa;
-using HealthCare.ModelViews.LichHen;
-using HealthCare.ModelViews.Tintuc;
-using HealthCare.ModelViews.TTBenhNhan;
-using HealthCare.ModelViews.User;
 using HealthCare.Services;
-using HealthCare.Views.BacSi;
-using HealthCare.Views.Tintuc;
-using HealthCare.Views.User;
 using Microsoft.Maui.Controls.Shapes;
 using Microsoft.Maui.Platform;
 using System;
@@ -442,5 +432,158 @@ public partial class MainView2 : ContentPage
         rootStack.Children.Add(layoutGrid);
 
         Content = new ScrollView { Content = rootStack };
+    }
+
+    /// <summary>
+    /// Shortcut tile: icon and caption; a tap hands the tile to SelectedCommand.
+    /// </summary>
+    private View CreateSelectItemTemplate()
+    {
+        var image = new Image
+        {
+            Aspect = Aspect.AspectFit,
+            HeightRequest = 50,
+            HorizontalOptions = LayoutOptions.CenterAndExpand,
+            VerticalOptions = LayoutOptions.CenterAndExpand
+        };
+        image.SetBinding(Image.SourceProperty, new Binding("Hinh_Anh"));
+
+        var label = new Label
+        {
+            FontAttributes = FontAttributes.Bold,
+            FontSize = 12,
+            HorizontalOptions = LayoutOptions.Center,
+            TextColor = Color.FromArgb("#151515"),
+            VerticalOptions = LayoutOptions.Center
+        };
+        label.SetBinding(Label.TextProperty, new Binding("Ten_Chuc_Nang"));
+
+        var stack = new StackLayout();
+        stack.Children.Add(image);
+        stack.Children.Add(label);
+
+        return TappableBorder(stack, "SelectedCommand");
+    }
+
+    /// <summary>
+    /// News card: picture and title; a tap hands the banner to DetailBannerCommand.
+    /// </summary>
+    private View CreateBannerItemTemplate()
+    {
+        var image = new Image
+        {
+            Aspect = Aspect.AspectFill,
+            HeightRequest = 200,
+            WidthRequest = 250
+        };
+        image.SetBinding(Image.SourceProperty, new Binding("Hinh_Anh", converter: (IValueConverter)Resources["ByteArrayToImageSourceConverter"]));
+
+        var titleLabel = new Label
+        {
+            FontAttributes = FontAttributes.Bold,
+            LineBreakMode = LineBreakMode.WordWrap,
+            TextColor = Color.FromArgb("#151515"),
+            WidthRequest = 250
+        };
+        titleLabel.SetBinding(Label.TextProperty, new Binding("Title"));
+
+        var dateLabel = new Label { FontSize = 12, TextColor = Color.FromArgb("#607090") };
+        dateLabel.SetBinding(Label.TextProperty, new Binding("Ngay_Tao"));
+
+        var stack = new StackLayout();
+        stack.Children.Add(image);
+        stack.Children.Add(titleLabel);
+        stack.Children.Add(dateLabel);
+
+        return TappableBorder(stack, "DetailBannerCommand");
+    }
+
+    /// <summary>
+    /// Specialty chip: icon and name; a tap hands the specialty to DetailCommand.
+    /// </summary>
+    private View CreateChuyenKhoaItemTemplate()
+    {
+        var image = new Image
+        {
+            Aspect = Aspect.AspectFit,
+            HeightRequest = 40,
+            HorizontalOptions = LayoutOptions.Center
+        };
+        image.SetBinding(Image.SourceProperty, new Binding("Hinh_Anh", converter: (IValueConverter)Resources["ByteArrayToImageSourceConverter"]));
+
+        var label = new Label
+        {
+            FontSize = 12,
+            HorizontalOptions = LayoutOptions.Center,
+            TextColor = Color.FromArgb("#151515")
+        };
+        label.SetBinding(Label.TextProperty, new Binding("Ten_Chuyen_Khoa"));
+
+        var stack = new StackLayout { WidthRequest = 90 };
+        stack.Children.Add(image);
+        stack.Children.Add(label);
+
+        return TappableBorder(stack, "DetailCommand");
+    }
+
+    /// <summary>
+    /// Doctor row: photo, name, specialty and rank; a tap hands the doctor to DetailDoctorCommand.
+    /// </summary>
+    private View CreateBacSiItemTemplate()
+    {
+        var mutedColor = Color.FromArgb("#607090");
+        var image = new Image
+        {
+            Aspect = Aspect.AspectFill,
+            HeightRequest = 70,
+            WidthRequest = 70,
+            VerticalOptions = LayoutOptions.Center
+        };
+        image.SetBinding(Image.SourceProperty, new Binding("IMG", converter: (IValueConverter)Resources["ByteArrayToImageSourceConverter"]));
+
+        var nameLabel = new Label { FontAttributes = FontAttributes.Bold, TextColor = Color.FromArgb("#151515") };
+        nameLabel.SetBinding(Label.TextProperty, new Binding("Ten_Bac_Si"));
+        var specialtyLabel = new Label { FontSize = 12, TextColor = mutedColor };
+        specialtyLabel.SetBinding(Label.TextProperty, new Binding("Ten_Chuyen_Khoa"));
+        var rankLabel = new Label { FontSize = 12, TextColor = mutedColor };
+        rankLabel.SetBinding(Label.TextProperty, new Binding("Vi_Tri"));
+
+        var textStack = new StackLayout
+        {
+            Margin = new Thickness(10, 0, 0, 0),
+            HorizontalOptions = LayoutOptions.FillAndExpand,
+            VerticalOptions = LayoutOptions.Center
+        };
+        textStack.Children.Add(nameLabel);
+        textStack.Children.Add(specialtyLabel);
+        textStack.Children.Add(rankLabel);
+
+        var stack = new StackLayout { Orientation = StackOrientation.Horizontal };
+        stack.Children.Add(image);
+        stack.Children.Add(textStack);
+
+        return TappableBorder(stack, "DetailDoctorCommand");
+    }
+
+    /// <summary>
+    /// Wraps an item in a rounded card whose tap runs the page view model's command with the item.
+    /// </summary>
+    private Border TappableBorder(View content, string command)
+    {
+        var tap = new TapGestureRecognizer();
+        tap.SetBinding(TapGestureRecognizer.CommandProperty, new Binding("BindingContext." + command, source: this));
+        tap.SetBinding(TapGestureRecognizer.CommandParameterProperty, new Binding("."));
+
+        var border = new Border
+        {
+            Margin = new Thickness(0),
+            Padding = new Thickness(5),
+            BackgroundColor = Colors.White,
+            StrokeShape = new RoundRectangle { CornerRadius = new CornerRadius(10) },
+            StrokeThickness = 1,
+            Content = content
+        };
+        border.GestureRecognizers.Add(tap);
+        return border;
     }
 }

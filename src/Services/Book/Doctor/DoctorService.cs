@@ -24,7 +24,7 @@ namespace HealthCare.Services.Book.Doctor
             string api = result.url + "Booking_Info/GetPublicDoctorList";
             string data = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
 
-            Result_ApiReposive<string> rs1 = await MainFunction<string>.CallApi("https://mbapi.example/internalMB/ExcutiveAPI", "POST", result.header, data);
+            Result_ApiReposive<string> rs1 = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, data);
             if (rs1.Data != null)
             {
                 if (rs1.Data.Count > 0)

@@ -116,8 +116,8 @@ namespace HealthCare.ViewModels.Book.Doctor
                     // Builds the date as year, month, day joined by " - ", e.g. 2024, 3 and 7 give
                     // "2024 - 3 - 7", with no zero padding.
                     var time = Select_nam.ToString() + " - " + Select_thang.ToString() + " - " + Ngay_kham.ToString();
-                    // The doctor argument is passed as null and the package id as 5.
-                    await Application.Current.MainPage.Navigation.PushAsync(new DetailBookDoctorView( null,time, this.Thoi_Gian.ToShortTimeString(),5));
+                    // The doctor is passed on and the package id is 5.
+                    await Application.Current.MainPage.Navigation.PushAsync(new DetailBookDoctorView( data,time, this.Thoi_Gian.ToShortTimeString(),5));
                 }
 
             });

@@ -1,0 +1,12 @@
+using HealthCare.ViewModels.Book;
+
+namespace HealthCare.Views.Book;
+
+public partial class BookAddInfoView : ContentPage
+{
+    public BookAddInfoView()
+    {
+        InitializeComponent();
+        BindingContext = new BookAddInfoViewModel();
+    }
+}

@@ -1,0 +1,12 @@
+using HealthCare.ViewModels.FileUser;
+
+namespace HealthCare.Views.FileUser;
+
+public partial class FileUserView : ContentPage
+{
+	public FileUserView()
+	{
+		InitializeComponent();
+		BindingContext = new FileUserViewModel();
+	}
+}

@@ -1,0 +1,12 @@
+using HealthCare.ViewModels.FileUser;
+
+namespace HealthCare.Views.FileUser;
+
+public partial class XQuangView : ContentPage
+{
+	public XQuangView()
+	{
+		InitializeComponent();
+		BindingContext = new XQuangViewModel();
+	}
+}
