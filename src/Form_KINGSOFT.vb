@@ -70,6 +70,7 @@ Public Class Form_KINGSOFT
             ' ShowDialog blocks, so downloads run one after another in this order, and the form
             ' closes only after the last one.
             Form_DL.ShowDialog()
+            Form_DL.Dispose()
         End If
 
         'KINGOFFICE Office 2010チェック判定
@@ -78,6 +79,7 @@ Public Class Form_KINGSOFT
             Form_DL.G_LOAD = False
             Form_DL.G_DLID = 1
             Form_DL.ShowDialog()
+            Form_DL.Dispose()
         End If
 
         'KINGSOFT Internet Security 2011チェック判定
@@ -86,6 +88,7 @@ Public Class Form_KINGSOFT
             Form_DL.G_LOAD = False
             Form_DL.G_DLID = 2
             Form_DL.ShowDialog()
+            Form_DL.Dispose()
         End If
 
 

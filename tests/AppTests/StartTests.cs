@@ -1,21 +1,30 @@
+// The start of the MAUI app as the phone host runs it: MauiProgram, the App, its window and first page.
+using HealthCare;
+using HealthCare.Models;
 using HealthCare.Views.Login;
-using Microsoft.Extensions.DependencyInjection;
+using PhoneHost;
+using SQLite;
 using Xunit;
 
 namespace AppTests
 {
+    [Collection("App")]
     public class StartTests
     {
         [Fact]
-        public void AppIsCreatedThroughMauiProgramAndStartsOnTheLoginPage()
+        public async Task AppIsCreatedThroughMauiProgramAndStartsOnTheLoginPage()
         {
-            var mauiApp = HealthCare.MauiProgram.CreateMauiApp();
+            // no session saved today, so the login page stays
+            var db = new SQLiteAsyncConnection(Constants.DatabasePath, Constants.Flags);
+            await db.CreateTableAsync<Info_Login_Data>();
+            await db.DeleteAllAsync<Info_Login_Data>();
+            await db.CloseAsync();
 
-            var app = Assert.IsType<HealthCare.App>(mauiApp.Services.GetRequiredService<IApplication>());
+            var window = HostPlatform.StartApp();
+            HostPlatform.WaitIdle();
 
-#pragma warning disable CS0618 // the app's callers switch roots through MainPage
-            Assert.IsType<LoginView>(app.MainPage);
-#pragma warning restore CS0618
+            Assert.IsType<App>(window.Parent);
+            Assert.IsType<LoginView>(HostPlatform.Run(() => window.Page));
         }
     }
 }

@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# Starts the Visual Basic program (see README): builds it, serves the info-file stand-in
+# (stubs/InfoServer) on 127.0.0.1:8088, points HealthCare.ini at it and runs HealthCare.exe under Mono.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build -nologo -v:q src/App.vbproj
+out=src/bin/App/Debug/net48
+(cd stubs/InfoServer && exec python3 -m http.server 8088 --bind 127.0.0.1 >/dev/null 2>&1) &
+server=$!
+trap 'kill $server 2>/dev/null' EXIT
+grep -qs '^\[hcrInfo\]' $out/HealthCare.ini || printf '[hcrInfo]\nurl=http://127.0.0.1:8088/info/hcrInfo.dls\n' >> $out/HealthCare.ini
+mkdir -p $out/Temp
+cd $out
+export MONO_IOMAP=all LANG=ja_JP.UTF-8
+if [ -n "${DISPLAY:-}" ]; then
+    mono HealthCare.exe
+else
+    xvfb-run -a -s "-screen 0 1280x1024x24" mono HealthCare.exe
+fi
