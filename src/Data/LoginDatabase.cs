@@ -31,6 +31,8 @@ namespace HealthCare.Data
             await Database.CreateTableAsync<List_Data_Book_Table>();
             await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
             await Database.CreateTableAsync<Data_Info_Doctor_Table>();
+            await Database.CreateTableAsync<Booking_Info_Relative_Table>();
+            await Database.CreateTableAsync<Result_IMG_Data>();
         }
 
         public async Task<Info_Login_Data> GetItems_Login_Info_Async()

@@ -521,13 +521,24 @@ class Clinic
         var v = Rows("visits").FirstOrDefault(x => (string)x["IDVisitClient"] == r.Query.GetValueOrDefault("id_visit"));
         if (v == null)
             return Fail(204, "NotFound");
-        return Ok(v["Services"].Select(s =>
+        // every field as text: the app copies them with ToString()
+        return Ok(v["Services"].Select((s, n) =>
         {
-            var o = (JObject)s.DeepClone();
+            var o = new JObject();
+            foreach (var f in ServiceFields)
+                o[f] = (string)s[f] ?? "";
             o["Patients_VisitID"] = v["IDVisitClient"];
+            o["OrderView"] = (n + 1).ToString();
             return o;
         }));
     }
+
+    static readonly string[] ServiceFields =
+    {
+        "ID", "Healthy_Type", "Symptoms", "Advice", "ServicesName", "ServicesCode", "Visit_Services_TypeID", "GroupViewName", "GroupViewID",
+        "Services_Type", "Doctor_Request", "RequestDate", "DateStart", "Normal", "Doctor_PerformedID", "Medical_SecretaryID", "Services_InfoID",
+        "ClientSpecialist", "GroupCode", "HealthyTypeID", "CreateUser", "GroupViewCode", "AdvicePlus", "ConcludePlus",
+    };
 
     // The closing of a visit: one row a service, each carrying the visit header
     Reply Conclusion(Req r)

@@ -1,0 +1,313 @@
+// Booking and doctor pages (D1-D10) through their view models, as the pages create and join them, on the
+// phone host's platform against the clinic server stand-in; then the booking rules they rest on.
+using System.Windows.Input;
+using HealthCare.Models;
+using HealthCare.Services.Book.Doctor;
+using HealthCare.ViewModels.Book;
+using HealthCare.ViewModels.Book.Doctor;
+using HealthCare.Views.Book;
+using HealthCare.Views.Book.Doctor;
+using PhoneHost;
+using Xunit;
+
+namespace AppTests
+{
+    [Collection("App")]
+    public class BookTests
+    {
+        const string Thanks = "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !";
+        const string OutOfHours = "Vui lòng chọn giờ khám trong giờ làm việc";
+        readonly Screen screen;
+
+        public BookTests(ServerFixture server)
+        {
+            if (HostPlatform.Window == null)
+                HostPlatform.StartApp();
+            screen = new Screen(HostPlatform.Window);
+            Assert.Equal("Success", server.SignIn("0912345678", "123456").GetAwaiter().GetResult().Mess);
+#pragma warning disable CS0618 // the app's callers switch roots through MainPage
+            Ui(() => Application.Current.MainPage = new NavigationPage(new ContentPage()));
+#pragma warning restore CS0618
+        }
+
+        [Fact]
+        public void D1_MyBookingsAreListedWithTheirStatus()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var seeded = Row(list, r => r.ID == 1);
+            Assert.Equal(("Gói Khám Khách Lẻ", "15/03/2024 08:00 AM", "2024-03-10 08:15 PM"), (seeded.Ten_Goi_Kham, seeded.Ngay_Hen_Kham, seeded.Ngay_Tao));
+            Assert.Equal(("Đã Thực Hiện", "#8c99a6"), (seeded.Tinh_Trang, seeded.Color_Tinh_Trang));
+        }
+
+        [Fact]
+        public void D2_TheListIsFilteredByTheChosenDate()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            Row(list, r => r.ID == 1);
+            var picker = Ui(() => screen.CurrentPage.GetVisualTreeDescendants().OfType<DatePicker>().Single());
+            Ui(() => picker.Date = new DateTime(2024, 3, 15));
+            Assert.Equal([1], Ui(() => list.ReminderList.Select(r => r.ID).ToList()));
+            Ui(() => picker.Date = new DateTime(2024, 3, 16));
+            Assert.False(Ui(() => list.Load_Data));
+        }
+
+        [Fact]
+        public void D3_APersonalPackageAndACompanyPackageAreBooked()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var day = Workday(1);
+            Assert.Equal(Thanks, Book(list, day, new TimeSpan(9, 0, 0), "Gói Khám Khách Lẻ"));
+            Assert.Equal("Mới Tạo", Row(list, r => r.Ngay_Hen_Kham == Shown(day, "09:00 AM") && r.Ten_Goi_Kham == "Gói Khám Khách Lẻ").Tinh_Trang);
+
+            var add = Push<BookAddViewModel>(list.AddCommand);
+            Ui(() => { add.GoiKham_Cty = true; add.Ma_Goi_Kham = "cty2024a"; });
+            Assert.Equal("Mã gói khám đã được xác thực", Alert(add.Check_Ma_Goi_Kham));
+            Ui(() => { add.Chonngay = day; add.Chongio = new TimeSpan(8, 30, 0); });
+            Assert.Equal(Thanks, Alert(add.Them_Lich_Kham));
+            Show();
+            Assert.Equal("Đã Xác Nhận", Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:30 AM") && r.Ten_Goi_Kham == "Gói Khám Công Ty").Tinh_Trang);
+        }
+
+        [Fact]
+        public void D4_D5_RelativesAreAddedListedAndRemoved()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var add = Push<BookAddViewModel>(list.AddCommand);
+            Ui(() => add.Nguoithancheck = true);
+            Assert.True(Ui(() => add.Show_Them && add.Show_Danhsach));
+
+            var info = Push<BookAddInfoViewModel>(add.themcomand);
+            Ui(() => { info.Ho_Ten = "Lê Văn Con"; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
+            Assert.Equal("Thêm thành công", Alert(info.Them));
+            Run(info.BackCommand);
+
+            var relatives = Push<DanhSachBookViewModel>(add.danhsachcomand);
+            Until(() => relatives.List_Info_Family.Any(r => r.fullName == "Lê Văn Con"));
+            var child = Ui(() => relatives.List_Info_Family.Single(r => r.fullName == "Lê Văn Con"));
+            Assert.Equal(("1-6-2015", "Nữ"), (child.birthday, child.gender));
+            Run(relatives.CheckAnswerCommand, child);
+            Until(() => relatives.List_Info_Family.All(r => r.fullName != "Lê Văn Con"));
+        }
+
+        [Fact]
+        public void D6_ABookingIsOpenedWithItsValuesAndChanged()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var day = Workday(2);
+            Assert.Equal(Thanks, Book(list, day, new TimeSpan(8, 0, 0), "Khám & Tư Vấn"));
+            var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:00 AM") && r.Tinh_Trang == "Mới Tạo");
+
+            var edit = Push<BookAddViewModel>(list.DetailCommand, row);
+            Until(() => edit.Duoc_Chinh_Sua && edit.Chon_Goi_Kham != null);
+            Assert.Equal((day, new TimeSpan(8, 0, 0), "Khám & Tư Vấn", false), Ui(() => (edit.Chonngay, edit.Chongio, edit.Chon_Goi_Kham.Ten_Loai_Kham, edit.Them_Moi)));
+            Ui(() => { edit.Nguoithancheck = false; edit.Chongio = new TimeSpan(9, 15, 0); });
+            Assert.StartsWith("Cảm ơn", Alert(edit.Them_Lich_Kham));
+            Show();
+            Assert.Equal(Shown(day, "09:15 AM"), Row(list, r => r.ID == row.ID && r.Ngay_Hen_Kham != row.Ngay_Hen_Kham).Ngay_Hen_Kham);
+        }
+
+        [Fact]
+        public void D7_ABookingIsCancelled()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var day = Workday(2);
+            Assert.Equal(Thanks, Book(list, day, new TimeSpan(9, 45, 0), "Gói Khám Khách Lẻ"));
+            var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "09:45 AM") && r.Tinh_Trang == "Mới Tạo");
+
+            var edit = Push<BookAddViewModel>(list.DetailCommand, row);
+            Assert.Equal("Đã hủy lịch hẹn", Alert(edit.Huy_Lich_Kham));
+            Show();
+            var cancelled = Row(list, r => r.ID == row.ID && r.Tinh_Trang == "Đã Hủy");
+            Assert.Equal("#d53032", cancelled.Color_Tinh_Trang);
+        }
+
+        [Fact]
+        public void D8_D9_D10_ADoctorIsListedShownAndBooked()
+        {
+            new DoctorService().GetListDoctor().GetAwaiter().GetResult();   // the login page fills the doctor cache
+            var doctors = Open<ListDoctorViewModel>(() => new ListDoctorView());
+            Until(() => doctors.Show_List_BS && !doctors.Load);
+            Assert.Equal(12, Ui(() => doctors.List_CK.Count));
+            // the doctor without a photo is left out
+            Assert.Equal(["BS. Lê Minh Tâm", "BS. Võ Quốc Huy", "BS. Phạm Thu Hà", "BS. Hoàng Gia Bảo"], Ui(() => doctors.List_BS.Select(d => d.Ten_Bac_Si).ToList()));
+
+            var doctor = Ui(() => doctors.List_BS[0]);
+            var detail = Push<DetailDoctorViewModel>(doctors.DetailCommand, doctor);
+            Assert.Equal(("BS. Lê Minh Tâm", "Bác sĩ CKII", "Nội tổng quát", 3), Ui(() => (detail.Ten_Bac_Si, detail.Vi_Tri, detail.Ten_Chuyen_Khoa, detail.List_Danh_Gia.Count)));
+            Assert.NotEmpty(Ui(() => detail.Hinh_Anh));
+
+            var book = Push<BookDoctorViewModel>(detail.BookDoctorCommand);
+            Assert.Equal("Vui lòng chọn ngày ", Alert(book.BookDoctorCommand));
+            var dayOfMonth = Ui(() => book.List_Ngay_Thu.Last());
+            Run(book.Chon_Ngay_Command, dayOfMonth);
+            var timePicker = Ui(() => screen.CurrentPage.GetVisualTreeDescendants().OfType<TimePicker>().Single());
+            Ui(() => timePicker.Time = new TimeSpan(9, 30, 0));
+
+            var confirm = Push<DetailBookDoctorViewModel>(book.BookDoctorCommand);
+            Until(() => confirm.Ten_BS != null && confirm.Ho_Ten != null);
+            var date = $"{DateTime.Now.Year} - {DateTime.Now.Month} - {dayOfMonth.Ngay}";
+            var time = DateTime.Today.AddHours(9.5).ToShortTimeString();
+            Assert.Equal(("BS. Lê Minh Tâm", "Bác sĩ CKII", "Nguyễn Văn An", date, time), Ui(() => (confirm.Ten_BS, confirm.CK_BS, confirm.Ho_Ten, confirm.Ngay_Kham, confirm.Gio_Kham)));
+            Ui(() => confirm.Ly_Do = "Đau dạ dày");
+            Assert.Equal(Thanks, Alert(confirm.ConfirmCommand));
+            Until(() => HostPlatform.Popups.OfType<BookDoctorSuccessView>().Any());
+        }
+
+        [Fact]
+        public void ABookingOutsideTheOpeningDaysAndHoursIsRefused()
+        {
+            var add = Push<BookAddViewModel>(Open<BookViewModel>(() => new BookView()).AddCommand);
+            Ui(() => { add.Nguoithancheck = false; add.Chon_Goi_Kham = add.BookAddList[0]; });
+            foreach (var (day, hour, refused) in new[]
+            {
+                (DateTime.Today.AddDays(-1), 9.0, "Vui lòng chọn ngày tháng khám trong giờ làm việc"),
+                (Workday(1), 7.0, OutOfHours),
+                (Workday(1), 10.5, OutOfHours),
+                (Workday(1), 12.0, OutOfHours),
+            })
+            {
+                Ui(() => { add.Chonngay = day; add.Chongio = TimeSpan.FromHours(hour); });
+                Assert.Equal(refused, Alert(add.Them_Lich_Kham));
+                Assert.True(Ui(() => add.ShowData && !add.Load));
+            }
+
+            // company packages: Monday to Saturday only
+            Ui(() => { add.GoiKham_Cty = true; add.Ma_Goi_Kham = "CTY2024A"; });
+            Alert(add.Check_Ma_Goi_Kham);
+            var sunday = DateTime.Today.AddDays(7 - (int)DateTime.Today.DayOfWeek);
+            Ui(() => { add.Chonngay = sunday; add.Chongio = TimeSpan.FromHours(9); });
+            Assert.Equal("Vui lòng chọn giờ khám từ T2 - T7 ", Alert(add.Them_Lich_Kham));
+        }
+
+        [Fact]
+        public void ABookingWaitsForAPackageAndACheckedCompanyCode()
+        {
+            var add = Push<BookAddViewModel>(Open<BookViewModel>(() => new BookView()).AddCommand);
+            Ui(() => { add.Nguoithancheck = false; add.Chonngay = Workday(1); add.Chongio = TimeSpan.FromHours(9); });
+            Assert.Equal("Vui lòng chọn gói khám bạn muốn", Alert(add.Them_Lich_Kham));
+
+            Ui(() => add.GoiKham_Cty = true);
+            Assert.False(Ui(() => add.Show_GK_Cty || add.Toi));
+            Assert.Equal("Vui lòng nhập mã gói khám", Alert(add.Them_Lich_Kham));
+            Assert.Equal("Vui lòng nhập mã gói khám", Alert(add.Check_Ma_Goi_Kham));
+            Ui(() => add.Ma_Goi_Kham = "KHONGCO");
+            Assert.Equal("Mã gói khám không tồn tại", Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("Mã gói khám chưa được kiểm tra", Alert(add.Them_Lich_Kham));
+            Ui(() => add.Ma_Goi_Kham = "cty2024a");
+            Assert.Equal("Mã gói khám đã được xác thực", Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("CTY2024A", Ui(() => add.Ma_Goi_Kham_Checked));
+        }
+
+        [Fact]
+        public void StatusesHaveTheirColoursAndAConfirmedBookingIsNotOpened()
+        {
+            var list = Ui(() => new BookViewModel());
+            var rows = new[] { "Mới Tạo", "Đã Xác Nhận", "Đã Thực Hiện", "Đã Hủy" }.Select((s, i) => new List_Data_Book_Table
+            {
+                ID = 100 + i, BookingStatus = s, VisitName = "Khám Bệnh", BookingTime = "01/02/2030 09:00 AM", CreateDate = i == 0 ? "2030-01-01 00:05:00" : "2030-01-01 14:30:00",
+            }).ToList();
+            Ui(() => list.Set_Data(rows));
+            Assert.Equal(["#bada55", "#038C48", "#8c99a6", "#d53032"], list.ReminderList.Select(r => r.Color_Tinh_Trang));
+            Assert.Equal(("2030-01-01 00:05:00 AM", "2030-01-01 02:30 PM"), (list.ReminderList[0].Ngay_Tao, list.ReminderList[1].Ngay_Tao));
+
+            var stack = Ui(() => Application.Current.MainPage.Navigation.NavigationStack.Count);
+            Assert.Equal("Lịch đặt hẹn đã được xác nhận", Alert(list.DetailCommand, list.ReminderList[1]));
+            Assert.Equal(stack, Ui(() => Application.Current.MainPage.Navigation.NavigationStack.Count));
+        }
+
+        // ---- steps ----
+
+        /// <summary>Books through the booking page's add command for oneself with a personal package.</summary>
+        string Book(BookViewModel list, DateTime day, TimeSpan time, string package)
+        {
+            var add = Push<BookAddViewModel>(list.AddCommand);
+            Ui(() =>
+            {
+                add.Nguoithancheck = false;
+                add.Chon_Goi_Kham = add.BookAddList.Single(p => p.Ten_Loai_Kham == package);
+                add.Chonngay = day;
+                add.Chongio = time;
+            });
+            var said = Alert(add.Them_Lich_Kham);
+            Show();
+            return said;
+        }
+
+        static string Shown(DateTime day, string time) => day.ToString("dd/MM/yyyy") + " " + time;
+
+        /// <summary>The n-th next day that is not a Sunday.</summary>
+        static DateTime Workday(int n)
+        {
+            var day = DateTime.Today;
+            while (n > 0)
+            {
+                day = day.AddDays(1);
+                if (day.DayOfWeek != DayOfWeek.Sunday) n--;
+            }
+            return day;
+        }
+
+        BookViewModel.MedicineReminderModel Row(BookViewModel list, Func<BookViewModel.MedicineReminderModel, bool> match)
+        {
+            Until(() => list.ReminderList != null && list.ReminderList.Any(match));
+            return Ui(() => list.ReminderList.First(match));
+        }
+
+        /// <summary>Pushes the page as its caller does and shows it; returns its view model.</summary>
+        T Open<T>(Func<Page> page)
+        {
+            var p = Ui(page);
+            Ui(() => Application.Current.MainPage.Navigation.PushAsync(p));
+            Show();
+            return (T)Ui(() => p.BindingContext);
+        }
+
+        /// <summary>Runs a command that opens a page, shows it and returns the new page's view model.</summary>
+        T Push<T>(ICommand command, object parameter = null)
+        {
+            Run(command, parameter);
+            Until(() => screen.CurrentPage.BindingContext is T);
+            Show();
+            return (T)Ui(() => screen.CurrentPage.BindingContext);
+        }
+
+        /// <summary>Runs a command and returns the message of the first alert it shows.</summary>
+        static string Alert(ICommand command, object parameter = null)
+        {
+            int before;
+            lock (HostPlatform.Dialogs) before = HostPlatform.Dialogs.Count;
+            Run(command, parameter);
+            Until(() => { lock (HostPlatform.Dialogs) return HostPlatform.Dialogs.Count > before; });
+            HostPlatform.WaitIdle();
+            lock (HostPlatform.Dialogs) return HostPlatform.Dialogs[before].Message;
+        }
+
+        /// <summary>Renders the current page as the phone does (which sends it Appearing).</summary>
+        void Show()
+        {
+            HostPlatform.WaitIdle();
+            Ui(screen.Render);
+            HostPlatform.WaitIdle();
+        }
+
+        static void Run(ICommand command, object parameter = null)
+        {
+            Ui(() => command.Execute(parameter));
+            HostPlatform.WaitIdle();
+        }
+
+        static T Ui<T>(Func<T> work) => HostPlatform.Run(work);
+
+        static void Ui(Action work) => HostPlatform.Run(work);
+
+        static void Until(Func<bool> done)
+        {
+            var end = DateTime.Now.AddSeconds(15);
+            while (!Ui(() => { try { return done(); } catch (NullReferenceException) { return false; } }))
+            {
+                Assert.True(DateTime.Now < end, "timed out");
+                Thread.Sleep(50);
+            }
+        }
+    }
+}
