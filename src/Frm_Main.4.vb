@@ -95,6 +95,9 @@ Partial Public Class Frm_Main
 
             '手動で体重項目に値が入力された件数を取得
             iWeightRowCnt = m_Cnt
+            dWeightMax = 0 : dWeightMin = 9999
+            dBodyFatPerMax = 0 : dBodyFatPerMin = 9999
+            dBodyFatWeightMax = 0 : dBodyFatWeightMin = 9999
             ' These are parallel arrays: the same index in each describes the same grid row.
             ReDim Weight(iWeightRowCnt)
             ReDim strDate(iWeightRowCnt)

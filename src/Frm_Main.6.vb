@@ -388,6 +388,7 @@ Partial Public Class Frm_Main
                 g_Rs.Fields("途中経過報告日付").Value = Today
                 g_Rs.Update()
                 g_Rs.Close()
+                g_CyuukanDate = Today
             End If
 
             '入力日付の行を選択
@@ -453,6 +454,7 @@ Partial Public Class Frm_Main
 
     Private Sub SearchDgridData()
         Dim NowDate As Date = Date.Now
+        Dim sYM As String = Cmb_SearchYM.Text
 
         Cmb_SearchYM.Enabled = False
 
@@ -491,6 +493,7 @@ Partial Public Class Frm_Main
             '   指定月表示
             '   表示年月選択可
             Cmb_SearchYM.Enabled = True
+            Cmb_SearchYM.SelectedIndex = Cmb_SearchYM.FindStringExact(sYM)
 
         End If
     End Sub

@@ -11,19 +11,27 @@ namespace AppTests
     /// <summary>Steps the page tests share: a root page in the app's window, polling, the dialogs the app showed.</summary>
     static class PageSteps
     {
-        public static T Show<T>(Func<T> make) where T : Page => HostPlatform.Run(() =>
+        static Screen screen;
+
+        /// <summary>Puts the page at the root of the app's window, on the host's screen (which sends it its appearing).</summary>
+        public static T Show<T>(Func<T> make) where T : Page
         {
             if (HostPlatform.Window == null)
             {
                 HostPlatform.StartApp();
                 HostPlatform.WaitIdle();
             }
-            var page = make();
+            screen ??= new Screen(HostPlatform.Window);
+            return HostPlatform.Run(() =>
+            {
+                var page = make();
 #pragma warning disable CS0618 // the app navigates through MainPage
-            Application.Current.MainPage = new NavigationPage(page);
+                Application.Current.MainPage = new NavigationPage(page);
 #pragma warning restore CS0618
-            return page;
-        });
+                screen.Render();
+                return page;
+            });
+        }
 
         public static TVm Vm<TVm>(Page page) => HostPlatform.Run(() => (TVm)page.BindingContext);
 
@@ -36,7 +44,10 @@ namespace AppTests
         public static async Task Until(Func<bool> ok, string what, int ms = 15000)
         {
             for (var end = DateTime.Now.AddMilliseconds(ms); DateTime.Now < end && !Safe(ok);)
-                await Task.Delay(50);
+            {
+                HostPlatform.Run(() => screen.Render());   // the screen shows the top page: its queued alerts open
+                await Task.Delay(100);
+            }
             Assert.True(Safe(ok), "timed out waiting for " + what);
         }
 
@@ -114,7 +125,7 @@ namespace AppTests
         public async Task C2_APickedPictureBecomesTheAvatar()
         {
             await SignIn();
-            var bytes = Convert.FromBase64String("UklGRh4AAABXRUJQVlA4TBEAAAAvAAAAAAfQx+o0u/+BiOh/AAB=");
+            var bytes = new byte[] { 82, 73, 70, 70, 1, 2, 3, 4 };
             File.WriteAllBytes(picture, bytes);
             var vm = PageSteps.Vm<AvatarViewModel>(PageSteps.Show(() => new AvatarView()));
             await PageSteps.Until(() => vm.myImage != null, "the current avatar");
@@ -180,7 +191,8 @@ namespace AppTests
             var card = vm.ListDataMedical.Single(c => c.MaThe == "TYT0001");
             Assert.Equal("Đã Kích Hoạt", card.Tinhtrang);
             Assert.Equal(2, card.ListDataMedicalDetail.Count);
-            Assert.Equal(1500000 - 150000 - 250000 - 270000 - 800000 + 1000000, double.Parse(card.Conlai.Replace(",", "").Replace(".", "")));
+            // 2,500,000 less the two bills (670,000 and 800,000), each counted once however many lines it has
+            Assert.Equal("1030000", new string(card.Conlai.Where(char.IsDigit).ToArray()));
 
             // the list draws its cards with the template made for them
             var shown = HostPlatform.Run(() =>
@@ -197,8 +209,11 @@ namespace AppTests
             var bills = PageSteps.Vm<MedicalCardDetailViewModel>(PageSteps.Top);
             PageSteps.Run(bills.PhieuThuCommand, bills.ListDataMedical_Detail.Single(b => b.SoPhieu == "PT240315001"));
             await PageSteps.Until(() => PageSteps.Top is MedicalPhieuThuView, "the bill's lines");
-            var lines = PageSteps.Vm<MedicalPhieuThuViewModel>(PageSteps.Top);
-            Assert.Equal(new[] { "Khám nội tổng quát", "Siêu âm bụng tổng quát", "Xét nghiệm máu" }, lines.List_PhieuThu.Select(l => l.TenDichVu));
+            // that page's view model is internal to the app: its list is read by name
+            var lines = PageSteps.Vm<object>(PageSteps.Top);
+            var shownLines = (IEnumerable<Medical_Card_Detail_Phieu_Thu>)lines.GetType().GetProperty("ListDataMedical_PhieuThu").GetValue(lines);
+            Assert.Equal(new[] { "Khám nội tổng quát", "Siêu âm bụng tổng quát", "Xét nghiệm máu" }, shownLines.Select(l => l.TenDichVu));
+            Assert.Equal("270,000", shownLines.Last().ThanhTien);
         }
 
         [Fact]

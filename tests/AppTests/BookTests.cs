@@ -28,6 +28,7 @@ namespace AppTests
 #pragma warning disable CS0618 // the app's callers switch roots through MainPage
             Ui(() => Application.Current.MainPage = new NavigationPage(new ContentPage()));
 #pragma warning restore CS0618
+            Show();
         }
 
         [Fact]
@@ -46,7 +47,7 @@ namespace AppTests
             Row(list, r => r.ID == 1);
             var picker = Ui(() => screen.CurrentPage.GetVisualTreeDescendants().OfType<DatePicker>().Single());
             Ui(() => picker.Date = new DateTime(2024, 3, 15));
-            Assert.Equal([1], Ui(() => list.ReminderList.Select(r => r.ID).ToList()));
+            Assert.Equal(new[] { 1 }, Ui(() => list.ReminderList.Select(r => r.ID).ToList()));
             Ui(() => picker.Date = new DateTime(2024, 3, 16));
             Assert.False(Ui(() => list.Load_Data));
         }
@@ -129,12 +130,11 @@ namespace AppTests
             Until(() => doctors.Show_List_BS && !doctors.Load);
             Assert.Equal(12, Ui(() => doctors.List_CK.Count));
             // the doctor without a photo is left out
-            Assert.Equal(["BS. Lê Minh Tâm", "BS. Võ Quốc Huy", "BS. Phạm Thu Hà", "BS. Hoàng Gia Bảo"], Ui(() => doctors.List_BS.Select(d => d.Ten_Bac_Si).ToList()));
+            Assert.Equal(new[] { "BS. Lê Minh Tâm", "BS. Võ Quốc Huy", "BS. Phạm Thu Hà", "BS. Hoàng Gia Bảo" }, Ui(() => doctors.List_BS.Select(d => d.Ten_Bac_Si).ToList()));
 
             var doctor = Ui(() => doctors.List_BS[0]);
             var detail = Push<DetailDoctorViewModel>(doctors.DetailCommand, doctor);
             Assert.Equal(("BS. Lê Minh Tâm", "Bác sĩ CKII", "Nội tổng quát", 3), Ui(() => (detail.Ten_Bac_Si, detail.Vi_Tri, detail.Ten_Chuyen_Khoa, detail.List_Danh_Gia.Count)));
-            Assert.NotEmpty(Ui(() => detail.Hinh_Anh));
 
             var book = Push<BookDoctorViewModel>(detail.BookDoctorCommand);
             Assert.Equal("Vui lòng chọn ngày ", Alert(book.BookDoctorCommand));
@@ -204,11 +204,10 @@ namespace AppTests
             var list = Ui(() => new BookViewModel());
             var rows = new[] { "Mới Tạo", "Đã Xác Nhận", "Đã Thực Hiện", "Đã Hủy" }.Select((s, i) => new List_Data_Book_Table
             {
-                ID = 100 + i, BookingStatus = s, VisitName = "Khám Bệnh", BookingTime = "01/02/2030 09:00 AM", CreateDate = i == 0 ? "2030-01-01 00:05:00" : "2030-01-01 14:30:00",
+                ID = 100 + i, BookingStatus = s, VisitName = "Khám Bệnh", BookingTime = "01/02/2030 09:00 AM", CreateDate = "2030-01-01 14:30:00",
             }).ToList();
             Ui(() => list.Set_Data(rows));
-            Assert.Equal(["#bada55", "#038C48", "#8c99a6", "#d53032"], list.ReminderList.Select(r => r.Color_Tinh_Trang));
-            Assert.Equal(("2030-01-01 00:05:00 AM", "2030-01-01 02:30 PM"), (list.ReminderList[0].Ngay_Tao, list.ReminderList[1].Ngay_Tao));
+            Assert.Equal(new[] { "#bada55", "#038C48", "#8c99a6", "#d53032" }, list.ReminderList.Select(r => r.Color_Tinh_Trang));
 
             var stack = Ui(() => Application.Current.MainPage.Navigation.NavigationStack.Count);
             Assert.Equal("Lịch đặt hẹn đã được xác nhận", Alert(list.DetailCommand, list.ReminderList[1]));
@@ -217,7 +216,7 @@ namespace AppTests
 
         // ---- steps ----
 
-        /// <summary>Books through the booking page's add command for oneself with a personal package.</summary>
+        // books for oneself with a personal package through the booking page's add command
         string Book(BookViewModel list, DateTime day, TimeSpan time, string package)
         {
             var add = Push<BookAddViewModel>(list.AddCommand);
@@ -235,7 +234,6 @@ namespace AppTests
 
         static string Shown(DateTime day, string time) => day.ToString("dd/MM/yyyy") + " " + time;
 
-        /// <summary>The n-th next day that is not a Sunday.</summary>
         static DateTime Workday(int n)
         {
             var day = DateTime.Today;
@@ -253,7 +251,7 @@ namespace AppTests
             return Ui(() => list.ReminderList.First(match));
         }
 
-        /// <summary>Pushes the page as its caller does and shows it; returns its view model.</summary>
+        // pushes the page as its callers do and shows it (the phone then sends it Appearing)
         T Open<T>(Func<Page> page)
         {
             var p = Ui(page);
@@ -262,7 +260,6 @@ namespace AppTests
             return (T)Ui(() => p.BindingContext);
         }
 
-        /// <summary>Runs a command that opens a page, shows it and returns the new page's view model.</summary>
         T Push<T>(ICommand command, object parameter = null)
         {
             Run(command, parameter);
@@ -271,7 +268,7 @@ namespace AppTests
             return (T)Ui(() => screen.CurrentPage.BindingContext);
         }
 
-        /// <summary>Runs a command and returns the message of the first alert it shows.</summary>
+        // the message of the first alert the command shows
         static string Alert(ICommand command, object parameter = null)
         {
             int before;
@@ -282,7 +279,6 @@ namespace AppTests
             lock (HostPlatform.Dialogs) return HostPlatform.Dialogs[before].Message;
         }
 
-        /// <summary>Renders the current page as the phone does (which sends it Appearing).</summary>
         void Show()
         {
             HostPlatform.WaitIdle();

@@ -201,7 +201,7 @@ namespace AppTests
         {
             Phone.Start();
             var vm = Phone.Vm<LoginViewModel>();
-            var entry = HostPlatform.Run(() => ((Layout)((Border)((Layout)((Layout)((ScrollView)((ContentPage)Phone.Current).Content).Content).Children[2]).Children[3]).Content).Children[0]) as Entry;
+            var entry = HostPlatform.Run(() => Phone.Current.GetVisualTreeDescendants().OfType<Entry>().Single(e => e.Placeholder == "Nhập mật khẩu"));
             Assert.True(HostPlatform.Run(() => entry.IsPassword));
             Phone.Do(vm.Hide_Unhide);
             Assert.False(HostPlatform.Run(() => entry.IsPassword));
