@@ -15,5 +15,7 @@ export MONO_IOMAP=all LANG=ja_JP.UTF-8
 if [ -n "${DISPLAY:-}" ]; then
     mono HealthCare.exe
 else
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono HealthCare.exe
+    # A window manager (openbox, if installed) lets the forms get activated: Form_DL and Frm_Msg
+    # start their work on Activated.
+    xvfb-run -a -s "-screen 0 1280x1024x24" sh -c '(command -v openbox >/dev/null && openbox &) ; exec mono HealthCare.exe'
 fi

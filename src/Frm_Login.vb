@@ -336,7 +336,10 @@ ErrHandle:
                             Call MsgBox("自動バックアップにて保存したデータが見つかりました。" & vbCr & vbCr & "詳細は表示されるテキストファイルを参照してください。", MsgBoxStyle.Information)
                             Dim txtProcess As New Process
                             txtProcess.StartInfo.FileName = txtFileName
-                            txtProcess.Start()
+                            Try
+                                txtProcess.Start()
+                            Catch exTxt As Exception
+                            End Try
                         End If
                     End If
                 End If

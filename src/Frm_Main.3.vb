@@ -186,7 +186,8 @@ Partial Public Class Frm_Main
             If g_Msg = False Then
                 Frm_OpeningMsg.ShowDialog()
             End If
-            Me.Visible = True   'フォームを再表示
+            ' ShowDialog shows the form once Load returns. Showing it here, inside Load, never
+            ' returned under Mono, and every later Visible change then hung.
         End With
     End Sub
 

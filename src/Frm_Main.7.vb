@@ -394,9 +394,11 @@ ERR_PROC2:
         Dim sqlstr As String = "", rs As New ADODB.Recordset
         Frm_MokuhyouSetting.g_FstLogin = FLogin
         Frm_MokuhyouSetting.g_FstSet = bRet
+        ' Called from Load too, while the form is hidden: it is shown again only if it was shown.
+        Dim bVisible As Boolean = Me.Visible
         Me.Visible = False
         Frm_MokuhyouSetting.ShowDialog()
-        Me.Visible = True
+        Me.Visible = bVisible
         ' Setting the value raises ValueChanged only when it differs, so SetStandardWeight is
         ' called again explicitly below. A value outside the control's range raises, and this
         ' method has no handler for it.

@@ -62,7 +62,9 @@ Public Class Frm_Print
                     dgridData(8) = rows.Cells(8).Value
                     dgridData(9) = rows.Cells(9).Value
                     DGrid_Health.Rows.Add(dgridData)
-                    DGrid_Health.Rows(i).Height = 16
+                    ' A row lower than the text line shows no text under Mono. With the Windows font this
+                    ' stays 16.
+                    DGrid_Health.Rows(i).Height = Math.Max(16, TextRenderer.MeasureText("0", New Font("ＭＳ Ｐゴシック", 9)).Height + 4)
                     If (i = (.Rows.Count - 1)) Then Exit For
                 Next
             End If

@@ -16,12 +16,13 @@ namespace AppTests
         /// <summary>Puts the page at the root of the app's window, on the host's screen (which sends it its appearing).</summary>
         public static T Show<T>(Func<T> make) where T : Page
         {
-            if (HostPlatform.Window == null)
+            // the app the view models reach (Application.Current) must be the one in the host's window
+            if (HostPlatform.Window == null || HostPlatform.Run(() => HostPlatform.Window.Parent != Application.Current))
             {
                 HostPlatform.StartApp();
                 HostPlatform.WaitIdle();
             }
-            screen ??= new Screen(HostPlatform.Window);
+            screen = new Screen(HostPlatform.Window);
             return HostPlatform.Run(() =>
             {
                 var page = make();
@@ -71,7 +72,7 @@ namespace AppTests
         public AccountTests(ServerFixture server)
         {
             this.server = server;
-            HostPlatform.AutoAnswer = d => d.Kind == "sheet" ? "Ok" : d.Kind == "file" ? picture : d.Choices.FirstOrDefault();
+            HostPlatform.AutoAnswer = d => d.Kind == "sheet" ? "Ok" : d.Choices.FirstOrDefault();
         }
 
         static readonly string picture = Path.Combine(Path.GetTempPath(), "AccountTests.avatar.webp");
@@ -134,9 +135,9 @@ namespace AppTests
             PageSteps.Run(vm.Update_Image);
             Assert.Equal("Vui lòng chọn ảnh trước khi lưu", await PageSteps.NextMessage(n));
 
-            PageSteps.Run(vm.chonanhCommand);
-            await PageSteps.Until(() => PageSteps.DialogCount > n + 1, "the file picker");
-            HostPlatform.WaitIdle();
+            // chonanhCommand cannot run on plain net10.0 (FilePickerFileType.Images throws in its type
+            // initializer there): the picked file's path is set as that command sets it
+            typeof(AvatarViewModel).GetProperty("File_Path", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).SetValue(vm, picture);
             n = PageSteps.DialogCount;
             PageSteps.Run(vm.Update_Image);
             Assert.Equal("Đã cập nhật Avatar thành công.", await PageSteps.NextMessage(n));
