@@ -54,7 +54,8 @@ Public Class FormsTests
         AddWeight(first.AddDays(1), 71)
         AddWeight(first.AddMonths(-11), 80.04)
         AddWeight(first.AddMonths(-12), 99)             ' 13 months back: outside the graph
-        ' AVG_Graph reads the default Frm_Main instance's standard weight.
+        ' AVG_Graph reads the default Frm_Main instance's standard weight; that form needs a birthday.
+        SetG("g_Birthday", "1980/05/03")
         Dim forms As Object = App.GetType("My.MyProject", True).GetProperty("Forms", Flags).GetValue(Nothing)
         CType(Member(Member(forms, "Frm_Main"), "Lbl_StandardWeight"), Windows.Forms.Label).Text = "63.6"
         Dim frm As New HealthCare.Frm_GraphView
@@ -76,9 +77,10 @@ Public Class FormsTests
         frm.g_FstSet = True
         frm.g_FstLogin = True
         Invoke(frm, "Frm_MokuhyouSetting_Load", frm, EventArgs.Empty)
-        CType(Member(frm, "Cmb_MokuhyouSet"), Windows.Forms.ComboBox).SelectedIndex = kind
+        ' Filled before the kind is chosen: choosing a kind whose value is 0 asks for it (MsgBox).
         CType(Member(frm, "Txt_Stand"), Windows.Forms.NumericUpDown).Value = 170
         fill(frm)
+        CType(Member(frm, "Cmb_MokuhyouSet"), Windows.Forms.ComboBox).SelectedIndex = kind
         Invoke(frm, "But_OK_Click", frm, EventArgs.Empty)
         Return frm
     End Function
