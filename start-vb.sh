@@ -3,6 +3,9 @@
 # (stubs/InfoServer) on 127.0.0.1:8088, points HealthCare.ini at it and runs HealthCare.exe under Mono.
 set -euo pipefail
 cd "$(dirname "$0")"
+need="mono-complete xvfb xauth libgdiplus fonts-ipafont-gothic sqlite3 openbox cups printer-driver-cups-pdf"
+dpkg -s $need >/dev/null 2>&1 || { apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need; }
+bash stubs/Printer/start.sh
 dotnet build -nologo -v:q src/App.vbproj
 out=src/bin/App/Debug/net48
 (cd stubs/InfoServer && exec python3 -m http.server 8088 --bind 127.0.0.1 >/dev/null 2>&1) &
@@ -10,8 +13,8 @@ server=$!
 trap 'kill $server 2>/dev/null' EXIT
 grep -qs '^\[hcrInfo\]' $out/HealthCare.ini || printf '[hcrInfo]\nurl=http://127.0.0.1:8088/info/hcrInfo.dls\n' >> $out/HealthCare.ini
 mkdir -p $out/Temp
-cd $out
-export MONO_IOMAP=all LANG=ja_JP.UTF-8
+root=$PWD; cd $out
+export MONO_IOMAP=all LANG=ja_JP.UTF-8 ALSA_CONFIG_PATH="$root/stubs/Sound/asound.conf"
 if [ -n "${DISPLAY:-}" ]; then
     mono HealthCare.exe
 else

@@ -2,7 +2,7 @@
 # Builds both programs and runs all tests (see README).
 set -uo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all LANG=ja_JP.UTF-8
+export MONO_IOMAP=all LANG=ja_JP.UTF-8 ALSA_CONFIG_PATH="$PWD/stubs/Sound/asound.conf"
 set -e
 dotnet build -nologo -v:q src/App.vbproj
 dotnet build -nologo -v:q tests/VbTests/VbTests.vbproj
