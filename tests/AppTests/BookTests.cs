@@ -2,7 +2,6 @@
 // phone host's platform against the clinic server stand-in; then the booking rules they rest on.
 using System.Windows.Input;
 using HealthCare.Models;
-using HealthCare.Services.Book.Doctor;
 using HealthCare.ViewModels.Book;
 using HealthCare.ViewModels.Book.Doctor;
 using HealthCare.Views.Book;
@@ -17,18 +16,10 @@ namespace AppTests
     {
         const string Thanks = "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !";
         const string OutOfHours = "Vui lòng chọn giờ khám trong giờ làm việc";
-        readonly Screen screen;
-
         public BookTests(ServerFixture server)
         {
-            if (HostPlatform.Window == null)
-                HostPlatform.StartApp();
-            screen = new Screen(HostPlatform.Window);
-            Assert.Equal("Success", server.SignIn("0912345678", "123456").GetAwaiter().GetResult().Mess);
-#pragma warning disable CS0618 // the app's callers switch roots through MainPage
-            Ui(() => Application.Current.MainPage = new NavigationPage(new ContentPage()));
-#pragma warning restore CS0618
-            Show();
+            Phone.Start(server);
+            Phone.AtRoot(() => new ContentPage());
         }
 
         [Fact]
@@ -45,7 +36,7 @@ namespace AppTests
         {
             var list = Open<BookViewModel>(() => new BookView());
             Row(list, r => r.ID == 1);
-            var picker = Ui(() => screen.CurrentPage.GetVisualTreeDescendants().OfType<DatePicker>().Single());
+            var picker = Ui(() => Phone.Current.GetVisualTreeDescendants().OfType<DatePicker>().Single());
             Ui(() => picker.Date = new DateTime(2024, 3, 15));
             Assert.Equal(new[] { 1 }, Ui(() => list.ReminderList.Select(r => r.ID).ToList()));
             Ui(() => picker.Date = new DateTime(2024, 3, 16));
@@ -62,10 +53,10 @@ namespace AppTests
 
             var add = Push<BookAddViewModel>(list.AddCommand);
             Ui(() => { add.GoiKham_Cty = true; add.Ma_Goi_Kham = "cty2024a"; });
-            Assert.Equal("Mã gói khám đã được xác thực", Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("Mã gói khám đã được xác thực", Phone.Alert(add.Check_Ma_Goi_Kham));
             Ui(() => { add.Chonngay = day; add.Chongio = new TimeSpan(8, 30, 0); });
-            Assert.Equal(Thanks, Alert(add.Them_Lich_Kham));
-            Show();
+            Assert.Equal(Thanks, Phone.Alert(add.Them_Lich_Kham));
+            Phone.Show();
             Assert.Equal("Đã Xác Nhận", Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:30 AM") && r.Ten_Goi_Kham == "Gói Khám Công Ty").Tinh_Trang);
         }
 
@@ -79,15 +70,15 @@ namespace AppTests
 
             var info = Push<BookAddInfoViewModel>(add.themcomand);
             Ui(() => { info.Ho_Ten = "Lê Văn Con"; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
-            Assert.Equal("Thêm thành công", Alert(info.Them));
+            Assert.Equal("Thêm thành công", Phone.Alert(info.Them));
             Run(info.BackCommand);
 
             var relatives = Push<DanhSachBookViewModel>(add.danhsachcomand);
-            Until(() => relatives.List_Info_Family.Any(r => r.fullName == "Lê Văn Con"));
+            Phone.Until(() => relatives.List_Info_Family.Any(r => r.fullName == "Lê Văn Con"));
             var child = Ui(() => relatives.List_Info_Family.Single(r => r.fullName == "Lê Văn Con"));
             Assert.Equal(("1-6-2015", "Nữ"), (child.birthday, child.gender));
             Run(relatives.CheckAnswerCommand, child);
-            Until(() => relatives.List_Info_Family.All(r => r.fullName != "Lê Văn Con"));
+            Phone.Until(() => relatives.List_Info_Family.All(r => r.fullName != "Lê Văn Con"));
         }
 
         [Fact]
@@ -99,11 +90,11 @@ namespace AppTests
             var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:00 AM") && r.Tinh_Trang == "Mới Tạo");
 
             var edit = Push<BookAddViewModel>(list.DetailCommand, row);
-            Until(() => edit.Duoc_Chinh_Sua && edit.Chon_Goi_Kham != null);
+            Phone.Until(() => edit.Duoc_Chinh_Sua && edit.Chon_Goi_Kham != null);
             Assert.Equal((day, new TimeSpan(8, 0, 0), "Khám & Tư Vấn", false), Ui(() => (edit.Chonngay, edit.Chongio, edit.Chon_Goi_Kham.Ten_Loai_Kham, edit.Them_Moi)));
             Ui(() => { edit.Nguoithancheck = false; edit.Chongio = new TimeSpan(9, 15, 0); });
-            Assert.StartsWith("Cảm ơn", Alert(edit.Them_Lich_Kham));
-            Show();
+            Assert.StartsWith("Cảm ơn", Phone.Alert(edit.Them_Lich_Kham));
+            Phone.Show();
             Assert.Equal(Shown(day, "09:15 AM"), Row(list, r => r.ID == row.ID && r.Ngay_Hen_Kham != row.Ngay_Hen_Kham).Ngay_Hen_Kham);
         }
 
@@ -116,8 +107,8 @@ namespace AppTests
             var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "09:45 AM") && r.Tinh_Trang == "Mới Tạo");
 
             var edit = Push<BookAddViewModel>(list.DetailCommand, row);
-            Assert.Equal("Đã hủy lịch hẹn", Alert(edit.Huy_Lich_Kham));
-            Show();
+            Assert.Equal("Đã hủy lịch hẹn", Phone.Alert(edit.Huy_Lich_Kham));
+            Phone.Show();
             var cancelled = Row(list, r => r.ID == row.ID && r.Tinh_Trang == "Đã Hủy");
             Assert.Equal("#d53032", cancelled.Color_Tinh_Trang);
         }
@@ -125,9 +116,8 @@ namespace AppTests
         [Fact]
         public void D8_D9_D10_ADoctorIsListedShownAndBooked()
         {
-            new DoctorService().GetListDoctor().GetAwaiter().GetResult();   // the login page fills the doctor cache
             var doctors = Open<ListDoctorViewModel>(() => new ListDoctorView());
-            Until(() => doctors.Show_List_BS && !doctors.Load);
+            Phone.Until(() => doctors.Show_List_BS && !doctors.Load);
             Assert.Equal(12, Ui(() => doctors.List_CK.Count));
             // the doctor without a photo is left out
             Assert.Equal(new[] { "BS. Lê Minh Tâm", "BS. Võ Quốc Huy", "BS. Phạm Thu Hà", "BS. Hoàng Gia Bảo" }, Ui(() => doctors.List_BS.Select(d => d.Ten_Bac_Si).ToList()));
@@ -137,20 +127,20 @@ namespace AppTests
             Assert.Equal(("BS. Lê Minh Tâm", "Bác sĩ CKII", "Nội tổng quát", 3), Ui(() => (detail.Ten_Bac_Si, detail.Vi_Tri, detail.Ten_Chuyen_Khoa, detail.List_Danh_Gia.Count)));
 
             var book = Push<BookDoctorViewModel>(detail.BookDoctorCommand);
-            Assert.Equal("Vui lòng chọn ngày ", Alert(book.BookDoctorCommand));
+            Assert.Equal("Vui lòng chọn ngày ", Phone.Alert(book.BookDoctorCommand));
             var dayOfMonth = Ui(() => book.List_Ngay_Thu.Last());
             Run(book.Chon_Ngay_Command, dayOfMonth);
-            var timePicker = Ui(() => screen.CurrentPage.GetVisualTreeDescendants().OfType<TimePicker>().Single());
+            var timePicker = Ui(() => Phone.Current.GetVisualTreeDescendants().OfType<TimePicker>().Single());
             Ui(() => timePicker.Time = new TimeSpan(9, 30, 0));
 
             var confirm = Push<DetailBookDoctorViewModel>(book.BookDoctorCommand);
-            Until(() => confirm.Ten_BS != null && confirm.Ho_Ten != null);
+            Phone.Until(() => confirm.Ten_BS != null && confirm.Ho_Ten != null);
             var date = $"{DateTime.Now.Year} - {DateTime.Now.Month} - {dayOfMonth.Ngay}";
             var time = DateTime.Today.AddHours(9.5).ToShortTimeString();
             Assert.Equal(("BS. Lê Minh Tâm", "Bác sĩ CKII", "Nguyễn Văn An", date, time), Ui(() => (confirm.Ten_BS, confirm.CK_BS, confirm.Ho_Ten, confirm.Ngay_Kham, confirm.Gio_Kham)));
             Ui(() => confirm.Ly_Do = "Đau dạ dày");
-            Assert.Equal(Thanks, Alert(confirm.ConfirmCommand));
-            Until(() => HostPlatform.Popups.OfType<BookDoctorSuccessView>().Any());
+            Assert.Equal(Thanks, Phone.Alert(confirm.ConfirmCommand));
+            Phone.Until(() => HostPlatform.Popups.OfType<BookDoctorSuccessView>().Any());
         }
 
         [Fact]
@@ -167,16 +157,16 @@ namespace AppTests
             })
             {
                 Ui(() => { add.Chonngay = day; add.Chongio = TimeSpan.FromHours(hour); });
-                Assert.Equal(refused, Alert(add.Them_Lich_Kham));
+                Assert.Equal(refused, Phone.Alert(add.Them_Lich_Kham));
                 Assert.True(Ui(() => add.ShowData && !add.Load));
             }
 
             // company packages: Monday to Saturday only
             Ui(() => { add.GoiKham_Cty = true; add.Ma_Goi_Kham = "CTY2024A"; });
-            Alert(add.Check_Ma_Goi_Kham);
+            Phone.Alert(add.Check_Ma_Goi_Kham);
             var sunday = DateTime.Today.AddDays(7 - (int)DateTime.Today.DayOfWeek);
             Ui(() => { add.Chonngay = sunday; add.Chongio = TimeSpan.FromHours(9); });
-            Assert.Equal("Vui lòng chọn giờ khám từ T2 - T7 ", Alert(add.Them_Lich_Kham));
+            Assert.Equal("Vui lòng chọn giờ khám từ T2 - T7 ", Phone.Alert(add.Them_Lich_Kham));
         }
 
         [Fact]
@@ -184,17 +174,17 @@ namespace AppTests
         {
             var add = Push<BookAddViewModel>(Open<BookViewModel>(() => new BookView()).AddCommand);
             Ui(() => { add.Nguoithancheck = false; add.Chonngay = Workday(1); add.Chongio = TimeSpan.FromHours(9); });
-            Assert.Equal("Vui lòng chọn gói khám bạn muốn", Alert(add.Them_Lich_Kham));
+            Assert.Equal("Vui lòng chọn gói khám bạn muốn", Phone.Alert(add.Them_Lich_Kham));
 
             Ui(() => add.GoiKham_Cty = true);
             Assert.False(Ui(() => add.Show_GK_Cty || add.Toi));
-            Assert.Equal("Vui lòng nhập mã gói khám", Alert(add.Them_Lich_Kham));
-            Assert.Equal("Vui lòng nhập mã gói khám", Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("Vui lòng nhập mã gói khám", Phone.Alert(add.Them_Lich_Kham));
+            Assert.Equal("Vui lòng nhập mã gói khám", Phone.Alert(add.Check_Ma_Goi_Kham));
             Ui(() => add.Ma_Goi_Kham = "KHONGCO");
-            Assert.Equal("Mã gói khám không tồn tại", Alert(add.Check_Ma_Goi_Kham));
-            Assert.Equal("Mã gói khám chưa được kiểm tra", Alert(add.Them_Lich_Kham));
+            Assert.Equal("Mã gói khám không tồn tại", Phone.Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("Mã gói khám chưa được kiểm tra", Phone.Alert(add.Them_Lich_Kham));
             Ui(() => add.Ma_Goi_Kham = "cty2024a");
-            Assert.Equal("Mã gói khám đã được xác thực", Alert(add.Check_Ma_Goi_Kham));
+            Assert.Equal("Mã gói khám đã được xác thực", Phone.Alert(add.Check_Ma_Goi_Kham));
             Assert.Equal("CTY2024A", Ui(() => add.Ma_Goi_Kham_Checked));
         }
 
@@ -210,7 +200,7 @@ namespace AppTests
             Assert.Equal(new[] { "#bada55", "#038C48", "#8c99a6", "#d53032" }, list.ReminderList.Select(r => r.Color_Tinh_Trang));
 
             var stack = Ui(() => Application.Current.MainPage.Navigation.NavigationStack.Count);
-            Assert.Equal("Lịch đặt hẹn đã được xác nhận", Alert(list.DetailCommand, list.ReminderList[1]));
+            Assert.Equal("Lịch đặt hẹn đã được xác nhận", Phone.Alert(list.DetailCommand, list.ReminderList[1]));
             Assert.Equal(stack, Ui(() => Application.Current.MainPage.Navigation.NavigationStack.Count));
         }
 
@@ -227,8 +217,8 @@ namespace AppTests
                 add.Chonngay = day;
                 add.Chongio = time;
             });
-            var said = Alert(add.Them_Lich_Kham);
-            Show();
+            var said = Phone.Alert(add.Them_Lich_Kham);
+            Phone.Show();
             return said;
         }
 
@@ -247,7 +237,7 @@ namespace AppTests
 
         BookViewModel.MedicineReminderModel Row(BookViewModel list, Func<BookViewModel.MedicineReminderModel, bool> match)
         {
-            Until(() => list.ReminderList != null && list.ReminderList.Any(match));
+            Phone.Until(() => list.ReminderList != null && list.ReminderList.Any(match));
             return Ui(() => list.ReminderList.First(match));
         }
 
@@ -256,54 +246,25 @@ namespace AppTests
         {
             var p = Ui(page);
             Ui(() => Application.Current.MainPage.Navigation.PushAsync(p));
-            Show();
+            Phone.Show();
             return (T)Ui(() => p.BindingContext);
         }
 
-        T Push<T>(ICommand command, object parameter = null)
+        T Push<T>(ICommand command, object parameter = null) where T : class
         {
             Run(command, parameter);
-            Until(() => screen.CurrentPage.BindingContext is T);
-            Show();
-            return (T)Ui(() => screen.CurrentPage.BindingContext);
-        }
-
-        // the message of the first alert the command shows
-        static string Alert(ICommand command, object parameter = null)
-        {
-            int before;
-            lock (HostPlatform.Dialogs) before = HostPlatform.Dialogs.Count;
-            Run(command, parameter);
-            Until(() => { lock (HostPlatform.Dialogs) return HostPlatform.Dialogs.Count > before; });
-            HostPlatform.WaitIdle();
-            lock (HostPlatform.Dialogs) return HostPlatform.Dialogs[before].Message;
-        }
-
-        void Show()
-        {
-            HostPlatform.WaitIdle();
-            Ui(screen.Render);
-            HostPlatform.WaitIdle();
+            Phone.Until(() => Phone.Current.BindingContext is T);
+            return Phone.Vm<T>();
         }
 
         static void Run(ICommand command, object parameter = null)
         {
-            Ui(() => command.Execute(parameter));
+            Phone.Do(command, parameter);
             HostPlatform.WaitIdle();
         }
 
         static T Ui<T>(Func<T> work) => HostPlatform.Run(work);
 
         static void Ui(Action work) => HostPlatform.Run(work);
-
-        static void Until(Func<bool> done)
-        {
-            var end = DateTime.Now.AddSeconds(15);
-            while (!Ui(() => { try { return done(); } catch (NullReferenceException) { return false; } }))
-            {
-                Assert.True(DateTime.Now < end, "timed out");
-                Thread.Sleep(50);
-            }
-        }
     }
 }

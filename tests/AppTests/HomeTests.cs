@@ -103,6 +103,7 @@ namespace AppTests
         [Fact]
         public void NewsOfAGroupKeepsOnlyThatGroupsItems()
         {
+            Phone.Start(server);
             var vm = HostPlatform.Run(() => new ListBannerViewModel());
             Phone.Until(() => vm.Data && vm.List_Banner.Count == 4, "all news");
             Phone.Do(vm.GroupCommand, new ListBannerViewModel.Group { ID = 1 });

@@ -1,11 +1,8 @@
 // Access jobs (log in, first-login activation, register, forgot password, show/hide password, change
 // password, log out) through the login pages' view models as the pages join them, on the phone host,
 // against the clinic server stand-in.
-using System.Windows.Input;
 using HealthCare;
-using HealthCare.Data;
 using HealthCare.Models;
-using HealthCare.Services.Book.Doctor;
 using HealthCare.Services.Login;
 using HealthCare.ViewModels.Account;
 using HealthCare.ViewModels.Login;
@@ -17,67 +14,6 @@ using Xunit;
 
 namespace AppTests
 {
-    /// <summary>The app on the phone host as a user sees it: its window, the page on screen, its dialogs.</summary>
-    internal static class Phone
-    {
-        static Window window;
-        static Screen screen;
-
-        /// <summary>Starts the app; without a session saved today it opens on the login page.</summary>
-        public static void Start(bool keepSession = false)
-        {
-            if (!keepSession)
-                new LoginDatabase().Delete_Login_Info().GetAwaiter().GetResult();
-            // OK to every alert, "Có" (yes) to the log-out sheet
-            HostPlatform.AutoAnswer = d => d.Choices.Contains("Có") ? "Có" : d.Choices.FirstOrDefault();
-            window = HostPlatform.StartApp();
-            screen = new Screen(window);
-            Show();
-        }
-
-        /// <summary>Logs in through the service as the login page does, then starts the app on that session.</summary>
-        public static void SignedIn(ServerFixture server, string phone = "0912345678", string password = "123456")
-        {
-            Assert.Equal("Success", server.SignIn(phone, password).GetAwaiter().GetResult().Mess);
-            new DoctorService().GetListDoctor().GetAwaiter().GetResult();
-            Start(keepSession: true);
-            Until(() => Root is AppShell);
-        }
-
-        public static string Show()
-        {
-            HostPlatform.WaitIdle();
-            return HostPlatform.Run(screen.Render);
-        }
-
-        public static Page Root => HostPlatform.Run(() => window.Page);
-        public static Page Current => HostPlatform.Run(() => screen.CurrentPage);
-        public static T Vm<T>() where T : class => HostPlatform.Run(() => screen.CurrentPage.BindingContext as T);
-        public static void Set(Action change) => HostPlatform.Run(change);
-        public static void Do(ICommand command, object parameter = null) => HostPlatform.Run(() => command.Execute(parameter));
-        public static void Command(string line) => HostPlatform.Run(() => screen.Do(line));
-
-        public static int Mark { get { lock (HostPlatform.Dialogs) return HostPlatform.Dialogs.Count; } }
-        public static List<string> AlertsSince(int mark) { lock (HostPlatform.Dialogs) return HostPlatform.Dialogs.Skip(mark).Select(d => d.Message ?? d.Title).ToList(); }
-
-        /// <summary>Waits (the screen redrawn as it goes) until the condition holds on the UI thread.</summary>
-        public static void Until(Func<bool> condition, string what = null, int ms = 20000)
-        {
-            var end = Environment.TickCount64 + ms;
-            while (true)
-            {
-                string text = Show();
-                if (HostPlatform.Run(condition))
-                    return;
-                if (Environment.TickCount64 > end)
-                    Assert.Fail("timed out waiting for " + (what ?? "the page") + "; screen:\n" + text);
-                Thread.Sleep(100);
-            }
-        }
-
-        public static void UntilAlert(int mark, string message) => Until(() => AlertsSince(mark).Contains(message), "alert '" + message + "'");
-    }
-
     [Collection("App")]
     public class LoginTests
     {

@@ -9,40 +9,33 @@ namespace AppTests
     [Collection("App")]
     public class RecordTests
     {
-        readonly ServerFixture server;
+        public RecordTests(ServerFixture server) => Phone.Start(server);
 
-        public RecordTests(ServerFixture server)
+        static (FileUserView page, FileUserViewModel vm) Visits()
         {
-            this.server = server;
-            HostPlatform.AutoAnswer = d => d.Choices.FirstOrDefault();
-        }
-
-        async Task<(FileUserView page, FileUserViewModel vm)> Visits()
-        {
-            Assert.Equal("Success", (await server.SignIn("0912345678", "123456")).Mess);
-            var page = PageSteps.Show(() => new FileUserView());
-            var vm = PageSteps.Vm<FileUserViewModel>(page);
-            await PageSteps.Until(() => vm.Load_Data && vm.ReminderList.Count == 2, "the visits");
+            var page = Phone.AtRoot(() => new FileUserView());
+            var vm = Phone.Vm<FileUserViewModel>(page);
+            Phone.Until(() => vm.Load_Data && vm.ReminderList.Count == 2, "the visits");
             return (page, vm);
         }
 
         /// <summary>Opens the first visit's detail and from it the group named <paramref name="group"/>.</summary>
-        async Task<T> Group<T>(string group) where T : Page
+        static T Group<T>(string group) where T : Page
         {
-            var (_, visits) = await Visits();
-            PageSteps.Run(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001"));
-            await PageSteps.Until(() => PageSteps.Top is FileUserDetailView, "the visit");
-            var detail = PageSteps.Vm<FileUserDetailViewModel>(PageSteps.Top);
-            await PageSteps.Until(() => detail.Data_Item, "the visit's groups");
-            PageSteps.Run(detail.DetailCommand, detail.Group_Data_List.Single(g => g.Group_Name == group));
-            await PageSteps.Until(() => PageSteps.Top is T, typeof(T).Name);
-            return (T)PageSteps.Top;
+            var (_, visits) = Visits();
+            Phone.Do(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001"));
+            Phone.Until(() => Phone.Current is FileUserDetailView, "the visit");
+            var detail = Phone.Vm<FileUserDetailViewModel>();
+            Phone.Until(() => detail.Data_Item, "the visit's groups");
+            Phone.Do(detail.DetailCommand, detail.Group_Data_List.Single(g => g.Group_Name == group));
+            Phone.Until(() => Phone.Current is T, typeof(T).Name);
+            return (T)Phone.Current;
         }
 
         [Fact]
-        public async Task E1_VisitsAreListedFromTheLoginsHistory()
+        public void E1_VisitsAreListedFromTheLoginsHistory()
         {
-            var (_, vm) = await Visits();
+            var (_, vm) = Visits();
             var visit = vm.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001");
             Assert.Equal("Khám sức khỏe tổng quát", visit.Ten_Goi_Kham);
             Assert.Equal("15/03/2024", visit.Ngay_Kham);
@@ -50,28 +43,28 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task E2_TheDatePickedFiltersTheVisits()
+        public void E2_TheDatePickedFiltersTheVisits()
         {
-            var (page, vm) = await Visits();
+            var (page, vm) = Visits();
             HostPlatform.Run(() => page.GetVisualTreeDescendants().OfType<DatePicker>().Single().Date = new DateTime(2024, 4, 2));
             Assert.Equal(new DateTime(2024, 4, 2), vm.Ngay.Date);
-            PageSteps.Run(vm.TimCommand);
-            await PageSteps.Until(() => vm.Load_Data && vm.ReminderList.Count == 1, "the filtered visits");
+            Phone.Do(vm.TimCommand);
+            Phone.Until(() => vm.Load_Data && vm.ReminderList.Count == 1, "the filtered visits");
             Assert.Equal("KB240402007", vm.ReminderList[0].Ma_Benh_An);
 
             vm.Ngay = new DateTime(2024, 4, 3);
-            PageSteps.Run(vm.TimCommand);
-            await PageSteps.Until(() => vm.Load_Data && vm.ReminderList.Count == 0, "no visit that day");
+            Phone.Do(vm.TimCommand);
+            Phone.Until(() => vm.Load_Data && vm.ReminderList.Count == 0, "no visit that day");
         }
 
         [Fact]
-        public async Task E3_AVisitShowsOneButtonPerResultGroupOrItsImages()
+        public void E3_AVisitShowsOneButtonPerResultGroupOrItsImages()
         {
-            var (_, visits) = await Visits();
-            PageSteps.Run(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001"));
-            await PageSteps.Until(() => PageSteps.Top is FileUserDetailView, "the visit");
-            var groups = PageSteps.Vm<FileUserDetailViewModel>(PageSteps.Top);
-            await PageSteps.Until(() => groups.Data_Item, "the groups");
+            var (_, visits) = Visits();
+            Phone.Do(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001"));
+            Phone.Until(() => Phone.Current is FileUserDetailView, "the visit");
+            var groups = Phone.Vm<FileUserDetailViewModel>();
+            Phone.Until(() => groups.Data_Item, "the groups");
             // the conclusion first, then one button per GroupViewCode (the two clinical services share one)
             Assert.Equal("Kết Luận", groups.Group_Data_List[0].Group_Name);
             Assert.Equal(new[] { "Lâm Sàng", "Siêu Âm", "X-Quang", "Xét Nghiệm", "Điện Tim" }, groups.Group_Data_List.Skip(1).Select(g => g.Group_Name).Order(StringComparer.Ordinal));
@@ -79,19 +72,19 @@ namespace AppTests
             Assert.False(groups.Data_IMG);
 
             // a visit with the image server's address and header shows its result images instead
-            PageSteps.Run(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240402007"));
-            await PageSteps.Until(() => PageSteps.Top is FileUserDetailView top && top.BindingContext != groups, "the second visit");
-            var images = PageSteps.Vm<FileUserDetailViewModel>(PageSteps.Top);
-            await PageSteps.Until(() => images.Data_IMG, "the images");
+            Phone.Do(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240402007"));
+            Phone.Until(() => Phone.Current is FileUserDetailView top && top.BindingContext != groups, "the second visit");
+            var images = Phone.Vm<FileUserDetailViewModel>();
+            Phone.Until(() => images.Data_IMG, "the images");
             Assert.Equal(2, images.List_IMG.Count);
             Assert.False(images.Data_Item);
         }
 
         [Fact]
-        public async Task E4_TheClinicalExamIsLoadedByItsPage()
+        public void E4_TheClinicalExamIsLoadedByItsPage()
         {
-            var vm = PageSteps.Vm<LamSangViewModel>(await Group<LamSangView>("Lâm Sàng"));
-            await PageSteps.Until(() => vm.Data, "the clinical items");
+            var vm = Phone.Vm<LamSangViewModel>(Group<LamSangView>("Lâm Sàng"));
+            Phone.Until(() => vm.Data, "the clinical items");
             Assert.Equal(new[] { "1 . Khám nội tổng quát", "2 . Khám mắt" }, vm.lamSangViews.Select(i => i.Ten_Muc_Kham));
             Assert.Equal("Tim đều Phổi trong", vm.lamSangViews[0].Ghi_Nhan);
             Assert.Equal("Kết luận : Bất Thường", vm.lamSangViews[1].Ket_Luan);
@@ -99,48 +92,48 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task E5_UltrasoundListsItsResultAndOpensItsImages()
+        public void E5_UltrasoundListsItsResultAndOpensItsImages()
         {
-            var vm = PageSteps.Vm<SieuAmViewModel>(await Group<SieuAmView>("Siêu Âm"));
-            await PageSteps.Until(() => vm.Data, "the ultrasound results");
+            var vm = Phone.Vm<SieuAmViewModel>(Group<SieuAmView>("Siêu Âm"));
+            Phone.Until(() => vm.Data, "the ultrasound results");
             var result = Assert.Single(vm.sieuAmViews);
             Assert.Equal("Gan nhiễm mỡ độ I", result.Chan_Doan);
             Assert.Equal("Bất Thường", result.Tinh_Trang);
 
-            PageSteps.Run(vm.DetailCommand, result);
-            await PageSteps.Until(() => PageSteps.Top is SieuAmDetailView, "the ultrasound detail");
-            var detail = PageSteps.Vm<SieuAmDetailViewModel>(PageSteps.Top);
+            Phone.Do(vm.DetailCommand, result);
+            Phone.Until(() => Phone.Current is SieuAmDetailView, "the ultrasound detail");
+            var detail = Phone.Vm<SieuAmDetailViewModel>();
             Assert.Equal("Siêu âm bụng tổng quát Bất Thường", detail.Title);
             Assert.Equal(2, detail.List_IMG.Count);
             Assert.Contains("nhu mô tăng âm nhẹ", detail.Content);
         }
 
         [Fact]
-        public async Task E6_TheEcgShowsItsResult()
+        public void E6_TheEcgShowsItsResult()
         {
-            var vm = PageSteps.Vm<DienTimViewModel>(await Group<DienTimView>("Điện Tim"));
-            await PageSteps.Until(() => vm.Show_Data, "the ECG");
+            var vm = Phone.Vm<DienTimViewModel>(Group<DienTimView>("Điện Tim"));
+            Phone.Until(() => vm.Show_Data, "the ECG");
             Assert.Contains("Nhịp xoang đều", vm.Content);
         }
 
         [Fact]
-        public async Task E7_TheXrayFilmOpensInTheLauncher()
+        public void E7_TheXrayFilmOpensInTheLauncher()
         {
-            var vm = PageSteps.Vm<XQuangViewModel>(await Group<XQuangView>("X-Quang"));
-            await PageSteps.Until(() => vm.Data, "the X-ray results");
+            var vm = Phone.Vm<XQuangViewModel>(Group<XQuangView>("X-Quang"));
+            Phone.Until(() => vm.Data, "the X-ray results");
             var film = Assert.Single(vm.listPACs);
             Assert.Equal("Bình Thường", film.Ket_Qua);
             Assert.Equal("BS. Võ Quốc Huy", film.Bac_Si_Thuc_Hien);
 
-            PageSteps.Run(vm.DetailCommand, film);
-            await PageSteps.Until(() => { lock (HostPlatform.Opened) return HostPlatform.Opened.Contains("launcher: open " + new Uri(film.Link_Xem_Film)); }, "the film link");
+            Phone.Do(vm.DetailCommand, film);
+            Phone.Until(() => { lock (HostPlatform.Opened) return HostPlatform.Opened.Contains("launcher: open " + new Uri(film.Link_Xem_Film)); }, "the film link");
         }
 
         [Fact]
-        public async Task E8_LabResultsHideDisabledTestsAndColourAbnormalOnes()
+        public void E8_LabResultsHideDisabledTestsAndColourAbnormalOnes()
         {
-            var vm = PageSteps.Vm<XetNghiemViewModel>(await Group<XetNghiemView>("Xét Nghiệm"));
-            await PageSteps.Until(() => vm.Data, "the lab results");
+            var vm = Phone.Vm<XetNghiemViewModel>(Group<XetNghiemView>("Xét Nghiệm"));
+            Phone.Until(() => vm.Data, "the lab results");
             // HbA1c's test code is disabled; Abnormal 2 or more is orange, 1 green, 0 keeps the default
             Assert.Equal(new[] { "Bạch cầu", "Đường huyết", "Cholesterol" }, vm.list_item_lab.Select(l => l.TestName));
             Assert.Equal(new[] { "#FFFFF", "#f97e17", "#038C48" }, vm.list_item_lab.Select(l => l.Mau_Sac));
@@ -148,10 +141,10 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task E9_TheConclusionShowsThePatientTheSignatureAndTheFindings()
+        public void E9_TheConclusionShowsThePatientTheSignatureAndTheFindings()
         {
-            var vm = PageSteps.Vm<KetLuanViewModel>(await Group<KetLuanView>("Kết Luận"));
-            await PageSteps.Until(() => vm.Data, "the conclusion");
+            var vm = Phone.Vm<KetLuanViewModel>(Group<KetLuanView>("Kết Luận"));
+            Phone.Until(() => vm.Data, "the conclusion");
             Assert.Equal(" : Nguyễn Văn An", vm.Name);
             Assert.Equal(" : Loại II", vm.Level);
             Assert.Equal("tick.png", vm.Tick);   // SumStatus 20: closed

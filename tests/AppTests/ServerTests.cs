@@ -21,6 +21,7 @@ namespace AppTests
         public ServerTests(ServerFixture server)
         {
             this.server = server;
+            Phone.Start();   // no app work of the last test left running on the local session
         }
 
         [Fact]

@@ -366,15 +366,15 @@ namespace HealthCare.Services.Book
             return await bookDatabase.GetItems_Info_Family_Async();
 
         }
-        /// <summary>
-        /// async void: callers cannot await completion or catch errors.
-        /// </summary>
-        public async void Delete_Item_Info_Family(int id_table)
+        public async Task Delete_Item_Info_Family(int id_table)
         {
             bookDatabase = new BookDatabase();
             await bookDatabase.Delete_Item_Info_Family(id_table);
 
         }
+        /// <summary>
+        /// async void: callers cannot await completion or catch errors.
+        /// </summary>
         public async void Delete_Item_Info_Family()
         {
             bookDatabase = new BookDatabase();

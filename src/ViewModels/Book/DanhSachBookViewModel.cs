@@ -42,7 +42,7 @@ public class DanhSachBookViewModel:BaseViewModel
                var data=e as Info_Nguoi_Than;
                 if(data is not null)
                 {
-                   bookService.Delete_Item_Info_Family(data.Id_Table);
+                   await bookService.Delete_Item_Info_Family(data.Id_Table);
                     // The list is reloaded after the delete call, so the view shows what the
                     // service returns next.
                     Get_Data();
