@@ -1,42 +1,7 @@
 ' Data layer (stubs/ADODB over SQLite) through the program's own code and SQL, on a copy of the
 ' seed database HealthCare.hbk.
 Public Class DataTests
-    Implements IDisposable
-
-    Private Shared ReadOnly App As Assembly = GetType(HealthCare.Frm_Login).Assembly
-    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "hcr" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly m_Path As String = Path.Combine(m_Dir, "HealthCare.hcr")
-    Private m_Cn As ADODB.Connection
-
-    Public Sub New()
-        Directory.CreateDirectory(m_Dir)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HealthCare.hbk"), m_Path)
-        Connect()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        m_Cn.Close()
-        Directory.Delete(m_Dir, True)
-    End Sub
-
-    ' The program's modules are Friend and FldChk is Private: they are reached by reflection.
-    Private Shared Function Run(ByVal target As Object, ByVal typeName As String, ByVal name As String, ByVal ParamArray args As Object()) As Object
-        Dim t As Type = If(target Is Nothing, App.GetType("HealthCare." & typeName, True), target.GetType())
-        Return t.GetMethod(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance).Invoke(target, args)
-    End Function
-
-    ' As Frm_Login.DataBaseOpen does, with the Windows path the program builds.
-    Private Sub Connect()
-        m_Cn = New ADODB.ConnectionClass
-        Assert.True(CBool(Run(Nothing, "Module_MicrosoftAccess", "OpenDB", m_Cn, m_Path.Replace("/", "\"))))
-    End Sub
-
-    Private Function Count(ByVal sql As String) As Integer
-        Dim rs As ADODB.Recordset = New ADODB.RecordsetClass
-        rs.Open(sql, m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
-        Count = CInt(rs.Fields("CNT").Value)
-        rs.Close()
-    End Function
+    Inherits TestBase
 
     ' A user added as Frm_UserSetting.But_UserAdd_Click does, read as Frm_Login.Login does.
     Private Sub AddUser(ByVal key As Integer, ByVal loginID As String, ByVal birthday As Date)
@@ -84,8 +49,8 @@ Public Class DataTests
         rs.Fields("目標達成").Value = 1
         rs.Update()
         rs.Close()
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM ユーザ情報 WHERE 目標達成 = 1 AND 体重表示 = TRUE"))
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM ユーザ情報"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ユーザ情報 WHERE 目標達成 = 1 AND 体重表示 = TRUE")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ユーザ情報")))
     End Sub
 
     <Fact>
@@ -96,7 +61,7 @@ Public Class DataTests
         Next
         SaveWeight(2, start.AddDays(3), 70)
         ' Frm_Main.5.vb:410 and :318, with the dates in the current culture's text.
-        Assert.Equal(3, Count("SELECT COUNT(*) AS CNT FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 >= #" & start.AddDays(1) & "#"))
+        Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 >= #" & start.AddDays(1) & "#")))
         m_Cn.Execute("DELETE FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 = #" & CStr(start.AddDays(2)) & "#")
         Dim rs As New ADODB.Recordset
         rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = 2 ORDER BY 測定日", m_Cn, 2, 1)
@@ -104,11 +69,11 @@ Public Class DataTests
         Assert.Equal(start.AddDays(3), rs.Fields("測定日").Value)
         Assert.Equal(70.0, rs.Fields("体重").Value)
         rs.Close()
-        Assert.Equal(3, Count("SELECT COUNT(*) AS CNT FROM 履歴テーブル"))
+        Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル")))
     End Sub
 
     <Fact>
-    Public Sub FldChkAddsTheV102AndV200Columns()
+    Public Sub FldChkAddsTheV102AndV200ColumnsAndFrm_UpDateFillsThem()
         ' An old database: the seed without the columns that the upgrade adds.
         Dim added As String() = {"目標設定", "現状維持", "現状体重", "目標体脂肪率", "一言日付", "一言ID", "期間設定", "期間日付", "期間開始日付", "途中経過報告日付", "開始値"}
         m_Cn.Execute("ALTER TABLE 履歴テーブル DROP COLUMN 体脂肪量")
@@ -120,18 +85,17 @@ Public Class DataTests
         m_Cn.Execute("INSERT INTO 基本情報 (Insdkey, 身長) VALUES (1, 170)")
         SaveWeight(1, Today, 65)
 
-        Dim common As Type = App.GetType("HealthCare.Mdl_Common", True)
-        common.GetField("g_mdbPath").SetValue(Nothing, m_Path)
-        common.GetField("g_bV102").SetValue(Nothing, False)
-        common.GetField("g_bV200").SetValue(Nothing, False)
-        ' FldChk ends at Frm_UpDate.ShowDialog, which needs a display: its error handler stops there.
+        SetG("g_bV102", False) : SetG("g_bV200", False) : SetG("g_DBOpen", False)
+        ' Built without its constructor, so that Me.Visible = True after the update does not start the login screen.
         Dim login As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(HealthCare.Frm_Login))
-        Run(login, "", "FldChk", m_Path)
-        CType(common.GetField("g_AppDB").GetValue(Nothing), ADODB.Connection).Close()
-        common.GetField("g_DBOpen").SetValue(Nothing, False)
+        Dim seen As List(Of String) = Answering(Sub() Run(login, "FldChk", m_Path))
+        Assert.StartsWith("Frm_UpDate:", seen(0))
+        Assert.Contains(":更新完了:正常に更新できました。", seen(1))
+        ' Frm_UpDate: no target weight gives goal kind 3; the start value is the last weight.
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 基本情報 WHERE 目標設定 = 3 AND 開始値 = 65")))
 
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM 履歴テーブル WHERE 体脂肪量 = 0"))
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM 基本情報 WHERE 一言日付 = #2000/01/01# AND 期間設定 = 3 AND 期間日付 = #" & DateAdd(DateInterval.Year, 1, Today) & "#"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE 体脂肪量 = 0")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 基本情報 WHERE 一言日付 = #2000/01/01# AND 期間設定 = 3 AND 期間日付 = #" & DateAdd(DateInterval.Year, 1, Today) & "#")))
         Dim rs As New ADODB.Recordset
         rs.Open("基本情報", m_Cn, 2, 3)
         rs.AddNew()
@@ -148,10 +112,10 @@ Public Class DataTests
         AddUser(2, "taro", New Date(1980, 5, 3))
         SaveWeight(2, Today, 65.5)
         m_Cn.Close()
-        Assert.Equal(0, Run(Nothing, "Module_MicrosoftAccess", "Compact_mdb", m_Path))
+        Assert.Equal(0, Run("Module_MicrosoftAccess", "Compact_mdb", m_Path))
         Assert.Equal({"HealthCare.hcr"}, Directory.GetFiles(m_Dir).Select(Function(f) Path.GetFileName(f)))
         Connect()
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM ユーザ情報 WHERE ログインID = ""taro"""))
-        Assert.Equal(1, Count("SELECT COUNT(*) AS CNT FROM 履歴テーブル WHERE 体重 = 65.5"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ユーザ情報 WHERE ログインID = ""taro""")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE 体重 = 65.5")))
     End Sub
 End Class
