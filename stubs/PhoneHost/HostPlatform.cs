@@ -1,7 +1,7 @@
 // Stand-in for the phone platform under the HealthCare app: a UI loop thread with its dispatcher, the
 // Essentials the app calls (network, preferences, files, launcher, browser, dialer, file picker, device and
-// app info), alerts/action sheets/snackbars/popups routed to the console or to a test's answers, and the
-// start of the app and its window. No real device, screen or store is behind any of it.
+// app info, the image file type and reading a picked file), alerts/action sheets/snackbars/popups routed to
+// the console or to a test's answers, and the start of the app and its window. No real device, screen or store is behind any of it.
 using System.Collections.Concurrent;
 using System.Reflection;
 using System.Text.Json;
@@ -66,6 +66,7 @@ public static class HostPlatform
         SetHidden(typeof(Browser), "SetDefault", new HostLauncher());
         SetHidden(typeof(PhoneDialer), "SetDefault", new HostLauncher());
         SetHidden(typeof(FilePicker), "SetDefault", new HostFilePicker());
+        PlatformPatches.Apply();
         SetHidden(typeof(DeviceInfo), "SetCurrent", new HostDeviceInfo());
         DependencyService.RegisterSingleton<IFontNamedSizeService>(new FontSizes());
         SetHidden(typeof(AppInfo), "SetCurrent", new HostAppInfo());
@@ -317,6 +318,30 @@ sealed class HostFilePicker : IFilePicker
     {
         var one = await PickAsync(options);
         return one == null ? [] : [one];
+    }
+}
+
+/// <summary>The platform methods that the reference Essentials build leaves throwing and that have no setter,
+/// given bodies by runtime patching (before FilePickerFileType's type initializer first runs).</summary>
+static class PlatformPatches
+{
+    public static void Apply()
+    {
+        var harmony = new HarmonyLib.Harmony("PhoneHost.PlatformPatches");
+        harmony.Patch(HarmonyLib.AccessTools.Method(typeof(FilePickerFileType), "PlatformImageFileType"), prefix: new(typeof(PlatformPatches), nameof(ImageFileType)));
+        harmony.Patch(HarmonyLib.AccessTools.Method(typeof(FileBase), "PlatformOpenReadAsync"), prefix: new(typeof(PlatformPatches), nameof(OpenRead)));
+    }
+
+    static bool ImageFileType(ref FilePickerFileType __result)
+    {
+        __result = new FilePickerFileType(new Dictionary<DevicePlatform, IEnumerable<string>> { [DevicePlatform.Android] = ["image/*"] });
+        return false;
+    }
+
+    static bool OpenRead(FileBase __instance, ref Task<Stream> __result)
+    {
+        __result = Task.FromResult<Stream>(File.OpenRead(__instance.FullPath));
+        return false;
     }
 }
 
