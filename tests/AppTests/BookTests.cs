@@ -151,6 +151,7 @@ namespace AppTests
             foreach (var (day, hour, refused) in new[]
             {
                 (DateTime.Today.AddDays(-1), 9.0, "Vui lòng chọn ngày tháng khám trong giờ làm việc"),
+                (DateTime.Today.AddYears(-1).AddDays(1), 9.0, "Vui lòng chọn ngày tháng khám trong giờ làm việc"),
                 (Workday(1), 7.0, OutOfHours),
                 (Workday(1), 10.5, OutOfHours),
                 (Workday(1), 12.0, OutOfHours),

@@ -301,8 +301,8 @@ namespace HealthCare.ViewModels.Book
                     string bmi = Chongio.ToString();
                     var hh = int.Parse(bmi.Substring(0, 2));
                     var mm = int.Parse(bmi.Substring(3, 2));
-                    // The past-date checks compare month and day only, not year.
-                    if (Chonngay.Date.Month < datenow.Month)
+                    // A day before today is refused.
+                    if (Chonngay.Date < datenow.Date)
                     {
                         await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng chọn ngày tháng khám trong giờ làm việc", "Ok");
                         ShowData = true;
