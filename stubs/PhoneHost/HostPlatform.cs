@@ -325,16 +325,24 @@ sealed class HostFilePicker : IFilePicker
 /// given bodies by runtime patching (before FilePickerFileType's type initializer first runs).</summary>
 static class PlatformPatches
 {
+    /// <summary>The MIME types of each of FilePickerFileType's platform methods (its type initializer calls all five).</summary>
+    static readonly Dictionary<string, string[]> fileTypes = new()
+    {
+        ["PlatformImageFileType"] = ["image/*"], ["PlatformPngFileType"] = ["image/png"], ["PlatformJpegFileType"] = ["image/jpeg"],
+        ["PlatformVideoFileType"] = ["video/*"], ["PlatformPdfFileType"] = ["application/pdf"]
+    };
+
     public static void Apply()
     {
         var harmony = new HarmonyLib.Harmony("PhoneHost.PlatformPatches");
-        harmony.Patch(HarmonyLib.AccessTools.Method(typeof(FilePickerFileType), "PlatformImageFileType"), prefix: new(typeof(PlatformPatches), nameof(ImageFileType)));
+        foreach (var name in fileTypes.Keys)
+            harmony.Patch(HarmonyLib.AccessTools.Method(typeof(FilePickerFileType), name), prefix: new(typeof(PlatformPatches), nameof(FileType)));
         harmony.Patch(HarmonyLib.AccessTools.Method(typeof(FileBase), "PlatformOpenReadAsync"), prefix: new(typeof(PlatformPatches), nameof(OpenRead)));
     }
 
-    static bool ImageFileType(ref FilePickerFileType __result)
+    static bool FileType(MethodBase __originalMethod, ref FilePickerFileType __result)
     {
-        __result = new FilePickerFileType(new Dictionary<DevicePlatform, IEnumerable<string>> { [DevicePlatform.Android] = ["image/*"] });
+        __result = new FilePickerFileType(new Dictionary<DevicePlatform, IEnumerable<string>> { [DeviceInfo.Current.Platform] = fileTypes[__originalMethod.Name] });
         return false;
     }
 

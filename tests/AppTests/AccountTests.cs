@@ -63,9 +63,9 @@ namespace AppTests
 
             Assert.Equal("Vui lòng chọn ảnh trước khi lưu", Phone.Alert(vm.Update_Image));
 
-            // chonanhCommand cannot run on plain net10.0 (FilePickerFileType.Images throws in its type
-            // initializer there): the picked file's path is set as that command sets it
-            typeof(AvatarViewModel).GetProperty("File_Path", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).SetValue(vm, picture);
+            HostPlatform.AutoAnswer = d => d.Kind == "file" ? picture : d.Choices.FirstOrDefault();
+            Phone.Do(vm.chonanhCommand);
+            Phone.Until(() => vm.stream != null, "the picked picture");
             Assert.Equal("Đã cập nhật Avatar thành công.", Phone.Alert(vm.Update_Image));
             Assert.Equal("data:image/webp;base64," + Convert.ToBase64String(bytes), (await new AccountService().GetData_PatientInfo()).Avatar);
         }
