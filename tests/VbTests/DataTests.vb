@@ -35,6 +35,22 @@ Public Class DataTests
         rs.Close()
     End Sub
 
+    ' L5: the login screen shows the last user's latest weight, or ？ while that user hides it.
+    <Fact>
+    Public Sub LoginScreenShowsTheLastUsersLatestWeight()
+        AddUser(1, "taro", #5/3/1980#)
+        SaveWeight(1, #3/5/2024#, 70.4)
+        SaveWeight(1, #3/1/2024#, 71.2)
+        Dim settings As Object = App.GetType("My.MySettings", True).GetProperty("Default", All).GetValue(Nothing)
+        settings.APPconfig_LoginID = "taro"
+        Dim frm As New HealthCare.Frm_Login
+        Assert.Equal("？", Run(frm, "SetUserList"))
+        m_Cn.Execute("UPDATE ユーザ情報 SET 体重表示 = FALSE")
+        Assert.Equal("70.4", Run(frm, "SetUserList"))
+        frm.Dispose()
+        settings.APPconfig_LoginID = ""
+    End Sub
+
     <Fact>
     Public Sub RecordsetAddNewUpdateAndReadBack()
         AddUser(2, "O""Neil", New Date(1980, 5, 3))
