@@ -36,6 +36,9 @@ namespace AppTests
             baseUrl = $"http://127.0.0.1:{((IPEndPoint)listener.LocalEndpoint).Port}";
             listener.Stop();
             Environment.SetEnvironmentVariable("HEALTHCARE_API", baseUrl + "/internalMB/ExcutiveAPI");
+            // The app-store version lookups (MainService) would leave this machine: a closed local port refuses them
+            Environment.SetEnvironmentVariable("HTTPS_PROXY", "http://127.0.0.1:9");
+            Environment.SetEnvironmentVariable("NO_PROXY", "127.0.0.1,localhost");
         }
 
         readonly List<string> devices = new();
