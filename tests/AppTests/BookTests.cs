@@ -128,6 +128,11 @@ namespace AppTests
 
             var book = Push<BookDoctorViewModel>(detail.BookDoctorCommand);
             Assert.Equal("Vui lòng chọn ngày ", Phone.Alert(book.BookDoctorCommand));
+            // the day grid follows the chosen month
+            int y = DateTime.Now.Year, other = Enumerable.Range(1, 12).First(m => DateTime.DaysInMonth(y, m) != DateTime.DaysInMonth(y, DateTime.Now.Month));
+            Ui(() => book.Select_thang = other);
+            Assert.Equal(DateTime.DaysInMonth(y, other), Ui(() => Phone.Current.GetVisualTreeDescendants().OfType<CollectionView>().Single().ItemsSource.Cast<object>().Count()));
+            Ui(() => book.Select_thang = DateTime.Now.Month);
             var dayOfMonth = Ui(() => book.List_Ngay_Thu.Last());
             Run(book.Chon_Ngay_Command, dayOfMonth);
             var timePicker = Ui(() => Phone.Current.GetVisualTreeDescendants().OfType<TimePicker>().Single());

@@ -27,8 +27,7 @@ namespace HealthCare.ViewModels.Book.Doctor
         }
 
         /// <summary>
-        /// Rebuilt as a new collection on every month or year change, but the setter raises no
-        /// notification, so a bound view keeps the earlier instance.
+        /// Rebuilt as a new collection on every month or year change; the change is notified.
         /// </summary>
         public ObservableCollection<Ngay_Thu_Trong_Thang> List_Ngay_Thu { get; private set; }
 
@@ -194,6 +193,7 @@ namespace HealthCare.ViewModels.Book.Doctor
 
                 });
             }
+            OnPropertyChanged(nameof(List_Ngay_Thu));
         }
 
 
