@@ -399,6 +399,7 @@ class Clinic
         foreach (var rel in (r.Json["list"] as JArray ?? new JArray()).OfType<JObject>())
         {
             rel["Booking_InfoID"] = (string)b["ID"];
+            rel["ID"] = Rows("bookings").SelectMany(x => (JArray)x["Relatives"]).Select(x => (int?)x["ID"] ?? 0).DefaultIfEmpty(0).Max() + 1;
             ((JArray)b["Relatives"]).Add(rel);
         }
         return Ok(new JObject

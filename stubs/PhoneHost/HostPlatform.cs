@@ -61,6 +61,8 @@ public static class HostPlatform
         SetHidden(typeof(MainThread), "SetCustomImplementation", (Func<bool>)(() => !loop.IsDispatchRequired), (Action<Action>)(a => loop.Dispatch(a)));
         SetHidden(typeof(Connectivity), "SetCurrent", new HostConnectivity());
         SetHidden(typeof(Preferences), "SetDefault", new FilePreferences(Path.Combine(DataDir, "preferences.json")));
+        if (!Preferences.ContainsKey("DeviceToken"))   // the platform's messaging service stores this device's token (OnNewToken)
+            Preferences.Set("DeviceToken", "phonehost-" + Guid.NewGuid().ToString("N"));
         SetHidden(typeof(FileSystem), "SetCurrent", new HostFileSystem(DataDir));
         SetHidden(typeof(Launcher), "SetDefault", new HostLauncher());
         SetHidden(typeof(Browser), "SetDefault", new HostLauncher());

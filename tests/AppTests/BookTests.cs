@@ -99,6 +99,42 @@ namespace AppTests
         }
 
         [Fact]
+        public void D6_ABookingWithRelativesIsChangedWithoutResendingThem()
+        {
+            var list = Open<BookViewModel>(() => new BookView());
+            var day = Workday(3);
+            Assert.Equal(Thanks, Book(list, day, new TimeSpan(8, 30, 0), "Khám & Tư Vấn"));
+            var alone = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:30 AM") && r.Tinh_Trang == "Mới Tạo");
+            var add = Push<BookAddViewModel>(list.AddCommand);
+            Ui(() => add.Nguoithancheck = true);
+            foreach (var name in new[] { "Lê Văn Con", "Lê Thị Cháu" })
+            {
+                var info = Push<BookAddInfoViewModel>(add.themcomand);
+                Ui(() => { info.Ho_Ten = name; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
+                Assert.Equal("Thêm thành công", Phone.Alert(info.Them));
+                Run(info.BackCommand);
+            }
+            Ui(() => { add.Chon_Goi_Kham = add.BookAddList.Single(p => p.Ten_Loai_Kham == "Khám & Tư Vấn"); add.Chonngay = day; add.Chongio = new TimeSpan(9, 0, 0); });
+            Assert.Equal(Thanks, Phone.Alert(add.Them_Lich_Kham));
+            Phone.Show();
+            var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "09:00 AM") && r.Tinh_Trang == "Mới Tạo");
+
+            var edit = Push<BookAddViewModel>(list.DetailCommand, row);
+            Phone.Until(() => edit.Nguoithancheck, "the booking's relatives");
+            Ui(() => edit.Chongio = new TimeSpan(9, 30, 0));
+            Assert.StartsWith("Cảm ơn", Phone.Alert(edit.Them_Lich_Kham));
+            Phone.Show();
+            edit = Push<BookAddViewModel>(list.DetailCommand, Row(list, r => r.ID == row.ID && r.Ngay_Hen_Kham == Shown(day, "09:30 AM")));
+            Phone.Until(() => edit.Nguoithancheck, "the booking's relatives");
+            var service = new HealthCare.Services.Book.BookService();
+            Assert.Equal(new[] { "Lê Thị Cháu", "Lê Văn Con" }, service.Get_List_Data_Info_Family().GetAwaiter().GetResult().Select(r => r.fullName).Order());
+
+            // then the booking without relatives is opened with none
+            service.Lay_Chi_Tiet_Đat_Kham(alone.ID.ToString()).GetAwaiter().GetResult();
+            Assert.Empty(service.Get_List_Data_Info_Family().GetAwaiter().GetResult());
+        }
+
+        [Fact]
         public void D7_ABookingIsCancelled()
         {
             var list = Open<BookViewModel>(() => new BookView());

@@ -191,14 +191,15 @@ namespace AppTests
         [Fact]
         public void F2_NotificationPageSendsATestPushToThisDevice()
         {
-            Preferences.Set("DeviceToken", "token-of-this-phone");
             Phone.SignedIn(server);
             Phone.Command("tab 3");
             var vm = Phone.Vm<NotiViewModel>();
-            Assert.Equal("token-of-this-phone", vm.DeviceToken);
+            var token = Preferences.Get("DeviceToken", "");
+            Assert.NotEmpty(token);
+            Assert.Equal(token, vm.DeviceToken);
             int badge = BadgeCounterService.Count;
             Phone.Do(vm.PushNofi);
-            Phone.Until(() => server.DeviceLines.Any(l => l.StartsWith("[Push to device token-of-this-phone]")), "the push");
+            Phone.Until(() => server.DeviceLines.Any(l => l.StartsWith($"[Push to device {token}]")), "the push");
             Phone.Until(() => BadgeCounterService.Count == badge + 1, "the badge");
         }
     }

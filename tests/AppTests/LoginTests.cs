@@ -3,9 +3,11 @@
 // against the clinic server stand-in.
 using HealthCare;
 using HealthCare.Models;
+using HealthCare.Services.Book.Doctor;
 using HealthCare.Services.Login;
 using HealthCare.ViewModels.Account;
 using HealthCare.ViewModels.Login;
+using HealthCare.ViewModels.Main;
 using HealthCare.Views.Account;
 using HealthCare.Views.Login;
 using Newtonsoft.Json;
@@ -102,6 +104,7 @@ namespace AppTests
             Phone.Do(vm.RegisterLoginCommand);
             Phone.UntilAlert(mark, "Đăng ký thành công");
             Phone.Until(() => Phone.Root is AccountInfoView, "the personal-info page");
+            Assert.NotEmpty(new DoctorService().GetData_Info_Doctor_Tables().GetAwaiter().GetResult());
         }
 
         [Fact]
@@ -129,6 +132,8 @@ namespace AppTests
             Phone.Set(() => { vm.Password = "moi12345"; vm.RePassword = "moi12345"; });
             Phone.Do(vm.RegisterLoginCommand);
             Phone.Until(() => Phone.Root is AppShell, "the shell");
+            var home = Phone.Vm<Main2ViewModel>();
+            Phone.Until(() => home.Done_Load && home.List_BS?.Count > 0, "the home page's doctors");
             Assert.Equal("Success", server.SignIn(phone, "moi12345").GetAwaiter().GetResult().Mess);
         }
 

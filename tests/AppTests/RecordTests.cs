@@ -111,9 +111,13 @@ namespace AppTests
         [Fact]
         public void E6_TheEcgShowsItsResult()
         {
-            var vm = Phone.Vm<DienTimViewModel>(Group<DienTimView>("Điện Tim"));
+            var page = Group<DienTimView>("Điện Tim");
+            var vm = Phone.Vm<DienTimViewModel>(page);
             Phone.Until(() => vm.Show_Data, "the ECG");
             Assert.Contains("Nhịp xoang đều", vm.Content);
+            Phone.Until(() => vm.IMG != null, "the ECG picture");
+            var shown = HostPlatform.Run(() => page.GetVisualTreeDescendants().OfType<Image>().Single().Source);
+            Assert.Contains("/images/", Assert.IsType<UriImageSource>(shown).Uri.AbsolutePath);
         }
 
         [Fact]

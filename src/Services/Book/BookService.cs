@@ -314,9 +314,7 @@ namespace HealthCare.Services.Book
                 string data = JsonConvert.SerializeObject(new call_api { url = g1.url + "Booking_Info_Relative/GetBy_IdBookingMB?key=" + id_book, json = "" });
 
                 Result_ApiReposive<string> GET_Data_Book = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", g1.header, data);
-                // This async void call is not awaited, so the clear can run at the same time as,
-                // or after, the saves below.
-                Delete_Item_Info_Family();
+                await Delete_Item_Info_Family();
 
                 // Data[0].Length > 2 skips a reply whose first element is just an empty JSON array
                 // "[]".
@@ -328,6 +326,7 @@ namespace HealthCare.Services.Book
                         List<Info_Nguoi_Than_Put> data_book = JsonConvert.DeserializeObject<List<Info_Nguoi_Than_Put>>(item);
                         Booking_Info_Relative infor = new Booking_Info_Relative();
                         Info_Nguoi_Than infor1 = new Info_Nguoi_Than();
+                        infor1.Id = data_book[0].ID;
                         infor1.fullName = data_book[0].FullName;
                         infor1.birthday = data_book[0].Birthday;
                         infor1.gender = data_book[0].Gender;
@@ -372,10 +371,7 @@ namespace HealthCare.Services.Book
             await bookDatabase.Delete_Item_Info_Family(id_table);
 
         }
-        /// <summary>
-        /// async void: callers cannot await completion or catch errors.
-        /// </summary>
-        public async void Delete_Item_Info_Family()
+        public async Task Delete_Item_Info_Family()
         {
             bookDatabase = new BookDatabase();
             await bookDatabase.Delete_Item_Info_Family();

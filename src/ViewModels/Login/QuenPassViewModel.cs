@@ -2,6 +2,7 @@ using CommunityToolkit.Maui.Alerts;
 using Application = Microsoft.Maui.Controls.Application;
 using Command = Microsoft.Maui.Controls.Command;
 using HealthCare.Services.Login;
+using HealthCare.Services.Book.Doctor;
 using System.Windows.Input;
 
 namespace HealthCare.ViewModels.Login
@@ -298,6 +299,7 @@ namespace HealthCare.ViewModels.Login
 
                             if (login_result.Mess == HealthCare.Mess.status.Success.ToString())
                             {
+                                await new DoctorService().GetListDoctor();
                                 Application.Current.MainPage = new AppShell();
                             }
                             else

@@ -1,6 +1,7 @@
 using CommunityToolkit.Maui.Alerts;
 using HealthCare.Models;
 using HealthCare.Services.Login;
+using HealthCare.Services.Book.Doctor;
 using HealthCare.ViewModels;
 using HealthCare.Views.Account;
 using HealthCare.Views.Login;
@@ -121,6 +122,7 @@ namespace HealthCare.ViewModels.Login
                                 Result_Mess logres = await loginService.EventLogin(SDT, Password);
                                 if (logres.Mess == "Success")
                                 {
+                                    await new DoctorService().GetListDoctor();
                                     await Application.Current.MainPage.DisplayAlert("Thông báo", "Đăng ký thành công", "Ok");
                                     Application.Current.MainPage = new AccountInfoView();
                                 }
