@@ -399,7 +399,7 @@ class Clinic
         foreach (var rel in (r.Json["list"] as JArray ?? new JArray()).OfType<JObject>())
         {
             rel["Booking_InfoID"] = (string)b["ID"];
-            rel["ID"] = Rows("bookings").SelectMany(x => (JArray)x["Relatives"]).Select(x => (int?)x["ID"] ?? 0).DefaultIfEmpty(0).Max() + 1;
+            rel["ID"] = NextId(Rows("bookings").SelectMany(x => x["Relatives"]));
             ((JArray)b["Relatives"]).Add(rel);
         }
         return Ok(new JObject
@@ -731,7 +731,8 @@ class Clinic
 
     JArray Table(string name) => (JArray)db[name];
     IEnumerable<JObject> Rows(string name) => Table(name).Cast<JObject>();
-    int NextId(string table) => Rows(table).Select(x => (int)x["ID"]).DefaultIfEmpty(0).Max() + 1;
+    int NextId(string table) => NextId(Rows(table));
+    static int NextId(IEnumerable<JToken> rows) => rows.Select(x => (int)x["ID"]).DefaultIfEmpty(0).Max() + 1;
     JObject PatientById(string id) => Rows("patients").FirstOrDefault(p => id != null && (string)p["ID"] == id);
     JObject PatientByPhone(string phone) => Rows("patients").FirstOrDefault(p => phone != null && (string)p["Phone"] == phone);
     JObject PatientByClient(string id) => Rows("patients").FirstOrDefault(p => id != null && (string)p["IdPatitentsClient"] == id);

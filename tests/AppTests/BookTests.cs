@@ -68,10 +68,7 @@ namespace AppTests
             Ui(() => add.Nguoithancheck = true);
             Assert.True(Ui(() => add.Show_Them && add.Show_Danhsach));
 
-            var info = Push<BookAddInfoViewModel>(add.themcomand);
-            Ui(() => { info.Ho_Ten = "Lê Văn Con"; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
-            Assert.Equal("Thêm thành công", Phone.Alert(info.Them));
-            Run(info.BackCommand);
+            AddRelative(add, "Lê Văn Con");
 
             var relatives = Push<DanhSachBookViewModel>(add.danhsachcomand);
             Phone.Until(() => relatives.List_Info_Family.Any(r => r.fullName == "Lê Văn Con"));
@@ -105,18 +102,7 @@ namespace AppTests
             var day = Workday(3);
             Assert.Equal(Thanks, Book(list, day, new TimeSpan(8, 30, 0), "Khám & Tư Vấn"));
             var alone = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "08:30 AM") && r.Tinh_Trang == "Mới Tạo");
-            var add = Push<BookAddViewModel>(list.AddCommand);
-            Ui(() => add.Nguoithancheck = true);
-            foreach (var name in new[] { "Lê Văn Con", "Lê Thị Cháu" })
-            {
-                var info = Push<BookAddInfoViewModel>(add.themcomand);
-                Ui(() => { info.Ho_Ten = name; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
-                Assert.Equal("Thêm thành công", Phone.Alert(info.Them));
-                Run(info.BackCommand);
-            }
-            Ui(() => { add.Chon_Goi_Kham = add.BookAddList.Single(p => p.Ten_Loai_Kham == "Khám & Tư Vấn"); add.Chonngay = day; add.Chongio = new TimeSpan(9, 0, 0); });
-            Assert.Equal(Thanks, Phone.Alert(add.Them_Lich_Kham));
-            Phone.Show();
+            Assert.Equal(Thanks, Book(list, day, new TimeSpan(9, 0, 0), "Khám & Tư Vấn", "Lê Văn Con", "Lê Thị Cháu"));
             var row = Row(list, r => r.Ngay_Hen_Kham == Shown(day, "09:00 AM") && r.Tinh_Trang == "Mới Tạo");
 
             var edit = Push<BookAddViewModel>(list.DetailCommand, row);
@@ -248,13 +234,15 @@ namespace AppTests
 
         // ---- steps ----
 
-        // books for oneself with a personal package through the booking page's add command
-        string Book(BookViewModel list, DateTime day, TimeSpan time, string package)
+        // books with a personal package through the booking page's add command: for oneself, or with the relatives named
+        string Book(BookViewModel list, DateTime day, TimeSpan time, string package, params string[] relatives)
         {
             var add = Push<BookAddViewModel>(list.AddCommand);
+            Ui(() => add.Nguoithancheck = relatives.Length > 0);
+            foreach (var name in relatives)
+                AddRelative(add, name);
             Ui(() =>
             {
-                add.Nguoithancheck = false;
                 add.Chon_Goi_Kham = add.BookAddList.Single(p => p.Ten_Loai_Kham == package);
                 add.Chonngay = day;
                 add.Chongio = time;
@@ -262,6 +250,15 @@ namespace AppTests
             var said = Phone.Alert(add.Them_Lich_Kham);
             Phone.Show();
             return said;
+        }
+
+        // adds a relative on the booking page's add-relative page and goes back
+        void AddRelative(BookAddViewModel add, string name)
+        {
+            var info = Push<BookAddInfoViewModel>(add.themcomand);
+            Ui(() => { info.Ho_Ten = name; info.Ngay = "1"; info.Thang = "6"; info.Nam = "2015"; info.Selection = "Nữ"; });
+            Assert.Equal("Thêm thành công", Phone.Alert(info.Them));
+            Run(info.BackCommand);
         }
 
         static string Shown(DateTime day, string time) => day.ToString("dd/MM/yyyy") + " " + time;
