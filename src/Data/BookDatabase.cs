@@ -98,12 +98,13 @@ namespace HealthCare.Data
             await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
         }
         /// <summary>
-        /// This calls Init_Book, which creates only the booking table, so Info_Nguoi_Than_Table has
-        /// to exist already.
+        /// This calls Init_Book, which creates only the booking table, so Info_Nguoi_Than_Table is
+        /// created here before the query.
         /// </summary>
         public async Task< List<Info_Nguoi_Than_Table>> GetItems_Info_Family_Async()
         {
             await Init_Book();
+            await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
             return await Database.Table<Info_Nguoi_Than_Table>().ToListAsync();
         }
         /// <summary>
@@ -124,12 +125,13 @@ namespace HealthCare.Data
         }
 
         /// <summary>
-        /// Relies on the relatives table already existing, since Init_Book creates only the booking
+        /// Creates the relatives table here, since Init_Book creates only the booking
         /// table.
         /// </summary>
         public async Task Save_Info_Family(Info_Nguoi_Than data)
         {
             await Init_Book();
+            await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
 
             Info_Nguoi_Than_Table item = new Info_Nguoi_Than_Table();
 
