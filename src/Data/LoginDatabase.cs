@@ -97,9 +97,11 @@ namespace HealthCare.Data
         public async Task<History_Visit_Data> GetLast_Item_History_Visit_Async()
         {
             await Init_History_Visit();
-            return await Database.Table<History_Visit_Data>()
-                .OrderByDescending(r => r.ID_History_Visit)
-                .FirstOrDefaultAsync();
+            var items = await Database.Table<History_Visit_Data>().ToListAsync();
+            return items
+                .OrderByDescending(r => r.ID_History_Visit?.Length ?? 0)
+                .ThenByDescending(r => r.ID_History_Visit, StringComparer.Ordinal)
+                .FirstOrDefault();
         }
 
         public async Task Delete_History_Visit()
@@ -112,7 +114,11 @@ namespace HealthCare.Data
         public async Task<List<History_Visit_Data>> GetDatas_History_Visit_Async()
         {
             await Init_History_Visit();
-            return await Database.Table<History_Visit_Data>().OrderByDescending(r => r.ID_History_Visit).ToListAsync();
+            var items = await Database.Table<History_Visit_Data>().ToListAsync();
+            return items
+                .OrderByDescending(r => r.ID_History_Visit?.Length ?? 0)
+                .ThenByDescending(r => r.ID_History_Visit, StringComparer.Ordinal)
+                .ToList();
         }
 
 
