@@ -32,7 +32,7 @@ namespace HealthCare.Platforms.Android.Services
 
             var notification = message.GetNotification();
 
-            SendNotification(notification.Body, notification.Title, message.Data);
+            SendNotification(notification?.Body, notification?.Title, message.Data);
         }
 
         void SendNotification(string messageBody, string title, IDictionary<string, string> data)
@@ -47,7 +47,7 @@ namespace HealthCare.Platforms.Android.Services
                 intent.PutExtra(key, value);
             }
 
-            var pendingIntent = PendingIntent.GetActivity(this, MainActivity.NotificationID, intent, PendingIntentFlags.Immutable);
+            var pendingIntent = PendingIntent.GetActivity(this, MainActivity.NotificationID, intent, PendingIntentFlags.Immutable | PendingIntentFlags.UpdateCurrent);
             var notificationBuilder = new NotificationCompat.Builder(this, MainActivity.Channel_ID)
                             .SetContentTitle(title)
                             .SetSmallIcon(Resource.Mipmap.appicon)
