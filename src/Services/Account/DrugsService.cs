@@ -47,7 +47,7 @@ namespace HealthCare.Services.Account
 
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
-            if (result != null && result.Data != null)
+            if (result != null && result.Data != null && result.Data.Count > 0)
             {
                 return JsonConvert.DeserializeObject<List<Prescription_Info>>(result.Data[0]);
             }
