@@ -22,7 +22,7 @@ namespace HealthCare.Services.Account
 
             var result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
 
-            if (result.Data != null)
+            if (result.Data != null && result.Data.Count > 0)
             {
                 MedicalCard_Old data = JsonConvert.DeserializeObject<MedicalCard_Old>(result.Data[0]);
                 return data;
