@@ -123,10 +123,9 @@ namespace HealthCare.Services.HistoryVisit
             string api = result.url  + "Patient_Visit_LIS/GetDataPrintResult4?key=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
             Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
-            if (data != null && data.Data != null)
+            if (data != null && data.Data != null && data.Data.Count > 0)
             {
-                // A non-null but empty list makes Data[0] throw. That exception is not caught
-                // here.
+                // A non-null but empty list is skipped, so Data[0] is read only when it exists.
                 rs = JsonConvert.DeserializeObject<Items_SA_DT>(data.Data[0]);
 
                 return rs;
@@ -160,7 +159,7 @@ namespace HealthCare.Services.HistoryVisit
             string api = result.url + "Patient_Visit_LIS/GetDataPrintResult5?key=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
             Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
-            if (data != null && data.Data != null)
+            if (data != null && data.Data != null && data.Data.Count > 0)
             {
                 rs = JsonConvert.DeserializeObject<Item_DT_KX_TL>(data.Data[0]);
 
@@ -176,7 +175,7 @@ namespace HealthCare.Services.HistoryVisit
             string api = result.url + "Patient_Visit_LIS/GetPatientInfoLis_DT_MB?PatientVisitId=" + id;
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
             Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
-            if (data != null && data.Data != null)
+            if (data != null && data.Data != null && data.Data.Count > 0)
             {
                 rs = JsonConvert.DeserializeObject<GetPatientInfoLis_DT>(data.Data[0]);
 
@@ -195,7 +194,7 @@ namespace HealthCare.Services.HistoryVisit
             string api = result.url + "IMG_Info_Detail/GetByImgInfoId1?key=" + id.ToString();
             string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
             Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result.header, Data_api);
-            if (data != null && data.Data != null)
+            if (data != null && data.Data != null && data.Data.Count > 0)
             {
                 rs = JsonConvert.DeserializeObject<GetByImgInfoId>(data.Data[0]);
 
