@@ -73,6 +73,9 @@ namespace AppTests
             Phone.Do(change.Update_Password);
             Phone.UntilAlert(mark, "Đổi mật khẩu thành công");
             Phone.Until(() => Phone.Root is AppShell, "the shell");
+            // the login kept for the next start holds the phone and the new password
+            var saved = new LoginService().GetInfo_Login_Async().GetAwaiter().GetResult();
+            Assert.Equal(("0911222333", "cuc2024"), (saved.UserName, saved.Password));
         }
 
         [Fact]

@@ -100,7 +100,7 @@ namespace HealthCare.Services.Login
                             };
                             await loginDatabase.SaveItem_User_Project_Async(user);
                         }
-                        await loginDatabase.SaveItem_Login_Async(username, password);
+                        await loginDatabase.SaveItem_Login_Async(loginInfo.username, loginInfo.password);
                         result_mess.Code = 0;
                         result_mess.Mess = "Success";
                     }
@@ -115,7 +115,7 @@ namespace HealthCare.Services.Login
                             ProjectCode = itemInfo.AccountInfo.ProjectCode
                         };
                         await loginDatabase.SaveItem_User_Project_Async(user);
-                        await loginDatabase.SaveItem_Login_Async(username, password);
+                        await loginDatabase.SaveItem_Login_Async(loginInfo.username, loginInfo.password);
                         result_mess.Code = data.Code;
                         result_mess.Mess = "NonAuthoritative";
                     }
