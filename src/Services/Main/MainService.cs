@@ -91,10 +91,10 @@ namespace HealthCare.Services.Main
                 using (var client = new HttpClient())
                 {
                     var response = await client.GetStringAsync(theUri);
-                    Match match = Regex.Match(response, pattern: "\\[\\[\\[\"\\d+.\\d+\"\\]\\]");
+                    Match match = Regex.Match(response, pattern: "\\[\\[\\[\"(\\d+\\.\\d+)\"\\]\\]");
                     if (!string.IsNullOrEmpty(match.Value))
                     {
-                        return match.Value.Substring(4, 4);
+                        return match.Groups[1].Value;
                     }
                     else
                     {
