@@ -2,6 +2,7 @@ using CommunityToolkit.Maui.Alerts;
 using HealthCare.Models;
 using HealthCare.Services.Account;
 using System;
+using System.Globalization;
 using System.Threading.Tasks;
 using System.Windows.Input;
 
@@ -143,8 +144,8 @@ namespace HealthCare.ViewModels.Account
                     model.idCard = !string.IsNullOrEmpty(CCCD) ? CCCD : "";
                     // DateTime.ToString never yields an empty string, so the issue date is always
                     // sent, even when it is still today's default.
-                    model.isuseDateCard = !string.IsNullOrEmpty(Ngay_Cap.ToString()) ?Ngay_Cap.ToString("dd/MM/yyyy"):"";
-                    model.birthday = Ngay_Sinh.ToString("dd/MM/yyyy"); ;
+                    model.isuseDateCard = !string.IsNullOrEmpty(Ngay_Cap.ToString()) ?Ngay_Cap.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture):"";
+                    model.birthday = Ngay_Sinh.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture); ;
                     // "Nữ " carries a trailing space; Init matches the same string when reading it
                     // back, so both must change together.
                     model.sex = Nam ? "Nam" : "Nữ ";
@@ -191,13 +192,20 @@ namespace HealthCare.ViewModels.Account
                     Nam = model.Sex == "Nam" ? true : false;
                     Nu = model.Sex == "Nữ " ? true : false;
                     // An empty birthday falls back to today, which Cap_Nhat then reports as
-                    // unchosen; DateTime.Parse uses the current culture and throws on text it
-                    // cannot read.
-                    Ngay_Sinh = !string.IsNullOrEmpty(model.Birthday) ? DateTime.Parse(model.Birthday.ToString()) : date;
-                    Ngay_Cap = !string.IsNullOrEmpty(model.IsuseDateCard) ? DateTime.Parse(model.IsuseDateCard.ToString()) : date;
+                    // unchosen; day/month/year text is read first, and any other text is read
+                    // with the current culture, which throws on text it cannot read.
+                    Ngay_Sinh = !string.IsNullOrEmpty(model.Birthday) ? ParseDate(model.Birthday.ToString()) : date;
+                    Ngay_Cap = !string.IsNullOrEmpty(model.IsuseDateCard) ? ParseDate(model.IsuseDateCard.ToString()) : date;
                     Email= model.Email;
                 }
             }
+        }
+
+        private static DateTime ParseDate(string text)
+        {
+            return DateTime.TryParseExact(text, "d/M/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, out var parsed)
+                ? parsed
+                : DateTime.Parse(text);
         }
     }
 }
