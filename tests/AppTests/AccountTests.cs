@@ -153,6 +153,15 @@ namespace AppTests
             // the name is the text between "- " and the first '<'
             Assert.Equal(new[] { "Omeprazol 20mg", "Gaviscon" }, drugs.List_Prescription_Detail_Info.Select(d => d.Product_Name));
             Assert.Equal("Uống 1 gói sau ăn trưa", drugs.List_Prescription_Detail_Info[1].Dosage);
+
+            // a name with no '<' runs to its end
+            Phone.Do(drugs.TapBackCommand);
+            Phone.Until(() => Phone.Current is DrugsView, "the prescriptions");
+            Phone.Do(vm.DetailCommand, vm.List_Prescription_Info[0]);
+            Phone.Until(() => Phone.Current is DrugsDetailView, "the drugs page");
+            drugs = Phone.Vm<DrugsDetailViewModel>();
+            Phone.Until(() => drugs.Done_Load, "the drugs");
+            Assert.Equal(new[] { "Paracetamol 500mg", "Vitamin C 500mg" }, drugs.List_Prescription_Detail_Info.Select(d => d.Product_Name));
         }
 
         [Fact]

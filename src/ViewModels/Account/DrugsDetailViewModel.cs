@@ -48,11 +48,18 @@ namespace HealthCare.ViewModels.Account
 
             });
 
-            // Fire-and-forget on a thread-pool thread; exceptions are dropped, and the UI calls
-            // inside run off the main thread.
-            _ = Task.Run(async () =>
+            // Runs on the main thread; a failure stops the spinner and is shown to the user.
+            MainThread.BeginInvokeOnMainThread(async () =>
               {
-                  await GetDetailByInfoID(id.ToString());
+                  try
+                  {
+                      await GetDetailByInfoID(id.ToString());
+                  }
+                  catch (Exception ex)
+                  {
+                      Load = false;
+                      await App.Current.MainPage.DisplaySnackbar(ex.Message);
+                  }
 
               });
         }
@@ -85,15 +92,17 @@ namespace HealthCare.ViewModels.Account
                         // nothing, i.e. "Para<"'s first 5 chars up to index 8.
                         int indexOf1 = item.Product_Name.IndexOf("-");
                         int indexOf2 = item.Product_Name.IndexOf("<");
-                        // Only a name with neither character is kept whole; a name with just one
-                        // of them gives a negative start or length and Substring throws.
+                        // A name with neither character is kept whole; with only one of them, or
+                        // '<' before the dash, the missing bound falls back to the name's start or end.
                         if (indexOf1 == -1 && indexOf2 == -1)
                         {
                             thuoc = item.Product_Name;
                         }
                         else
                         {
-                            thuoc = item.Product_Name.Substring(indexOf1 + 2, indexOf2 - indexOf1 - 2);
+                            int start = indexOf1 == -1 ? 0 : Math.Min(indexOf1 + 2, item.Product_Name.Length);
+                            int end = indexOf2 < start ? item.Product_Name.Length : indexOf2;
+                            thuoc = item.Product_Name.Substring(start, end - start);
                         }
                         // Only name and dosage are copied into the displayed items; other fields
                         // are dropped.
