@@ -109,6 +109,9 @@ namespace AppTests
             var page = Phone.AtRoot(() => new MedicalCardView(menu.List_data_the_y_te));
             var vm = Phone.Vm<MedicalCardViewModel>(page);
             Phone.Until(() => vm.Many_Data, "the cards");
+            // a card at status 4 or above gets an empty row of its own, with no bills
+            Assert.Equal(new[] { "TYT0001", "TYT0002", null }, vm.ListDataMedical.Select(c => c.MaThe));
+            Assert.Null(vm.ListDataMedical[2].ListDataMedicalDetail);
             var card = vm.ListDataMedical.Single(c => c.MaThe == "TYT0001");
             Assert.Equal("Đã Kích Hoạt", card.Tinhtrang);
             Assert.Equal(2, card.ListDataMedicalDetail.Count);

@@ -288,7 +288,14 @@ namespace HealthCare.ViewModels.Account
                     Many_Data = false;
                     Load = true;
                     Show_Data = false;
-                    await GetOldMedicalCard(list_data);
+                    try
+                    {
+                        await GetOldMedicalCard(list_data);
+                    }
+                    catch
+                    {
+                        await Application.Current.MainPage.DisplaySnackbar("Đã có lỗi xảy ra, vui lòng thử lại", null, "OK");
+                    }
                     Load = false;
                     Show_Data = true;
                 }
@@ -344,17 +351,15 @@ namespace HealthCare.ViewModels.Account
             {
                 List<Data_Medical_Card_Show> list_data_medical_card_show = new List<Data_Medical_Card_Show>();
                 // A row is added for every entry, even when the card was not found; in that case
-                // it reuses the previous row object, or an empty one for the first entry.
-                Data_Medical_Card_Show data_medical_card_show = new Data_Medical_Card_Show();
-
+                // it is left empty.
                 foreach (string item_data in list_data)
                 {
                     Medical_Card_Data itemDes = JsonConvert.DeserializeObject<Medical_Card_Data>(item_data);
                     MedicalCard_Old item = await MedicalCardService.GetOldMedicalCard(itemDes.ID);
+                    Data_Medical_Card_Show data_medical_card_show = new Data_Medical_Card_Show();
 
                     if (item != null)
                     {
-                        data_medical_card_show = new Data_Medical_Card_Show();
 
                         if (int.Parse(item.StatusID) < 4)
                         {
@@ -388,16 +393,19 @@ namespace HealthCare.ViewModels.Account
                         }
                     }
 
-                    // This runs even for a card that was skipped, so it reuses the previous card's
-                    // MaThe and attaches those bills.
-                    await Get_List_MedicalCard_Detail();
+                    // Details are fetched only for a card that was shown, so a skipped card gets
+                    // no bills.
+                    if (item != null && int.Parse(item.StatusID) < 4)
+                    {
+                        await Get_List_MedicalCard_Detail();
 
-                    // Copied right after the fetch, because the next card overwrites these shared
-                    // properties.
-                    data_medical_card_show.DaSuDung = DaSuDung;
-                    data_medical_card_show.Conlai = Conlai;
-                    data_medical_card_show.ListDataMedicalDetail = ListDataMedicalDetail;
-                    data_medical_card_show.ListDataMedical_PhieuThu = ListDataMedical_PhieuThu;
+                        // Copied right after the fetch, because the next card overwrites these shared
+                        // properties.
+                        data_medical_card_show.DaSuDung = DaSuDung;
+                        data_medical_card_show.Conlai = Conlai;
+                        data_medical_card_show.ListDataMedicalDetail = ListDataMedicalDetail;
+                        data_medical_card_show.ListDataMedical_PhieuThu = ListDataMedical_PhieuThu;
+                    }
 
                     list_data_medical_card_show.Add(data_medical_card_show);
 
@@ -421,8 +429,8 @@ namespace HealthCare.ViewModels.Account
             }
             else
             {
-                // Any parse or service failure is swallowed, leaving empty lists and DaSuDung and
-                // Conlai unchanged.
+                // Any parse or service failure leaves empty lists, clears DaSuDung and Conlai, and
+                // shows a message.
                 try
                 {
                     double total_use = 0;
@@ -462,7 +470,7 @@ namespace HealthCare.ViewModels.Account
                             {
                                 SoPhieu=jsonconvert.BillCode,
                                 TenDichVu = jsonconvert.ProductName,
-                                DonGia = string.Format("{0:N0}", double.Parse(jsonconvert.AffterDiscount)),
+                                DonGia = !string.IsNullOrEmpty(jsonconvert.AffterDiscount) ? string.Format("{0:N0}", double.Parse(jsonconvert.AffterDiscount)) : "",
                                 SoLuong = jsonconvert.Amount,
                                 ThanhTien = !string.IsNullOrEmpty(jsonconvert.IntoMoney) ? string.Format("{0:N0}", double.Parse(jsonconvert.IntoMoney)) : ""
                             });
@@ -479,7 +487,9 @@ namespace HealthCare.ViewModels.Account
                 }
                 catch
                 {
-
+                    DaSuDung = null;
+                    Conlai = null;
+                    await Application.Current.MainPage.DisplaySnackbar("Đã có lỗi xảy ra, vui lòng thử lại", null, "OK");
                 }
 
             }
