@@ -89,6 +89,14 @@ namespace AppTests
             Phone.Do(add.SearchCommand);
             Phone.Until(() => add.Co_Data_User, "the found patient");
             Assert.Equal("Trần Thị Bình", add.Ho_Ten);
+            // a later search that finds no one leaves no patient to link
+            add.Phone = "0900000009";
+            Phone.Do(add.SearchCommand);
+            Phone.Until(() => add.Khong_Data_User, "no patient");
+            Assert.Equal("Vui lòng tìm kiếm thông tin trước ", Phone.Alert(add.SaveCommand));
+            add.Phone = "0987654321";
+            Phone.Do(add.SearchCommand);
+            Phone.Until(() => add.Co_Data_User, "the found patient");
             add.Relationship = add.Relationships.First(r => r.id == "3");
             Assert.Equal("Thành công", Phone.Alert(add.SaveCommand));
 

@@ -187,6 +187,9 @@ namespace HealthCare.ViewModels.Account
                         }
                         else
                         {
+                            Ho_Ten = null;
+                            Id = null;
+                            IdPatientClient = null;
                             Khong_Data_User = true;
                             Co_Data_User = false;
                         }
@@ -212,6 +215,7 @@ namespace HealthCare.ViewModels.Account
             {
                 if (!string.IsNullOrEmpty(Ho_Ten))
                 {
+                    accountService ??= new AccountService();
                     ADM_Patients_Info info = await accountService.GetData_PatientInfo();
                     Data_Relationships data = new Data_Relationships();
                     data.Patients_Info_Main = Int32.Parse(info.IdPatitentsClient);
