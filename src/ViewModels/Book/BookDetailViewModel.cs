@@ -4,6 +4,7 @@ using CommunityToolkit.Maui.Alerts;
 using HealthCare.Models;
 using HealthCare.Services.Book;
 using Microsoft.Maui.Networking;
+using Microsoft.Maui.ApplicationModel;
 
 namespace HealthCare.ViewModels.Book
 {
@@ -21,12 +22,12 @@ namespace HealthCare.ViewModels.Book
         public ICommand CheckAnswerCommand { private set; get; }
 
         /// <summary>
-        /// Loading runs on a background thread, so the alert and property updates in InitList
-        /// happen off the UI thread.
+        /// Loading is started on the UI thread, so the alert and property updates in InitList
+        /// happen on the UI thread.
         /// </summary>
         public BookDetailViewModel(string id_book) 
         {
-            Task.Run(async () =>
+            MainThread.BeginInvokeOnMainThread(async () =>
             {
                 await InitList(id_book);
             });
