@@ -4,6 +4,7 @@ using HealthCare.Services.Book;
 using HealthCare.Views.Account;
 using HealthCare.Views.Book;
 using Microsoft.Maui.Networking;
+using System.Globalization;
 using System.Windows.Input;
 
 namespace HealthCare.ViewModels.Book
@@ -21,7 +22,7 @@ namespace HealthCare.ViewModels.Book
             set
             {
                 SetProperty(ref ngay_hen, value);
-                Search(ngay_hen.ToString("dd/MM/yyyy"));
+                Search(ngay_hen.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture));
             }
         }
 
@@ -173,7 +174,7 @@ namespace HealthCare.ViewModels.Book
                     {
                         ID = item.ID,
                         Ten_Goi_Kham = item.VisitName,
-                        Ngay_Tao = time >= 12 ? item.CreateDate.Substring(0, 10) + " " + (time - 12).ToString("00") + item.CreateDate.Substring(13, 3) + " PM" : item.CreateDate + " AM",
+                        Ngay_Tao = time >= 12 ? item.CreateDate.Substring(0, 10) + " " + (time == 12 ? 12 : time - 12).ToString("00") + item.CreateDate.Substring(13, 3) + " PM" : item.CreateDate + " AM",
                         Ngay_Hen_Kham = item.BookingTime,
                         Tinh_Trang = item.BookingStatus,
                         Color_Tinh_Trang = date
