@@ -129,13 +129,13 @@ namespace HealthCare.ViewModels.Book.Doctor
                     // DoctorIMG must be valid Base64; a null or malformed value throws and stops
                     // the whole load, including the Load = false below.
                     var bytes = Convert.FromBase64String(item.DoctorIMG);
-                    List_BS.Add(new List_Bac_Si
+                    await MainThread.InvokeOnMainThreadAsync(() => List_BS.Add(new List_Bac_Si
                     {
                         Ten_Chuyen_Khoa = item.Specialist,
                         Ten_Bac_Si = item.FullName,
                         Vi_Tri = item.Rank,
                         IMG = bytes
-                    });
+                    }));
                 }
                 // The null test comes after Count, so it never guards anything; the count alone
                 // decides.
