@@ -77,8 +77,8 @@ namespace HealthCare.ViewModels.FileUser
             else
             {
                 historyVisitService = new HistoryVisitService();
-                // Both panels are hidden until the outcome is known. If any lookup returns
-                // nothing, both stay hidden.
+                // Both panels are hidden until the outcome is known. If any lookup before the
+                // result text returns nothing, both stay hidden.
                 Khong_Data = false;
                 Show_Data = false;
                 var data = await historyVisitService.GetItems_History_Visit_By_Group_View_Code_Async("DT-KX-TL");
@@ -100,16 +100,15 @@ namespace HealthCare.ViewModels.FileUser
                         if (item != null)
                         {
                             Content = item.Content;
+                            Show_Data = true;
                             // An image ID of 0 or below means there is no image. In that case
-                            // Content is set, but Show_Data stays false, so the result is not
-                            // displayed.
+                            // only the text is displayed.
                             if (item.IMG_InfoID > 0)
                             {
                                 var item_img = await historyVisitService.GetImageInfo1(item.IMG_InfoID);
                                 if (item_img != null)
                                 {
                                     IMG = item_img.Content;
-                                    Show_Data = true;
                                 }
                             }
                         }
