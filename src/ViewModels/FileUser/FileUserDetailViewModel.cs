@@ -163,6 +163,7 @@ namespace HealthCare.ViewModels.FileUser
                             }
                         }
                     }
+                    Group_Data_List = new List<Group_Data>(Group_Data_List);
                     Load = false;
                     Load_Data = true;
                 }
