@@ -148,7 +148,7 @@ namespace HealthCare.ViewModels.FileUser
             mainService = new MainService();
             // The service receives the day as dd/MM/yyyy, e.g. 05/03/2024, whatever the device
             // culture's separators are.
-            var lst = await mainService.Search_History_Visit(Ngay.ToString("dd/MM/yyyy"));
+            var lst = await mainService.Search_History_Visit(Ngay.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture));
             if (lst != null && lst.Count > 0)
             {
                 list_data = new List<FileUserModel>();
