@@ -54,8 +54,7 @@ namespace HealthCare.ViewModels.FileUser
             Load = true;
             Data = false;
             var lst = await historyVisitService.GetItems_History_Visit_By_Group_Code_Async("LS");
-            // On an empty result Load and Data are left as set above, so the loading state never
-            // ends.
+            // On an empty result Data stays false and the loading state ends with no list.
             if (lst != null && lst.Count > 0)
             {
                 var i = 1;
@@ -70,11 +69,11 @@ namespace HealthCare.ViewModels.FileUser
                     else if (item.Normal == "false")
                         bthuong = "Bất Thường";
 
-                    // A null ConcludePlus throws here. Only the first <...> pair is cut out, and
+                    // A null ConcludePlus is kept as null. Only the first <...> pair is cut out, and
                     // only when '<' is not at index 0, so "<b>x" stays unchanged. Example:
                     // "a<br>b" gives "a b".
-                    var map_1 = item.ConcludePlus.IndexOf('<');
-                    var map_2 = item.ConcludePlus.IndexOf('>');
+                    var map_1 = item.ConcludePlus?.IndexOf('<') ?? -1;
+                    var map_2 = item.ConcludePlus?.IndexOf('>') ?? -1;
                     if (map_1 > 0 && map_2 > 0)
                     {
                         conclu = item.ConcludePlus.Substring(0, map_1) + " " + item.ConcludePlus.Substring(map_2 + 1);
@@ -85,9 +84,9 @@ namespace HealthCare.ViewModels.FileUser
                     i += 1;
                 }
                 lamSangViews = list_data;
-                Load = false;
                 Data = true;
             }
+            Load = false;
         }
         #endregion
         public class LamSangView
