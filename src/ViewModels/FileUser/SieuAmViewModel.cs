@@ -1,4 +1,5 @@
 using CommunityToolkit.Maui.Alerts;
+using Microsoft.Maui.ApplicationModel;
 using Microsoft.Maui.Networking;
 using Newtonsoft.Json;
 using HealthCare.Models;
@@ -49,10 +50,17 @@ namespace HealthCare.ViewModels.FileUser
         public ICommand DetailCommand { get; set; }
         public SieuAmViewModel()
         {
-            // Fire-and-forget: an exception thrown inside InitList is never observed, and the page
-            // simply stays in its loading state.
-            Task.Run(async () => {
-                await InitList();
+            // Runs on the UI thread; an exception thrown inside InitList is logged and loading ends.
+            MainThread.BeginInvokeOnMainThread(async () => {
+                try
+                {
+                    await InitList();
+                }
+                catch (Exception ex)
+                {
+                    System.Diagnostics.Debug.WriteLine(ex);
+                    Load = false;
+                }
             });
             BackCommand = new Command(async () =>
             {
@@ -138,9 +146,12 @@ namespace HealthCare.ViewModels.FileUser
                 // The list is replaced as a whole, so the binding receives one change notification
                 // after every record is built.
                 sieuAmViews = list_data_tam;
-                // When the service returns no records, these flags are never reset, so Load stays
-                // true and Data false.
+                // When the service returns no records, only Load is reset and Data stays false.
                 Data = true;
+                Load = false;
+            }
+            else
+            {
                 Load = false;
             }
         }
