@@ -1,6 +1,7 @@
 using CommunityToolkit.Maui.Alerts;
 using HealthCare.Models;
 using HealthCare.Services.HistoryVisit;
+using Microsoft.Maui.ApplicationModel;
 using Microsoft.Maui.Networking;
 using Newtonsoft.Json;
 using System;
@@ -62,7 +63,7 @@ namespace HealthCare.ViewModels.FileUser
         {
             if (Connectivity.Current.NetworkAccess != NetworkAccess.Internet)
             {
-                await Application.Current.MainPage.DisplaySnackbar("Vui lòng kết nối mạng", null, "OK", null, null, default);
+                await MainThread.InvokeOnMainThreadAsync(() => Application.Current.MainPage.DisplaySnackbar("Vui lòng kết nối mạng", null, "OK", null, null, default));
                 return;
             }
             Load = true;
