@@ -488,14 +488,10 @@ namespace HealthCare.ViewModels.Main
                 string p = await mainService.Get_Info_App_AppleStore();
                 if (p != null)
                 {
-                    // Substring(2) drops the first two characters and parses the remainder as one
-                    // integer. For example, "1.25" becomes 25 and "1.30" becomes 30, so 25 < 30
-                    // opens the store. Anything before the third character is never compared, and
-                    // a remainder with another dot or fewer than two characters makes the parse
-                    // throw.
-                    int versionApp = int.Parse(AppInfo.VersionString.Substring(2));
-                    int apple = int.Parse(p.Substring(2));
-                    if (versionApp < apple)
+                    // Both strings are parsed as full versions and compared part by part, with
+                    // missing parts counting as zero. For example, "1.25" against "1.30" opens the
+                    // store. A string that does not parse as a version opens nothing.
+                    if (Is_Newer_Version(AppInfo.VersionString, p))
                     {
                         Uri uri = new Uri("https://apps.apple.com/app/id<APP_STORE_ID>");
                         await Browser.Default.OpenAsync(uri, BrowserLaunchMode.SystemPreferred);
@@ -507,17 +503,24 @@ namespace HealthCare.ViewModels.Main
                 string p = await mainService.Get_Info_App_CHPlay();
                 if (p != null)
                 {
-                    int versionApp = int.Parse(AppInfo.VersionString.Substring(2));
-                    // Same two-character cut as on iOS, applied to the Play Store value, despite
-                    // the variable name.
-                    int apple = int.Parse(p.Substring(2));
-                    if (versionApp < apple)
+                    // Same comparison as on iOS, applied to the Play Store value.
+                    if (Is_Newer_Version(AppInfo.VersionString, p))
                     {
                         Uri uri = new Uri("https://play.google.com/store/apps/details?id=<PLAY_STORE_APP_ID>");
                         await Browser.Default.OpenAsync(uri, BrowserLaunchMode.SystemPreferred);
                     }
                 }
             }    
+        }
+        private static bool Is_Newer_Version(string installed, string store)
+        {
+            if (!Version.TryParse(installed, out Version a) || !Version.TryParse(store, out Version b))
+            {
+                return false;
+            }
+            a = new Version(a.Major, a.Minor, Math.Max(a.Build, 0), Math.Max(a.Revision, 0));
+            b = new Version(b.Major, b.Minor, Math.Max(b.Build, 0), Math.Max(b.Revision, 0));
+            return a < b;
         }
     }
 }
