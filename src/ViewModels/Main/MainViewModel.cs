@@ -7,6 +7,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Windows.Input;
+using Microsoft.Maui.ApplicationModel;
 using Application = Microsoft.Maui.Controls.Application;
 
 namespace HealthCare.ViewModels.Main
@@ -187,7 +188,7 @@ namespace HealthCare.ViewModels.Main
         private AccountService accountService = new ();
         /// <summary>
         /// Init runs on a thread-pool task that nothing awaits, so the properties fill in after the
-        /// constructor returns, and any exception thrown there is not observed here.
+        /// constructor returns, and any exception thrown there is shown in an alert.
         /// </summary>
         public MainViewModel()
         {
@@ -195,7 +196,14 @@ namespace HealthCare.ViewModels.Main
             // Initialize Main
             Task.Run(async () =>
             {
-                await Init();
+                try
+                {
+                    await Init();
+                }
+                catch (Exception ex)
+                {
+                    await MainThread.InvokeOnMainThreadAsync(() => Application.Current.MainPage.DisplayAlert("Thông báo", ex.Message, "Ok"));
+                }
             });
 
             // Update Patient Health
@@ -224,11 +232,14 @@ namespace HealthCare.ViewModels.Main
                     this.SDT = patient.Phone;
                     this.Dia_chi = patient.Address;
                     //Avatar
-                    MemoryStream stream_img = new MemoryStream(Convert.FromBase64String(patient.Avatar.Substring(23)));
+                    if (!string.IsNullOrEmpty(patient.Avatar) && patient.Avatar.Length > 23)
+                    {
+                        MemoryStream stream_img = new MemoryStream(Convert.FromBase64String(patient.Avatar.Substring(23)));
 
-                    // The factory returns the same stream every time, so if the image is read more
-                    // than once, later reads start at the stream's end position.
-                    this.Avatar = ImageSource.FromStream(() => { return stream_img; });
+                        // The factory returns the same stream every time, so if the image is read more
+                        // than once, later reads start at the stream's end position.
+                        this.Avatar = ImageSource.FromStream(() => { return stream_img; });
+                    }
 
                 }
             // When this fetch returns a record, its name, birthday, ID card and phone overwrite
