@@ -140,8 +140,7 @@ namespace HealthCare.ViewModels.News
                 foreach (string valueJSON in jjj)
                 {
                     var obj = JsonConvert.DeserializeObject<EventNewInfo>(valueJSON);
-                    // An item with no icon does not clear Icon_Banner, so it takes the image
-                    // decoded for the previous item, or from an earlier load.
+                    // An item with no icon clears Icon_Banner, so it is shown without an image.
                     if (!string.IsNullOrEmpty(obj.Icon))
                     {
                         // Keeps the text after the first comma so that a data-URI prefix is
@@ -149,6 +148,10 @@ namespace HealthCare.ViewModels.News
                         int index = obj.Icon.IndexOf(",");
                         var hinhanh = obj.Icon.Substring(index + 1);
                         Icon_Banner = Convert.FromBase64String(hinhanh);
+                    }
+                    else
+                    {
+                        Icon_Banner = null;
                     }
                     list_banner_tam.Add(new Main2ViewModel.Banner
                     {
@@ -190,12 +193,16 @@ namespace HealthCare.ViewModels.News
                 var obj = JsonConvert.DeserializeObject<EventNewInfo>(valueJSON);
                 if(obj.EventGroupID == id)
                 {
-                    // As in InitList, an item without an icon reuses the image decoded before it.
+                    // As in InitList, an item without an icon is shown without an image.
                     if (!string.IsNullOrEmpty(obj.Icon))
                     {
                         int index = obj.Icon.IndexOf(",");
                         var hinhanh = obj.Icon.Substring(index + 1);
                         Icon_Banner = Convert.FromBase64String(hinhanh);
+                    }
+                    else
+                    {
+                        Icon_Banner = null;
                     }
                     list_banner_tam.Add(new Main2ViewModel.Banner
                     {
