@@ -31,7 +31,7 @@ namespace HealthCare.Services.Account
             string json = JsonConvert.SerializeObject(obj);
 
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
-            if (result.Data != null)
+            if (result.Data != null && result.Data.Count > 0)
             {
                 ADM_Patients_Info data = JsonConvert.DeserializeObject<ADM_Patients_Info>(result.Data[0]);
                 return data;

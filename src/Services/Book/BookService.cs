@@ -318,7 +318,7 @@ namespace HealthCare.Services.Book
 
                 // Data[0].Length > 2 skips a reply whose first element is just an empty JSON array
                 // "[]".
-                if (GET_Data_Book.Data != null && GET_Data_Book.Data[0].Length > 2)
+                if (GET_Data_Book.Data != null && GET_Data_Book.Data.Count > 0 && GET_Data_Book.Data[0].Length > 2)
                 {
                     foreach (var item in GET_Data_Book.Data)
                     {

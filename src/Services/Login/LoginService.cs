@@ -380,7 +380,7 @@ namespace HealthCare.Services.Login
             string j_api = getWay.url + "Patients_Visit/GetBmiInfoByValue?bmivalue=" + bmivalue;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
-            if (result.Data != null)
+            if (result.Data != null && result.Data.Count > 0)
             {
                 var obj = JsonConvert.DeserializeObject<BmiInfoByValue>(result.Data[0]);
                 return obj.Name;
@@ -397,7 +397,7 @@ namespace HealthCare.Services.Login
             string j_api = getWay.url + "Patients_Info/CheckPatientInfoMB?key=" + sdt;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
-            if (result.Data != null )
+            if (result.Data != null && result.Data.Count > 0)
             {
                 return result.Data[0];
             }

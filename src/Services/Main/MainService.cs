@@ -49,7 +49,7 @@ namespace HealthCare.Services.Main
             string j_api = getWay.url + "Patients_Info/GetByPatientsCodeMB?key=" + data_user[0].UserName;
             var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
             Result_ApiReposive<string> result = await MainFunction<OPD_Patients_Info>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
-            if (result.Data != null)
+            if (result.Data != null && result.Data.Count > 0)
             {
                 var obj = JsonConvert.DeserializeObject<OPD_Patients_Info>(result.Data[0]);
                 return obj;
