@@ -234,9 +234,9 @@ namespace HealthCare.ViewModels.Account
         #endregion
         public MedicalCardViewModel(List<string> list_data)
         {
-            // Loading runs on a thread pool thread and is not awaited, so the page can appear
+            // Loading is queued on the UI thread and is not awaited, so the page can appear
             // before its properties are set.
-            _ = Task.Run(async () => { await InitList(list_data); });
+            MainThread.BeginInvokeOnMainThread(async () => { await InitList(list_data); });
 
             BackCommand = new Command(async () =>
             {

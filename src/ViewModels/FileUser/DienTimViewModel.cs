@@ -63,9 +63,8 @@ namespace HealthCare.ViewModels.FileUser
         public ICommand BackCommand { get; set; }
         public DienTimViewModel()
         {
-            // Loading runs on a thread-pool thread, so the properties below are set off the UI
-            // thread. Any exception is lost inside the unobserved task.
-            Task.Run(async () => { await InitList(); });
+            // Loading runs on the UI thread, so the properties below are set there.
+            MainThread.BeginInvokeOnMainThread(async () => { await InitList(); });
             BackCommand = new Command(async () => { await Application.Current.MainPage.Navigation.PopAsync(); });
         }
         private async Task InitList()

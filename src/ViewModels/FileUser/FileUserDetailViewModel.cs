@@ -46,12 +46,12 @@ namespace HealthCare.ViewModels.FileUser
         public ICommand BackCommand { get; set; }
         #endregion
         /// <summary>
-        /// The load starts on a background task and is not awaited, so the page can appear before
+        /// The load is queued on the UI thread and is not awaited, so the page can appear before
         /// the bound flags and lists are set.
         /// </summary>
         public FileUserDetailViewModel(string visit_code,string id_visit ,string url,string header)
         {
-            Task.Run(async () =>
+            MainThread.BeginInvokeOnMainThread(async () =>
             {
                 await InitList(visit_code, id_visit, url, header);
             });

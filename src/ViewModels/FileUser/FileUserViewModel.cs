@@ -36,7 +36,7 @@ namespace HealthCare.ViewModels.FileUser
         /// Every set of Tim starts a search that is not awaited, but the search reads Ngay, not
         /// Tim.
         /// </summary>
-        public DateTime Tim { get => tim; set { SetProperty(ref tim, value); Task.Run(async () =>
+        public DateTime Tim { get => tim; set { SetProperty(ref tim, value); MainThread.BeginInvokeOnMainThread(async () =>
         {
                 await Search();
         }); } }
@@ -61,7 +61,7 @@ namespace HealthCare.ViewModels.FileUser
         public FileUserViewModel()
         {
             mainService = new MainService();
-            Task.Run(async () =>
+            MainThread.BeginInvokeOnMainThread(async () =>
             {
                 await InitList();
             });

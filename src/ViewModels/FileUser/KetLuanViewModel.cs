@@ -59,7 +59,7 @@ namespace HealthCare.ViewModels.FileUser
 
         public KetLuanViewModel()
         {
-            Task.Run(async () =>
+            MainThread.BeginInvokeOnMainThread(async () =>
             {
                 await InitList();
             });
