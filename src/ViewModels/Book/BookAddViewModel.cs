@@ -462,9 +462,9 @@ namespace HealthCare.ViewModels.Book
                     var cmin = item.BookingTime.Substring(14, 2);
                     var check = item.BookingTime.Substring(17, 2);
                     // Converts the 12-hour value to 24-hour; e.g. "03" with PM becomes 15. A PM
-                    // hour of 12 gives 24.
+                    // hour of 12 stays 12.
                     var chh = ch.Substring(0, 1) == "0" ? ch.Substring(1) : ch;
-                    chh = check == "AM" ? chh : (int.Parse(chh) + 12).ToString();
+                    chh = check == "AM" || chh == "12" ? chh : (int.Parse(chh) + 12).ToString();
 
                     Chonngay = DateTime.ParseExact(cd + "/" + cm + "/" + cy, "MM/dd/yyyy", null);
                     Chongio = TimeSpan.Parse(chh + ":" + cmin);
