@@ -1,4 +1,4 @@
-// The account pages (C0-C9) through their view models as the pages join them, against the clinic server stand-in.
+// The account pages through their view models as the pages join them, against the clinic server stand-in.
 using HealthCare.Models;
 using HealthCare.Services.Account;
 using HealthCare.ViewModels.Account;
@@ -23,7 +23,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C0_HeaderAndMenuOpenTheAccountPages()
+        public async Task HeaderAndMenuOpenTheAccountPages()
         {
             var vm = await Menu();
             Assert.Equal("Nguyễn Văn An", vm.Ho_Ten);
@@ -41,7 +41,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C1_PersonalInfoIsShownAndSaved()
+        public async Task PersonalInfoIsShownAndSaved()
         {
             var vm = Phone.Vm<AccountInfoViewModel>(Phone.AtRoot(() => new AccountInfoView()));
             Phone.Until(() => vm.Ho_Ten == "Nguyễn Văn An", "the profile");
@@ -54,7 +54,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C2_APickedPictureBecomesTheAvatar()
+        public async Task APickedPictureBecomesTheAvatar()
         {
             var bytes = new byte[] { 82, 73, 70, 70, 1, 2, 3, 4 };
             File.WriteAllBytes(picture, bytes);
@@ -71,7 +71,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C4_C5_AFamilyMemberIsFoundByPhoneAddedAndDeleted()
+        public async Task AFamilyMemberIsFoundByPhoneAddedAndDeleted()
         {
             var family = Phone.Vm<AddPeopleViewModel>(Phone.AtRoot(() => new AddPeopleView("101")));
             await HostPlatform.Run(() => family.Init("101"));
@@ -111,7 +111,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C6_C7_CardsShowTheirBillsAndServiceLines()
+        public async Task CardsShowTheirBillsAndServiceLines()
         {
             var menu = await Menu();
             var page = Phone.AtRoot(() => new MedicalCardView(menu.List_data_the_y_te));
@@ -149,7 +149,7 @@ namespace AppTests
         }
 
         [Fact]
-        public async Task C8_C9_PrescriptionsListNewestFirstAndOpenTheirDrugs()
+        public async Task PrescriptionsListNewestFirstAndOpenTheirDrugs()
         {
             var vm = Phone.Vm<DrugsViewModel>(Phone.AtRoot(() => new DrugsView()));
             Phone.Until(() => vm.Done_Load, "the prescriptions");

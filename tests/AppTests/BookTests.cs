@@ -1,4 +1,4 @@
-// Booking and doctor pages (D1-D10) through their view models, as the pages create and join them, on the
+// Booking and doctor pages through their view models, as the pages create and join them, on the
 // phone host's platform against the clinic server stand-in; then the booking rules they rest on.
 using System.Windows.Input;
 using HealthCare.Models;
@@ -23,7 +23,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D1_MyBookingsAreListedWithTheirStatus()
+        public void MyBookingsAreListedWithTheirStatus()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var seeded = Row(list, r => r.ID == 1);
@@ -32,7 +32,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D2_TheListIsFilteredByTheChosenDate()
+        public void TheListIsFilteredByTheChosenDate()
         {
             var list = Open<BookViewModel>(() => new BookView());
             Row(list, r => r.ID == 1);
@@ -44,7 +44,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D3_APersonalPackageAndACompanyPackageAreBooked()
+        public void APersonalPackageAndACompanyPackageAreBooked()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var day = Workday(1);
@@ -61,7 +61,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D4_D5_RelativesAreAddedListedAndRemoved()
+        public void RelativesAreAddedListedAndRemoved()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var add = Push<BookAddViewModel>(list.AddCommand);
@@ -79,7 +79,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D6_ABookingIsOpenedWithItsValuesAndChanged()
+        public void ABookingIsOpenedWithItsValuesAndChanged()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var day = Workday(2);
@@ -96,7 +96,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D6_ABookingWithRelativesIsChangedWithoutResendingThem()
+        public void ABookingWithRelativesIsChangedWithoutResendingThem()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var day = Workday(3);
@@ -121,7 +121,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D7_ABookingIsCancelled()
+        public void ABookingIsCancelled()
         {
             var list = Open<BookViewModel>(() => new BookView());
             var day = Workday(2);
@@ -136,7 +136,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void D8_D9_D10_ADoctorIsListedShownAndBooked()
+        public void ADoctorIsListedShownAndBooked()
         {
             var doctors = Open<ListDoctorViewModel>(() => new ListDoctorView());
             Phone.Until(() => doctors.Show_List_BS && !doctors.Load);

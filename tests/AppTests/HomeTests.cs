@@ -42,7 +42,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B1_HomeShowsGreetingLastBmiTilesNewsSpecialtiesAndDoctors()
+        public void HomeShowsGreetingLastBmiTilesNewsSpecialtiesAndDoctors()
         {
             var home = Home();
             Assert.IsType<MainView2>(Phone.Current);
@@ -61,7 +61,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B3_BmiHistoryListsEveryVisitWithItsOwnCategory()
+        public void BmiHistoryListsEveryVisitWithItsOwnCategory()
         {
             var home = Home();
             Phone.Do(home.BMICommand);
@@ -81,7 +81,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B4_NewsByGroupAndANewsItemsContent()
+        public void NewsByGroupAndANewsItemsContent()
         {
             var home = Home();
             Phone.Do(home.ListBanner_Command);
@@ -114,7 +114,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B5_SpecialtyOpensItsDescription()
+        public void SpecialtyOpensItsDescription()
         {
             var home = Home();
             var specialty = home.List_CK.First(c => c.Ten_Chuyen_Khoa == "Nội tổng quát");
@@ -127,7 +127,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B7_HotlineListsTheLinesAndDialsTheOneTapped()
+        public void HotlineListsTheLinesAndDialsTheOneTapped()
         {
             var home = Home();
             Phone.Do(home.Popup_Lien_He);
@@ -143,7 +143,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B8_ServicePackagesDetailAndDescription()
+        public void ServicePackagesDetailAndDescription()
         {
             var home = Home();
             Phone.Do(home.SelectedCommand, home.SelectList.Single(s => s.Id == 3));
@@ -169,7 +169,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void B10_HealthHistoryFormLoadsAndSavesItsUpdate()
+        public void HealthHistoryFormLoadsAndSavesItsUpdate()
         {
             Phone.SignedIn(server);
             Phone.Command("tab 4");
@@ -189,7 +189,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void F2_NotificationPageSendsATestPushToThisDevice()
+        public void NotificationPageSendsATestPushToThisDevice()
         {
             Phone.SignedIn(server);
             Phone.Command("tab 3");

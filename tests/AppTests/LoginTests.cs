@@ -36,7 +36,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A1_LoginRefusesEmptyFieldsAndAWrongPasswordThenOpensTheShell()
+        public void LoginRefusesEmptyFieldsAndAWrongPasswordThenOpensTheShell()
         {
             Phone.Start();
             var vm = Phone.Vm<LoginViewModel>();
@@ -57,7 +57,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A2_FirstLoginAsksForANewPasswordThenLogsInWithIt()
+        public void FirstLoginAsksForANewPasswordThenLogsInWithIt()
         {
             Phone.Start();
             var vm = Phone.Vm<LoginViewModel>();
@@ -79,7 +79,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A3_RegisterGoesThroughPhoneOtpAndPasswordSteps()
+        public void RegisterGoesThroughPhoneOtpAndPasswordSteps()
         {
             const string phone = "0933000111";
             Phone.Start();
@@ -111,7 +111,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A4_ForgotPasswordSetsANewOneThroughAnOtp()
+        public void ForgotPasswordSetsANewOneThroughAnOtp()
         {
             const string phone = "0933000222";
             Account(phone, "cu1234").GetAwaiter().GetResult();
@@ -141,7 +141,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A5_ShowHidePasswordTogglesTheMaskAndItsIcon()
+        public void ShowHidePasswordTogglesTheMaskAndItsIcon()
         {
             Phone.Start();
             var vm = Phone.Vm<LoginViewModel>();
@@ -156,7 +156,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void C3_ChangePasswordFromTheAccountMenu()
+        public void ChangePasswordFromTheAccountMenu()
         {
             const string phone = "0933000333";
             Account(phone, "cu5678").GetAwaiter().GetResult();
@@ -178,7 +178,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void A7_LogOutFromTheAccountMenuReturnsToTheLoginPage()
+        public void LogOutFromTheAccountMenuReturnsToTheLoginPage()
         {
             Phone.SignedIn(server);
             Phone.Command("tab 2");

@@ -1,4 +1,4 @@
-// The medical record pages (E1-E9) through their view models as the pages join them, against the clinic server stand-in.
+// The medical record pages through their view models as the pages join them, against the clinic server stand-in.
 using HealthCare.ViewModels.FileUser;
 using HealthCare.Views.FileUser;
 using PhoneHost;
@@ -33,7 +33,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E1_VisitsAreListedFromTheLoginsHistory()
+        public void VisitsAreListedFromTheLoginsHistory()
         {
             var (_, vm) = Visits();
             var visit = vm.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001");
@@ -43,7 +43,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E2_TheDatePickedFiltersTheVisits()
+        public void TheDatePickedFiltersTheVisits()
         {
             var (page, vm) = Visits();
             HostPlatform.Run(() => page.GetVisualTreeDescendants().OfType<DatePicker>().Single().Date = new DateTime(2024, 4, 2));
@@ -58,7 +58,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E3_AVisitShowsOneButtonPerResultGroupOrItsImages()
+        public void AVisitShowsOneButtonPerResultGroupOrItsImages()
         {
             var (_, visits) = Visits();
             Phone.Do(visits.DetailCommand, visits.ReminderList.Single(v => v.Ma_Benh_An == "KB240315001"));
@@ -81,7 +81,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E4_TheClinicalExamIsLoadedByItsPage()
+        public void TheClinicalExamIsLoadedByItsPage()
         {
             var vm = Phone.Vm<LamSangViewModel>(Group<LamSangView>("Lâm Sàng"));
             Phone.Until(() => vm.Data, "the clinical items");
@@ -92,7 +92,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E5_UltrasoundListsItsResultAndOpensItsImages()
+        public void UltrasoundListsItsResultAndOpensItsImages()
         {
             var vm = Phone.Vm<SieuAmViewModel>(Group<SieuAmView>("Siêu Âm"));
             Phone.Until(() => vm.Data, "the ultrasound results");
@@ -109,7 +109,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E6_TheEcgShowsItsResult()
+        public void TheEcgShowsItsResult()
         {
             var page = Group<DienTimView>("Điện Tim");
             var vm = Phone.Vm<DienTimViewModel>(page);
@@ -121,7 +121,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E7_TheXrayFilmOpensInTheLauncher()
+        public void TheXrayFilmOpensInTheLauncher()
         {
             var vm = Phone.Vm<XQuangViewModel>(Group<XQuangView>("X-Quang"));
             Phone.Until(() => vm.Data, "the X-ray results");
@@ -134,7 +134,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E8_LabResultsHideDisabledTestsAndColourAbnormalOnes()
+        public void LabResultsHideDisabledTestsAndColourAbnormalOnes()
         {
             var vm = Phone.Vm<XetNghiemViewModel>(Group<XetNghiemView>("Xét Nghiệm"));
             Phone.Until(() => vm.Data, "the lab results");
@@ -145,7 +145,7 @@ namespace AppTests
         }
 
         [Fact]
-        public void E9_TheConclusionShowsThePatientTheSignatureAndTheFindings()
+        public void TheConclusionShowsThePatientTheSignatureAndTheFindings()
         {
             var vm = Phone.Vm<KetLuanViewModel>(Group<KetLuanView>("Kết Luận"));
             Phone.Until(() => vm.Data, "the conclusion");
