@@ -73,8 +73,8 @@ namespace HealthCare.Data
             List_Data_Book_Table item = new List_Data_Book_Table();
             item.ID = data.ID;
             item.BookingTime = data.BookingTime;
-            // First 10 characters as the date key; for a value of the form yyyy-MM-ddTHH:mm, that
-            // gives yyyy-MM-dd.
+            // First 10 characters as the date key; for a value of the form dd/MM/yyyy hh:mm AM,
+            // that gives dd/MM/yyyy.
             item.BookingDate = data.BookingTime.Substring(0, 10);
             item.FullName = data.FullName;
             item.CreateDate = data.CreateDate;

@@ -88,8 +88,7 @@ namespace HealthCare.ViewModels.Account
                         Prescription_Detail_Info item = JsonConvert.DeserializeObject<Prescription_Detail_Info>(record);
                         // A name like "X - Drug<tag>" yields "Drug": text starts two characters
                         // after the first '-' and ends before the first '<'. For "A - Para<b>",
-                        // indexOf1 is 1, indexOf2 is 8, giving Substring(3, 5) = "Para<" minus
-                        // nothing, i.e. "Para<"'s first 5 chars up to index 8.
+                        // indexOf1 is 2 and indexOf2 is 8, giving Substring(4, 4) = "Para".
                         int indexOf1 = item.Product_Name.IndexOf("-");
                         int indexOf2 = item.Product_Name.IndexOf("<");
                         // A name with neither character is kept whole; with only one of them, or

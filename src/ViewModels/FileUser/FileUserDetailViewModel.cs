@@ -191,8 +191,8 @@ namespace HealthCare.ViewModels.FileUser
                             // whole string.
                             var index = item.Content.IndexOf(",");
                             var con = item.Content.Substring(index + 1);
-                            // Throws FormatException if the rest is not valid base64, and the
-                            // exception ends the unobserved load task.
+                            // Throws FormatException if the rest is not valid base64; nothing
+                            // catches it, so it ends the load.
                             lst.Add(Convert.FromBase64String(con));
                         }
                     }

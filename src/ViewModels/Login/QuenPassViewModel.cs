@@ -367,9 +367,9 @@ namespace HealthCare.ViewModels.Login
                     
                         int number;
 
-                        // Ten digits fit in an int only up to 2147483647, so most 10-digit
-                        // numbers, for example 0912345678 or 3000000000, fail here and are
-                        // rejected.
+                        // Ten digits fit in an int only up to 2147483647, so a number such as
+                        // 3000000000 fails here and is rejected, while one starting with 0,
+                        // such as 0912345678, passes.
                         if (int.TryParse(this.SDT, out number))
                         {
                             check_phone = true;

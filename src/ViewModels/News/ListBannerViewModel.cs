@@ -32,8 +32,8 @@ namespace HealthCare.ViewModels.News
         private bool load;
         private bool data;
         /// <summary>
-        /// Holds the most recently decoded banner image and is shared by all rows built in one
-        /// pass.
+        /// Holds the banner image decoded for the row being built, or null when that row has no
+        /// icon.
         /// </summary>
         private byte[] icon_banner;
         private IList<Group> list_group;
