@@ -33,8 +33,7 @@ namespace HealthCare.Services.Account
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
             if (result.Data != null && result.Data.Count > 0)
             {
-                ADM_Patients_Info data = JsonConvert.DeserializeObject<ADM_Patients_Info>(result.Data[0]);
-                return data;
+                return JsonConvert.DeserializeObject<ADM_Patients_Info>(result.Data[0]);
             }
             return null;
         }
@@ -54,8 +53,7 @@ namespace HealthCare.Services.Account
             Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json);
             if (result.Data != null && result.Data.Count > 0)
             {
-                Patient_Info_ById data = JsonConvert.DeserializeObject<Patient_Info_ById>(result.Data[0]);
-                return data;
+                return JsonConvert.DeserializeObject<Patient_Info_ById>(result.Data[0]);
             }
             return null;
         }
@@ -100,8 +98,7 @@ namespace HealthCare.Services.Account
             string json_main = JsonConvert.SerializeObject(obj);
 
 
-            Result_ApiReposive<string> result = null;
-            result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
+            Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
 
             if (result == null)
             {
@@ -171,8 +168,7 @@ namespace HealthCare.Services.Account
                 string json_main = JsonConvert.SerializeObject(obj);
 
 
-                Result_ApiReposive<string> result = null;
-                result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
+                Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", result_get_way.header, json_main);
 
                 if (result == null)
                 {

@@ -24,8 +24,7 @@ namespace HealthCare.Services.Account
 
             if (result.Data != null && result.Data.Count > 0)
             {
-                MedicalCard_Old data = JsonConvert.DeserializeObject<MedicalCard_Old>(result.Data[0]);
-                return data;
+                return JsonConvert.DeserializeObject<MedicalCard_Old>(result.Data[0]);
             }
             return null;
         }

@@ -126,7 +126,7 @@ namespace HealthCare.Services.Book
                     data_input1.Note = info.DescriptionHealth;
                     // Relative is true when the server returned any Relatives value at all,
                     // whatever that value is.
-                    data_input1.Relative = info.Relatives.HasValue ? true : false;
+                    data_input1.Relative = info.Relatives.HasValue;
                     data_input1.Type = VisitTypeID(data_input.info.Type);
                     // Package bookings are recorded as status 2 with a confirmed label. Other
                     // bookings get status 1 with an empty label.
@@ -324,7 +324,6 @@ namespace HealthCare.Services.Book
                     {
                         // Each element is a JSON list, and only its first relative is kept.
                         List<Info_Nguoi_Than_Put> data_book = JsonConvert.DeserializeObject<List<Info_Nguoi_Than_Put>>(item);
-                        Booking_Info_Relative infor = new Booking_Info_Relative();
                         Info_Nguoi_Than infor1 = new Info_Nguoi_Than();
                         infor1.Id = data_book[0].ID;
                         infor1.fullName = data_book[0].FullName;

@@ -35,7 +35,7 @@ namespace HealthCare.Services.HistoryVisit
                 // Mess, and the old cache is kept.
                 if (!string.IsNullOrEmpty(header) && !string.IsNullOrEmpty(visit_code) && !string.IsNullOrEmpty(url))
                 {
-                    string api = url + "IMG_Info_Detail/GetImgDetailByVisitCode?visitcode=" + visit_code; ;
+                    string api = url + "IMG_Info_Detail/GetImgDetailByVisitCode?visitcode=" + visit_code;
                     string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
                     Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", header, Data_api);
                     if (data != null && data.Data != null)

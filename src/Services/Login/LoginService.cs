@@ -25,8 +25,7 @@ namespace HealthCare.Services.Login
         public async Task<List<History_Visit_Data>> GetData_Info_Login_Async()
         {
             loginDatabase = new LoginDatabase();
-            var data =  await loginDatabase.GetDatas_History_Visit_Async();
-            return data;
+            return await loginDatabase.GetDatas_History_Visit_Async();
         }
         public async Task<History_Visit_Data> GetLast_Item_History_Visit_Async()
         {
@@ -121,8 +120,7 @@ namespace HealthCare.Services.Login
                     }
                     else
                     {
-                        string rs = "";
-                        rs = MainFunction.SetMsgLogin(data.Message);
+                        string rs = MainFunction.SetMsgLogin(data.Message);
                         result_mess.Code = 1;
                         result_mess.Mess = rs;
                     }

@@ -51,8 +51,7 @@ namespace HealthCare.Services.Main
             Result_ApiReposive<string> result = await MainFunction<OPD_Patients_Info>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
             if (result.Data != null && result.Data.Count > 0)
             {
-                var obj = JsonConvert.DeserializeObject<OPD_Patients_Info>(result.Data[0]);
-                return obj;
+                return JsonConvert.DeserializeObject<OPD_Patients_Info>(result.Data[0]);
             }
             else
             {
@@ -61,7 +60,7 @@ namespace HealthCare.Services.Main
         }
         public async Task<string> Get_Info_App_AppleStore()
         {
-            Uri theUri = new Uri(string.Format("https://itunes.apple.com/vn/lookup?bundleId=com.example.healthapp", string.Empty));
+            Uri theUri = new Uri("https://itunes.apple.com/vn/lookup?bundleId=com.example.healthapp");
             using (HttpClient client = new HttpClient())
             {
                 HttpResponseMessage response = await client.GetAsync(theUri);

@@ -17,7 +17,7 @@ namespace HealthCare.Services.MedicalSpecialist
 		{
 			APIGetWay aPIGetWay = new APIGetWay();
 			GetWayResult getWay = await aPIGetWay.GetURL("BIR", "");
-			string j_api = getWay.url + String.Format("Specialist_Info/GetTableSpecialist_MB");
+			string j_api = getWay.url + "Specialist_Info/GetTableSpecialist_MB";
 			var param = JsonConvert.SerializeObject(new APIObject { url = j_api, json = "" });
 			Result_ApiReposive<string> result = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, param);
 			if (result != null && result.Data != null && result.Data.Count > 0)

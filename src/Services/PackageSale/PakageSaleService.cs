@@ -22,7 +22,7 @@ namespace HealthCare.Services.PackageSale
         {
             APIGetWay apigetway = new APIGetWay();
             GetWayResult Methods = await apigetway.GetURL("BIR");
-            string url = Methods.url + string.Format($"PackageSale_Info/GetPackageSaleList");
+            string url = Methods.url + "PackageSale_Info/GetPackageSaleList";
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
             Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);

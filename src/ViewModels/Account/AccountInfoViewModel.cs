@@ -145,7 +145,7 @@ namespace HealthCare.ViewModels.Account
                     // DateTime.ToString never yields an empty string, so the issue date is always
                     // sent, even when it is still today's default.
                     model.isuseDateCard = !string.IsNullOrEmpty(Ngay_Cap.ToString()) ?Ngay_Cap.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture):"";
-                    model.birthday = Ngay_Sinh.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture); ;
+                    model.birthday = Ngay_Sinh.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture);
                     // "Nữ " carries a trailing space; Init matches the same string when reading it
                     // back, so both must change together.
                     model.sex = Nam ? "Nam" : "Nữ ";
@@ -189,13 +189,13 @@ namespace HealthCare.ViewModels.Account
                     SDT = model.Phone;
                     // Exactly one of Nam and Nu is set only for the two known strings; any other
                     // value leaves both false.
-                    Nam = model.Sex == "Nam" ? true : false;
-                    Nu = model.Sex == "Nữ " ? true : false;
+                    Nam = model.Sex == "Nam";
+                    Nu = model.Sex == "Nữ ";
                     // An empty birthday falls back to today, which Cap_Nhat then reports as
                     // unchosen; day/month/year text is read first, and any other text is read
                     // with the current culture, which throws on text it cannot read.
-                    Ngay_Sinh = !string.IsNullOrEmpty(model.Birthday) ? ParseDate(model.Birthday.ToString()) : date;
-                    Ngay_Cap = !string.IsNullOrEmpty(model.IsuseDateCard) ? ParseDate(model.IsuseDateCard.ToString()) : date;
+                    Ngay_Sinh = !string.IsNullOrEmpty(model.Birthday) ? ParseDate(model.Birthday) : date;
+                    Ngay_Cap = !string.IsNullOrEmpty(model.IsuseDateCard) ? ParseDate(model.IsuseDateCard) : date;
                     Email= model.Email;
                 }
             }

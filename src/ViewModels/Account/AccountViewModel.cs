@@ -206,13 +206,13 @@ namespace HealthCare.ViewModels.Account
                     // never blank for a known patient.
                     this.Ho_Ten = String.IsNullOrEmpty(_patients_Info.FullName) ? _patients_Info.Phone : _patients_Info.FullName;
                     this.Ma_BN = String.IsNullOrEmpty(_patients_Info.UserName) ? "" : _patients_Info.UserName;
-                    this.Id_Patient = String.IsNullOrEmpty(_patients_Info.IdPatitentsClient) ? "0" : _patients_Info.IdPatitentsClient.ToString();
+                    this.Id_Patient = String.IsNullOrEmpty(_patients_Info.IdPatitentsClient) ? "0" : _patients_Info.IdPatitentsClient;
                     this.Id_Patient_ADM = _patients_Info.ID.ToString();
                     // Card data needs the client patient id, then the PatientsCode from that
                     // record; if either lookup fails Co_data_the_y_te keeps its previous value.
                     if (!String.IsNullOrEmpty(_patients_Info.IdPatitentsClient))
                     {
-                        Patient_Info_ById patient_info = await accountService.GetData_PatientInfo_IdPatient_Client(_patients_Info.IdPatitentsClient.ToString());
+                        Patient_Info_ById patient_info = await accountService.GetData_PatientInfo_IdPatient_Client(_patients_Info.IdPatitentsClient);
                         if (patient_info != null)
                         {
                             List<string> list_data_the_y_te = await accountService.GetData_ListMedical_Info(patient_info.PatientsCode);

@@ -450,7 +450,7 @@ namespace HealthCare.ViewModels.Book
                 Duoc_Chinh_Sua = true;
                 bookService = new BookService();
                 var item = await bookService.GetItem_Book_Async(id_book);
-                if ((item != null))
+                if (item != null)
                 {
                     DescriptionHealth = item.DescriptionHealth;
                     // BookingTime is read by fixed positions as "dd/MM/yyyy hh:mm AM"; characters
@@ -470,9 +470,8 @@ namespace HealthCare.ViewModels.Book
                     Chongio = TimeSpan.Parse(chh + ":" + cmin);
                     // The package is matched by display name, so renaming a list entry stops it
                     // from being pre-selected.
-                    var chon_goi_kham = medicineReminderModels.FirstOrDefault(r => r.Ten_Loai_Kham == item.VisitName);
-                    Chon_Goi_Kham = chon_goi_kham;
-                    int gio_hien_tai = int.Parse(DateTime.Now.TimeOfDay.Hours.ToString());
+                    Chon_Goi_Kham = medicineReminderModels.FirstOrDefault(r => r.Ten_Loai_Kham == item.VisitName);
+                    int gio_hien_tai = DateTime.Now.TimeOfDay.Hours;
                     // Past bookings are read-only; Chonngay has no time part, so a booking earlier
                     // today also counts as past.
                     if (Chonngay < datenow)

@@ -105,7 +105,6 @@ namespace HealthCare.ViewModels.Book
                 await Microsoft.Maui.Controls.Application.Current.MainPage.DisplaySnackbar("Vui lòng kết nối mạng");
                 return;
             }
-            var medicineReminderModels = new List<MedicineReminderModel>();            
             await bookService.Delete_Book_Info();
             await bookService.Lay_Danh_Sach_Đat_Kham();
             ReminderList = new List<MedicineReminderModel>();

@@ -122,7 +122,7 @@ namespace HealthCare.ViewModels.FileUser
                             // Set again for every kept entry, so the last kept entry decides
                             // whether the English titles show. Song_Ngu is only ever set to true
                             // here, never reset.
-                            Show_Title_Eng = obj_kllk.Bilingual == "true" ? true : false;
+                            Show_Title_Eng = obj_kllk.Bilingual == "true";
                                 var adv = "";
                                 var conc = "";
 

@@ -122,8 +122,6 @@ namespace HealthCare.ViewModels.Login
             Done_Load = true;
 
 
-            UserGoogle userGoogle = new UserGoogle();
-
             // Login var Value is SDT and Password
             LoginCommand = new Command(async () =>
             {
@@ -166,7 +164,7 @@ namespace HealthCare.ViewModels.Login
                         else if (login_result.Mess == "NonAuthoritative")
                         {
                             await Application.Current.MainPage.DisplayAlert("Thông báo", "Để kích hoạt tài khoản.Bạn hãy tạo mật khẩu cho những lần đăng nhập kế tiếp", "Ok");
-                            var kich_Hoat = await loginService.Event_Active(this.SDT, this.Password);
+                            await loginService.Event_Active(this.SDT, this.Password);
                              await doctorService.GetListDoctor();
                             Application.Current.MainPage = new Views.Account.ChangePassView(false);
                         }

@@ -333,7 +333,7 @@ namespace HealthCare.ViewModels.Main
                 // before.
                 if (!string.IsNullOrEmpty(last_visit_data.BMI_Result))
                 {
-                    KetQua = await loginService.GetBmiInfoByValue(last_visit_data.BMI_Result); ;
+                    KetQua = await loginService.GetBmiInfoByValue(last_visit_data.BMI_Result);
                 }
             }
             List<SelectModel> selectList = new List<SelectModel>();

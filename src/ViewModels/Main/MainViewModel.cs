@@ -226,7 +226,7 @@ namespace HealthCare.ViewModels.Main
                     this.Ho_Ten = patient.FullName;
                     // DateTime.Parse uses the current culture, so a birthday string in another
                     // format throws instead of falling back to the empty string.
-                    this.Ngay_Sinh = !string.IsNullOrEmpty(patient.Birthday) ? DateTime.Parse(patient.Birthday.ToString()).ToShortDateString() : "";
+                    this.Ngay_Sinh = !string.IsNullOrEmpty(patient.Birthday) ? DateTime.Parse(patient.Birthday).ToShortDateString() : "";
                     this.Ma_BN = "Mã bệnh nhân " + patient.UserName;
                     this.CCCD = patient.IDCard;
                     this.SDT = patient.Phone;

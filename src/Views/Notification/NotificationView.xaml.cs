@@ -21,7 +21,6 @@ public partial class NotificationView : ContentPage
         InitializeComponent();
         WeakReferenceMessenger.Default.Register<PushNotificationReceived>(this, (r, m) =>
         {
-            var message = m.Value;
             NavigateToPage();
         });
         if(Preferences.ContainsKey("DeviceToken"))

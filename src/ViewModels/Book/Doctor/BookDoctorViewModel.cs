@@ -367,7 +367,7 @@ namespace HealthCare.ViewModels.Book.Doctor
                     SDT = info.Phone;
                     // An empty birthday falls back to today's date; a non-empty value must parse
                     // with DateTime.Parse or it throws.
-                    Ngay_Sinh = !String.IsNullOrEmpty(info.Birthday) ? DateTime.Parse(info.Birthday.ToString()).ToShortDateString() : DateTime.Now.ToShortDateString();
+                    Ngay_Sinh = !String.IsNullOrEmpty(info.Birthday) ? DateTime.Parse(info.Birthday).ToShortDateString() : DateTime.Now.ToShortDateString();
                     Sex = info.Sex;
                 }
 
