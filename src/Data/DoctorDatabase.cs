@@ -27,10 +27,7 @@ namespace HealthCare.Data
             Database = new SQLiteAsyncConnection(Constants.DatabasePath, Constants.Flags);
             await Database.CreateTableAsync<Data_Info_Doctor_Table>();
         }
-        /// <summary>
-        /// Despite the name, this clears the doctor table.
-        /// </summary>
-        public async Task Delete_List_Book_Data()
+        public async Task Delete_List_Doctor_Data()
         {
             await Init_Doctor_Info();
             await Database.DeleteAllAsync<Data_Info_Doctor_Table>();

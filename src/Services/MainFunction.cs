@@ -12,7 +12,7 @@ namespace HealthCare.Services
 {
     public class MainFunction<T>
     {
-        public static async Task<Result_ApiReposive<string>> CallApi(string link, string method, string hearder, string json )
+        public static async Task<Result_ApiReposive<string>> CallApi(string link, string method, string header, string json )
         {
             Result_ApiReposive< string> rstem = new Result_ApiReposive<string>();
             try
@@ -22,7 +22,7 @@ namespace HealthCare.Services
                 {
                     //2.Khai báo tham số
                     client.DefaultRequestHeaders.Accept.Clear();
-                    client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Basic", hearder);
+                    client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Basic", header);
                     client.DefaultRequestHeaders.Accept.Add(new MediaTypeWithQualityHeaderValue("application/json"));
                     //3.Gọi API theo kiểu truyền Get hay Post có Jobject
                     if (method == "GET")
@@ -50,7 +50,7 @@ namespace HealthCare.Services
             return rstem;
         }
     
-        public static async Task<Result_ApiReposive<T>> CallApi_T(string link, string method, string hearder, string json)
+        public static async Task<Result_ApiReposive<T>> CallApi_T(string link, string method, string header, string json)
         {
             Result_ApiReposive<T> rstem = new Result_ApiReposive<T>();
             try
@@ -60,7 +60,7 @@ namespace HealthCare.Services
                 {
                     //2.Khai báo tham số
                     client.DefaultRequestHeaders.Accept.Clear();
-                    client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Basic", hearder);
+                    client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Basic", header);
                     client.DefaultRequestHeaders.Accept.Add(new MediaTypeWithQualityHeaderValue("application/json"));
                     //3.Gọi API theo kiểu truyền Get hay Post có Jobject
                     if (method == "GET")

@@ -80,13 +80,13 @@ namespace HealthCare.Services.Account
         }
 
         // update Avatar
-        public async Task<string> UpdatePatientAvatar(string bass64_img)
+        public async Task<string> UpdatePatientAvatar(string base64_img)
         {
             List<User_Project_Data> data_user = await loginDatabase.GetItems_User_Project_Async();
 
             Data_Update_Avatar data_update_Avatar = new Data_Update_Avatar();
             data_update_Avatar.id = data_user[0].UserId;
-            data_update_Avatar.Avatar = "data:image/webp;base64," + bass64_img;
+            data_update_Avatar.Avatar = "data:image/webp;base64," + base64_img;
 
             string json = JsonConvert.SerializeObject(data_update_Avatar);
 

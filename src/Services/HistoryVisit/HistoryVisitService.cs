@@ -56,11 +56,11 @@ namespace HealthCare.Services.HistoryVisit
                 }
                 else
                 {
-                    GetWayResult c = await aPIGetWay.GetURL("OPD", "");
+                    GetWayResult getWay = await aPIGetWay.GetURL("OPD", "");
 
-                    string api = c.url + "Patients_Visit_Services/GetList_ByVisit?id_visit=" + id_visit;
+                    string api = getWay.url + "Patients_Visit_Services/GetList_ByVisit?id_visit=" + id_visit;
                     string Data_api = JsonConvert.SerializeObject(new APIObject { url = api, json = "" });
-                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", c.header, Data_api);
+                    Result_ApiReposive<string> data = await MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, Data_api);
                     // A 200 reply with an empty list and a 204 reply are both reported as Code 0
                     // with a not-found message. Only other codes give Code 1.
                     if (data != null && data.Code == 200)

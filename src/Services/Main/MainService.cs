@@ -19,18 +19,17 @@ namespace HealthCare.Services.Main
         public async Task<List<History_Visit_Data>> List_History_Visit()
         {
             mainDatabase = new MainDatabase();
-            var existingPerson = await mainDatabase.GetItems_BMI_Info_Async();
-            return existingPerson;
+            return await mainDatabase.GetItems_BMI_Info_Async();
         }
         public async Task<List<History_Visit_Data>> Search_History_Visit(string date)
         {
             mainDatabase = new MainDatabase();
             List<History_Visit_Data> rs = new List<History_Visit_Data>();
-            var existingPerson = await mainDatabase.GetItems_BMI_Info_Async();
+            var list_history_visit = await mainDatabase.GetItems_BMI_Info_Async();
 
-            if (existingPerson != null && existingPerson.Count > 0)
+            if (list_history_visit != null && list_history_visit.Count > 0)
             {
-                foreach (var item in existingPerson)
+                foreach (var item in list_history_visit)
                 {
                     if (item.Date == date)
                     {

@@ -29,11 +29,11 @@ namespace HealthCare.Services.Notifications
         public async Task Push_Notifications(string deviceToken)
         {
             APIGetWay apigetway = new APIGetWay();
-            GetWayResult Methods = await apigetway.GetURL("ADM");
-            string url = Methods.url + "Patients_Info/EventPushNotificationsMB?deviceToken=" + deviceToken;
+            GetWayResult getWay = await apigetway.GetURL("ADM");
+            string url = getWay.url + "Patients_Info/EventPushNotificationsMB?deviceToken=" + deviceToken;
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
+            await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, jsondata);
         }
     }
 }

@@ -21,11 +21,11 @@ namespace HealthCare.Services.PackageSale
         public async Task<List<string>> GetPackageSaleList()
         {
             APIGetWay apigetway = new APIGetWay();
-            GetWayResult Methods = await apigetway.GetURL("BIR");
-            string url = Methods.url + "PackageSale_Info/GetPackageSaleList";
+            GetWayResult getWay = await apigetway.GetURL("BIR");
+            string url = getWay.url + "PackageSale_Info/GetPackageSaleList";
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
+            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, jsondata);
 
             if (result != null && result.Data != null && result.Data.Count > 0)
             {
@@ -36,11 +36,11 @@ namespace HealthCare.Services.PackageSale
         public async Task<List<string>> GetPackageSaleBannerByPackageSaleId(string id)
         {
             APIGetWay apigetway = new APIGetWay();
-            GetWayResult Methods = await apigetway.GetURL("BIR");
-            string url = Methods.url + string.Format($"PackageSale_Info/GetPackageSaleBannerByPackageSaleIdMB?packageSaleId={id}");
+            GetWayResult getWay = await apigetway.GetURL("BIR");
+            string url = getWay.url + string.Format($"PackageSale_Info/GetPackageSaleBannerByPackageSaleIdMB?packageSaleId={id}");
             APIObject data = new APIObject { url = url, json = "" };
             string jsondata = JsonConvert.SerializeObject(data);
-            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", Methods.header, jsondata);
+            Result_ApiReposive<string> result = await HealthCare.Services.MainFunction<string>.CallApi(UrlApps.UrlAPI, "POST", getWay.header, jsondata);
 
             if (result != null && result.Data != null && result.Data.Count > 0)
             {

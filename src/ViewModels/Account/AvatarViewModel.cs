@@ -82,8 +82,8 @@ namespace HealthCare.ViewModels.Account
                     // an image is chosen.
                     if (!string.IsNullOrEmpty(File_Path))
                     {
-                        string test_string = Convert.ToBase64String(File.ReadAllBytes(File_Path));
-                        string rs = await accountService.UpdatePatientAvatar(test_string);
+                        string base64_img = Convert.ToBase64String(File.ReadAllBytes(File_Path));
+                        string rs = await accountService.UpdatePatientAvatar(base64_img);
                         await App.Current.MainPage.DisplayAlert("Thông báo", rs, "Ok");
 
 

@@ -259,16 +259,16 @@ namespace HealthCare.ViewModels.Book
                 bookService = new BookService();
                 // Both lookups run before any validation, so a failing network call here surfaces
                 // before the user sees any validation message.
-                var count_nguoi_than = await bookService.Get_List_Data_Info_Family();
+                var list_nguoi_than = await bookService.Get_List_Data_Info_Family();
                 accountService = new AccountService();
-                var h = await accountService.GetData_PatientInfo();
+                var patient_info = await accountService.GetData_PatientInfo();
                 if (Chon_Goi_Kham == null && !GoiKham_Cty)
                 {
                     await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng chọn gói khám bạn muốn", "Ok");
                     ShowData = true;
                     Load = false;
                 }
-                else if(count_nguoi_than.Count == 0 && Nguoithancheck)
+                else if(list_nguoi_than.Count == 0 && Nguoithancheck)
                 {
                     await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng thêm người thân","Ok");
                     ShowData = true;
@@ -280,7 +280,7 @@ namespace HealthCare.ViewModels.Book
                     ShowData = true;
                     Load = false;
                 }
-                else if(string.IsNullOrEmpty(h.FullName) || string.IsNullOrEmpty(h.Sex) || string.IsNullOrEmpty(h.Birthday))
+                else if(string.IsNullOrEmpty(patient_info.FullName) || string.IsNullOrEmpty(patient_info.Sex) || string.IsNullOrEmpty(patient_info.Birthday))
                 {
                     await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng nhập đầy đủ thông tin", "Ok");
                     await Microsoft.Maui.Controls.Application.Current.MainPage.Navigation.PushAsync(new AccountInfoView());
@@ -298,9 +298,9 @@ namespace HealthCare.ViewModels.Book
                     DateTime datenow = DateTime.Now;
                     // Chongio.ToString() gives "hh:mm:ss", so characters 0-1 are hours and 3-4
                     // minutes; e.g. 09:45:00 gives hh=9, mm=45.
-                    string bmi = Chongio.ToString();
-                    var hh = int.Parse(bmi.Substring(0, 2));
-                    var mm = int.Parse(bmi.Substring(3, 2));
+                    string gio = Chongio.ToString();
+                    var hh = int.Parse(gio.Substring(0, 2));
+                    var mm = int.Parse(gio.Substring(3, 2));
                     // A day before today is refused.
                     if (Chonngay.Date < datenow.Date)
                     {
@@ -436,13 +436,13 @@ namespace HealthCare.ViewModels.Book
             Goi_Kham = false;
             Id_Book = id_book.ToString();
             DateTime datenow = DateTime.Now;
-            var medicineReminderModels = new List<BookAddModel>();
+            var list_goi_kham = new List<BookAddModel>();
             BookAddList = new List<BookAddModel>();
             Duoc_Chinh_Sua = false;
             Them_Moi = true;
-            medicineReminderModels.Add(new BookAddModel { Id = 5, Ten_Loai_Kham = "Gói Khám Khách Lẻ", Hinh_Anh = "examination.png" });
-            medicineReminderModels.Add(new BookAddModel { Id = 7, Ten_Loai_Kham = "Khám & Tư Vấn", Hinh_Anh = "checkup.png" });
-            BookAddList = medicineReminderModels;
+            list_goi_kham.Add(new BookAddModel { Id = 5, Ten_Loai_Kham = "Gói Khám Khách Lẻ", Hinh_Anh = "examination.png" });
+            list_goi_kham.Add(new BookAddModel { Id = 7, Ten_Loai_Kham = "Khám & Tư Vấn", Hinh_Anh = "checkup.png" });
+            BookAddList = list_goi_kham;
             Goi_Kham = true;
             if (id_book > 0)
             {
@@ -454,9 +454,9 @@ namespace HealthCare.ViewModels.Book
                 {
                     DescriptionHealth = item.DescriptionHealth;
                     // BookingTime is read by fixed positions as "dd/MM/yyyy hh:mm AM"; characters
-                    // 0-1 go to cm and 3-4 to cd, which are then swapped into MM/dd for parsing.
-                    var cm = item.BookingTime.Substring(0, 2);
-                    var cd = item.BookingTime.Substring(3, 2);
+                    // 0-1 go to cd and 3-4 to cm, which are then put in MM/dd order for parsing.
+                    var cd = item.BookingTime.Substring(0, 2);
+                    var cm = item.BookingTime.Substring(3, 2);
                     var cy = item.BookingTime.Substring(6, 4);
                     var ch = item.BookingTime.Substring(11, 2);
                     var cmin = item.BookingTime.Substring(14, 2);
@@ -466,11 +466,11 @@ namespace HealthCare.ViewModels.Book
                     var chh = ch.Substring(0, 1) == "0" ? ch.Substring(1) : ch;
                     chh = check == "AM" || chh == "12" ? chh : (int.Parse(chh) + 12).ToString();
 
-                    Chonngay = DateTime.ParseExact(cd + "/" + cm + "/" + cy, "MM/dd/yyyy", null);
+                    Chonngay = DateTime.ParseExact(cm + "/" + cd + "/" + cy, "MM/dd/yyyy", null);
                     Chongio = TimeSpan.Parse(chh + ":" + cmin);
                     // The package is matched by display name, so renaming a list entry stops it
                     // from being pre-selected.
-                    Chon_Goi_Kham = medicineReminderModels.FirstOrDefault(r => r.Ten_Loai_Kham == item.VisitName);
+                    Chon_Goi_Kham = list_goi_kham.FirstOrDefault(r => r.Ten_Loai_Kham == item.VisitName);
                     int gio_hien_tai = DateTime.Now.TimeOfDay.Hours;
                     // Past bookings are read-only; Chonngay has no time part, so a booking earlier
                     // today also counts as past.

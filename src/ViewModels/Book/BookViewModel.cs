@@ -151,23 +151,23 @@ namespace HealthCare.ViewModels.Book
                     // CreateDate is read as 24-hour "yyyy-MM-dd HH:mm..." by position; e.g.
                     // "2024-01-05 14:30:00" shows as "2024-01-05 02:30 PM".
                     var time = int.Parse(item.CreateDate.Substring(11, 2));
-                    var date = "";
+                    var mau = "";
                     // Unknown statuses fall through to the red colour.
                     if(item.BookingStatus == "Mới Tạo")
                     {
-                        date = "#bada55";
+                        mau = "#bada55";
                     }
                     else if (item.BookingStatus == "Đã Xác Nhận")
                     {
-                        date = "#038C48";
+                        mau = "#038C48";
                     }
                     else if (item.BookingStatus == "Đã Thực Hiện")
                     {
-                        date = "#8c99a6";
+                        mau = "#8c99a6";
                     }
                     else
                     {
-                        date = "#d53032";
+                        mau = "#d53032";
                     }
                     listkham.Add(new MedicineReminderModel
                     {
@@ -176,7 +176,7 @@ namespace HealthCare.ViewModels.Book
                         Ngay_Tao = time >= 12 ? item.CreateDate.Substring(0, 10) + " " + (time == 12 ? 12 : time - 12).ToString("00") + item.CreateDate.Substring(13, 3) + " PM" : item.CreateDate + " AM",
                         Ngay_Hen_Kham = item.BookingTime,
                         Tinh_Trang = item.BookingStatus,
-                        Color_Tinh_Trang = date
+                        Color_Tinh_Trang = mau
                     });
                 }
                 ReminderList = listkham;

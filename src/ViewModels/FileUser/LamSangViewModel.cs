@@ -72,11 +72,11 @@ namespace HealthCare.ViewModels.FileUser
                     // A null ConcludePlus is kept as null. Only the first <...> pair is cut out, and
                     // only when '<' is not at index 0, so "<b>x" stays unchanged. Example:
                     // "a<br>b" gives "a b".
-                    var map_1 = item.ConcludePlus?.IndexOf('<') ?? -1;
-                    var map_2 = item.ConcludePlus?.IndexOf('>') ?? -1;
-                    if (map_1 > 0 && map_2 > 0)
+                    var index_open = item.ConcludePlus?.IndexOf('<') ?? -1;
+                    var index_close = item.ConcludePlus?.IndexOf('>') ?? -1;
+                    if (index_open > 0 && index_close > 0)
                     {
-                        conclu = item.ConcludePlus.Substring(0, map_1) + " " + item.ConcludePlus.Substring(map_2 + 1);
+                        conclu = item.ConcludePlus.Substring(0, index_open) + " " + item.ConcludePlus.Substring(index_close + 1);
                     }    
                     // The highlight colour is used for every value of Normal other than "true",
                     // including empty or null.

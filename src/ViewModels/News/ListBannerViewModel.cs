@@ -119,8 +119,8 @@ namespace HealthCare.ViewModels.News
             {
                 List_Group = new List<Group>();
                 List<Group> list_group_tam = new List<Group>();
-                var gkp = await newsService.GetTableEventGroup_MB();
-                foreach (string valueJSON in gkp)
+                var list_group_json = await newsService.GetTableEventGroup_MB();
+                foreach (string valueJSON in list_group_json)
                 {
                     var obj1 = JsonConvert.DeserializeObject<EventGroup>(valueJSON);
                     
@@ -135,9 +135,9 @@ namespace HealthCare.ViewModels.News
                 Load = true;
                 Data = false;
                 List_Banner = new List<Main2ViewModel.Banner>();
-                var jjj = await newsService.GetTableEventNewInfo_MB();
+                var list_news = await newsService.GetTableEventNewInfo_MB();
                 List<Main2ViewModel.Banner> list_banner_tam = new List<Main2ViewModel.Banner>();
-                foreach (string valueJSON in jjj)
+                foreach (string valueJSON in list_news)
                 {
                     var obj = JsonConvert.DeserializeObject<EventNewInfo>(valueJSON);
                     // An item with no icon clears Icon_Banner, so it is shown without an image.
@@ -186,9 +186,9 @@ namespace HealthCare.ViewModels.News
             Load = true;
             Data = false;
             List_Banner = new List<Main2ViewModel.Banner>();
-            var jjj = await newsService.GetTableEventNewInfo_MB();
+            var list_news = await newsService.GetTableEventNewInfo_MB();
             List<Main2ViewModel.Banner> list_banner_tam = new List<Main2ViewModel.Banner>();
-            foreach (string valueJSON in jjj)
+            foreach (string valueJSON in list_news)
             {
                 var obj = JsonConvert.DeserializeObject<EventNewInfo>(valueJSON);
                 if(obj.EventGroupID == id)

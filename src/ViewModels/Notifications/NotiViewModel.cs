@@ -87,7 +87,7 @@ namespace HealthCare.ViewModels.Notifications
             {
                 Aps = new Aps() { Badge = 15, CustomData = dataObject },
             };
-            String _serverkey = "https://fcm.googleapis.com/fcm/send";
+            String fcm_url = "https://fcm.googleapis.com/fcm/send";
             var serverKey = "YOUR_FCM_SERVER_KEY";
             using (var client = new HttpClient())
             {
@@ -95,7 +95,7 @@ namespace HealthCare.ViewModels.Notifications
                        new System.Net.Http.Headers.AuthenticationHeaderValue("key", "=" + serverKey);
                 var json = JsonConvert.SerializeObject(pushNotificationRequest);
                 var content = new StringContent(json, Encoding.UTF8, "application/json");
-                var result = await client.PostAsync(_serverkey, content);
+                var result = await client.PostAsync(fcm_url, content);
                 // Only a 200 response is logged; other status codes are ignored.
                 if (result.StatusCode == System.Net.HttpStatusCode.OK)
                 {

@@ -31,7 +31,7 @@ namespace HealthCare.Services.Book.Doctor
                 {
                     // The cache is cleared only when the list is non-empty, so a failed or empty
                     // fetch keeps the old doctors.
-                    await doctorDatabase.Delete_List_Book_Data();
+                    await doctorDatabase.Delete_List_Doctor_Data();
                     // One instance is reused for every save. Whether each doctor becomes its own
                     // row depends on how SaveItem_Doctor_Async handles an existing key.
                     Data_Info_Doctor_Table data_Info_Doctor_Table = new Data_Info_Doctor_Table();
