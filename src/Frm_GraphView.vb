@@ -1,237 +1,375 @@
 Namespace HealthCare
-Public Class Graph
-    Protected xOld As Single, yOld As Single  'warining 実使用
-    Protected kx As Single, ky As Single      'warining 実使用
-    Protected MyPen As New Pen(Color.Black, 1)      'warining 実使用 '棒グラフ表枠
-    Protected MyBrush As New SolidBrush(Color.Black)   'warining 実使用
-    Protected g As Graphics
-    Public Sub New(ByRef pic As PictureBox, _
-                    ByVal xmin As Single, ByVal xmax As Single, _
-                    ByVal ymin As Single, ByVal ymax As Single, _
-                    ByVal dx As Single, ByVal dy As Single, _
-                    ByVal cl As System.Drawing.Drawing2D.LinearGradientBrush, _
-                    Optional ByVal bBack As Boolean = True)
+Public Class Frm_GraphView
 
-        If bBack Then
-            pic.Image = New Bitmap(pic.ClientSize.Width, _
-                                   pic.ClientSize.Height)
+    Public g_FrmGraphViewLoad As Boolean              'フォームロードしたか
+    Dim m_GraphView As Boolean = False                'グラフを表示するかの判定
+    Dim m_Deactivate As Boolean = False               '他のアプリケーションがアクティブになった時の判定
+    Dim m_GetDB As Boolean = False                    'データベース取得したか
+
+    ''' <summary>
+    ''' Index 0 is the oldest month and 11 is the current month. A value of 0 means that month has
+    ''' no data.
+    ''' </summary>
+    Dim d_yData(11) As Double
+    Dim s_xData(11) As String
+
+    ''' <summary>
+    ''' These start values let any real average replace them.
+    ''' </summary>
+    Dim dWeightMax As Double = 0
+    Dim dWeightMin As Double = 9999
+    Dim dWeightTemp As Double = 0
+
+    Dim sTitle As String = ""
+
+    Private Sub Frm_GraphView_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        g_FrmGraphViewLoad = False
+
+        m_GetDB = False
+
+        Me.Refresh()
+
+    End Sub
+
+    Private Sub AVG_Graph()
+        Dim GetCutOffFlag As Boolean
+        Dim dWeight As Double
+        Dim ToDate As Date
+        Dim GYear As Integer
+        Dim GMonth As Integer
+
+        ToDate = Date.Now
+        GYear = ToDate.Year
+        GMonth = ToDate.Month
+
+        Dim XMemo As String
+
+        'X軸、目盛りを表示する履歴件数
+        Const CYear As Integer = 11
+        Dim n As Integer
+        Dim xStep As Integer
+        Dim j, k As Integer
+        j = 0
+        k = 11
+        Dim YYOld, MMOld As Integer
+
+        YYOld = 0
+        MMOld = 0
+
+        Dim xScale As Graph2
+        Dim AnyColor As Color, TextColor As Color
+        Dim txtFont As Font
+        Dim TextColor2 As Color
+        Dim YLowLimit As String, YHighLimit As String, s_C_Weight As String
+        Dim YMaxData As Single, YMinData As Single, YPlusMinusData As Single
+
+        Dim YMaxMemo As String
+        Dim YMinMemo As String
+
+        Dim xCount As Integer = 1
+
+        '2006-01-28 検査履歴から取得するように修正
+        Dim DB_Rec As ADODB.Recordset
+
+        Dim t_SQL As String = ""
+
+        DB_Rec = New ADODB.Recordset
+
+        'データベース取得してない場合(初回のみ)
+
+        If m_GetDB = False Then
+
+            j = 0
+
+            Do
+
+                k = k - 1
+
+                '月計算
+
+                If CInt(GMonth - k) > 1 Then
+                    YYOld = GYear
+                    MMOld = GMonth - k - 1
+                Else
+                    YYOld = GYear - 1
+                    ' xCount counts up from 1, so the previous-year months run in order up to 12.
+                    ' For January only slot 11 stays in the current year.
+                    MMOld = GMonth + xCount
+                    xCount = xCount + 1
+                End If
+
+                t_SQL = "SELECT AVG(体重) AS AVG_WEIGHT FROM 履歴テーブル WHERE Insdkey = " & g_Insdkey & " AND 年 = " & YYOld & " AND 月 = " & MMOld
+
+                '読み込み時点のDBをセットする
+                DB_Rec.Open(t_SQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+
+                If DB_Rec.EOF = False Then
+
+                    ' An empty average is stored as 0, which marks a month without check-ups. Zero
+                    ' slots are skipped by every drawing loop below.
+                    If GetData(DB_Rec.Fields("AVG_WEIGHT").Value) <> "" Then
+                        d_yData(j) = CDbl(Math.Round(DB_Rec.Fields("AVG_WEIGHT").Value, 1))
+
+                        If MMOld.ToString.Length = 1 Then
+                            s_xData(j) = CStr(YYOld) + "/0" + CStr(MMOld)
+                        Else
+                            s_xData(j) = CStr(YYOld) + "/" + CStr(MMOld)
+                        End If
+
+                        dWeightTemp = d_yData(j)
+
+                        If dWeightMax < dWeightTemp Then
+                            dWeightMax = dWeightTemp
+                        End If
+
+                        If dWeightMin > dWeightTemp Then
+                            dWeightMin = dWeightTemp
+                        End If
+                    Else
+                        d_yData(j) = 0
+
+                        If MMOld.ToString.Length = 1 Then
+                            s_xData(j) = CStr(YYOld) + "/0" + CStr(MMOld)
+                        Else
+                            s_xData(j) = CStr(YYOld) + "/" + CStr(MMOld)
+                        End If
+                    End If
+
+                Else
+                    d_yData(j) = 0
+
+                    If MMOld.ToString.Length = 1 Then
+                        s_xData(j) = CStr(YYOld) + "/0" + CStr(MMOld)
+                    Else
+                        s_xData(j) = CStr(YYOld) + "/" + CStr(MMOld)
+                    End If
+                End If
+
+                ' The title range is the first and last month label, for example "2005/06 ～
+                ' 2006/05".
+                If j = 0 Then
+                    sTitle = s_xData(j)
+                End If
+
+                If j = 11 Then
+                    sTitle = sTitle + " ～ " + s_xData(j)
+                End If
+
+                DB_Rec.Close()
+
+                j = j + 1
+
+            Loop Until j > 11
+
+
+            DB_Rec = Nothing
+
+            m_GetDB = True
+
         End If
 
-        ' With bBack False no bitmap is created here, so pic.Image must already hold one; drawing
-        ' then goes on top of the earlier picture.
-        g = Graphics.FromImage(pic.Image)   'g is a member variable
-        If bBack Then g.FillRectangle(cl, 0, 0, pic.Width, pic.Height)
-        Dim GrhRec As New RectangleF
-        If pic.Name = "Pic_Graph1Y" Then
-            GrhRec = New RectangleF(0, 0, pic.Width, pic.Height)
-            g.DrawImage(My.Resources.背景_月平均グラフ, GrhRec)
+        YMaxData = 0
+        YMinData = 0
+
+        ' The Y range must cover both the standard weight and the data. With no data, the max
+        ' stays 0 and the min stays 9999, so the range comes from the standard weight alone.
+        If Frm_Main.Lbl_StandardWeight.Text > dWeightMax Then
+            YMaxData = Math.Round(CDbl(Frm_Main.Lbl_StandardWeight.Text), 0) + 1
+        Else
+            YMaxData = Math.Round(dWeightMax, 0) + 1
         End If
-        ' Pixels per data unit after a dx margin on each side, e.g. width 400, dx 20, range 0 to
-        ' 12 gives 360 / 12 = 30. xmax must differ from xmin, and ymax from ymin.
-        kx = (pic.Width - 2 * dx) / (xmax - xmin)
-        ky = (pic.Height - 2 * dy) / (ymax - ymin)
 
-        ' Moves the origin so a value scaled by kx, ky lands in place, e.g. ymin 0, dy 20, height
-        ' 300 puts y = 0 at pixel row 280.
-        g.TranslateTransform(dx - xmin * kx, pic.Height - dy + ymin * ky)
-        ' Flips the y axis so larger values go up; every later draw relies on this.
-        g.ScaleTransform(1, -1)
+        If Frm_Main.Lbl_StandardWeight.Text < dWeightMin Then
+            YMinData = Math.Round(CDbl(Frm_Main.Lbl_StandardWeight.Text), 0) - 1
+        Else
+            YMinData = Math.Round(dWeightMin, 0) - 1
+        End If
+
+        ' The axis is padded by 20% of its span plus 1. With data 60.2-65.8 and standard weight
+        ' 63, the limits 67/59 become 70/56.
+        YPlusMinusData = Math.Round((YMaxData - YMinData) * 0.2, 0) + 1
+        YMaxData = YMaxData + YPlusMinusData
+        YMinData = YMinData - YPlusMinusData
+
+        s_C_Weight = CStr(CDbl(Frm_Main.Lbl_StandardWeight.Text))
+
+        AnyColor = Color.Gold
+        TextColor = Color.LightGray
+        TextColor2 = Color.Gold
+
+        YLowLimit = "###.0"         ' 表示する目盛り形式
+        YHighLimit = "標準体重"
+
+        YMinMemo = "体重(kg)"
+        XMemo = "年 月"
+        YMaxMemo = sTitle + " の月平均体重グラフ"
+        n = CYear
+
+        txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
+
+        Dim s_LoadPictureBoxHeight As Drawing.Point = New Drawing.Point(0, 0)
+
+        Dim s_LoadPictureBoxHeight2 As Drawing.Point = s_LoadPictureBoxHeight
+
+        Dim s_LoadPictureBoxHeight3 As Drawing.Point = New Drawing.Point(0, Pic_Graph1Y.Height)
+
+        Dim LoadPicDraw As Drawing.Drawing2D.LinearGradientBrush
+
+        ' Both gradient stops are white, so the brush fills a uniform white.
+        LoadPicDraw = New Drawing.Drawing2D.LinearGradientBrush(s_LoadPictureBoxHeight2, s_LoadPictureBoxHeight3, Color.White, Color.White)
+
+        xScale = New Graph2(Pic_Graph1Y, 0, n, YMinData, YMaxData, 40, 40, LoadPicDraw, True)
+        xScale.Axis(0, n + 1, YMinData, YMaxData, Color.Black, 2)
+        '標準体重の数値を変更できるように、ここに書き込む
+        txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
+        xScale.Drawtext(Format(YMinData, YLowLimit), -(n * 0.05), YMinData, TextColor, txtFont, 0, 6)
+        ' y軸の印刷間隔を指定する
+        For j = YMinData To YMaxData
+            ' 5単位ごとにテキストを印刷する
+            If (j / 5) - Fix(j / 5) = 0 Then
+                If j <> YMaxData Then
+                    xScale.Line(0, j, n + 0.5, j, Color.White, 4, 2)
+                End If
+
+                xScale.Drawtext(Format(j, YLowLimit), -(n * 0.05), j, TextColor, txtFont, 0, 4)
+            End If
+
+            ' The top of the axis always gets its value and the unit caption, even when it is not
+            ' a multiple of 5.
+            If j = YMaxData Then
+                xScale.Drawtext(Format(YMaxData, YLowLimit), -(n * 0.05), YMaxData, TextColor, txtFont, 0, 4)
+                txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
+                xScale.Drawtext(YMinMemo, -(n * 0.06), YMaxData, TextColor, txtFont, 0, 20)
+                txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
+            End If
+        Next
+
+        ' Slot 0 sits on the Y axis, so it gets a label but no vertical gridline.
+        xScale.Drawtext(s_xData(0), 0, YMinData - 0.6, Color.WhiteSmoke, txtFont, 25, 0)
+
+        'x軸を印刷する目盛りを設定する
+        xStep = 1
+        For j = xStep To n Step xStep
+            xScale.Drawtext(s_xData(j), j, YMinData - 0.6, Color.WhiteSmoke, txtFont, 25, 0)
+            xScale.Line(j, YMinData, j, YMaxData, Color.White, 4, 2)
+        Next
+
+        '標準体重を印字
+        If CDbl(s_C_Weight) <> 0 Then
+            xScale.Line(0, CDbl(s_C_Weight), n + 0.5, CDbl(s_C_Weight), Color.DeepSkyBlue, 2, 1)
+
+            txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
+            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 39, 8)
+            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 41, 8)
+            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 7)
+            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 9)
+            txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
+            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.LightSkyBlue, txtFont, 40, 8)
+            txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
+
+        End If
+
+
+        'グラフの内容を取得(古い順)
+
+        dWeight = 0
+
+        GetCutOffFlag = False
+
+        dWeight = d_yData(0)
+
+        ' The first month with data starts the path with PutAPoint. Later months with data are
+        ' joined with LineTo, so empty months do not break the line.
+        If dWeight <> 0 Then
+            xScale.PutAPoint(0, d_yData(0), Color.SaddleBrown)
+            GetCutOffFlag = True
+        End If
+
+        For j = 1 To n
+
+            dWeight = d_yData(j)
+
+            If dWeight <> 0 And GetCutOffFlag = True Then
+                xScale.LineTo(j, d_yData(j), Color.SaddleBrown, 0, 3)
+            ElseIf dWeight <> 0 Then
+                xScale.PutAPoint(j, d_yData(j), Color.SaddleBrown)
+                GetCutOffFlag = True
+            End If
+        Next
+
+        txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
+
+        For j = 0 To n
+            If d_yData(j) <> 0 Then
+                xScale.Plot(6, j, d_yData(j), Color.SaddleBrown, 5)
+                xScale.Plot(6, j, d_yData(j), TextColor2, 4)
+                txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
+                ' Four black copies offset by one pixel, with a white copy on top, give the value
+                ' an outline. The standard weight label uses the same trick.
+                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 16, 20)
+                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 14, 20)
+                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 15, 19)
+                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 15, 21)
+                txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
+                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.White, txtFont, 15, 20)
+            End If
+        Next
+
+        ' The same path is drawn again, thinner and in gold, over the wider brown one to give it
+        ' an outline.
+        GetCutOffFlag = False
+
+        dWeight = d_yData(0)
+
+        If dWeight <> 0 Then
+            xScale.PutAPoint(0, d_yData(0), AnyColor)
+            GetCutOffFlag = True
+        End If
+
+        For j = 1 To n
+
+            dWeight = d_yData(j)
+
+            If dWeight <> 0 And GetCutOffFlag = True Then
+                xScale.LineTo(j, d_yData(j), AnyColor, 0, 2)
+            ElseIf dWeight <> 0 Then
+                xScale.PutAPoint(j, d_yData(j), AnyColor)
+                GetCutOffFlag = True
+            End If
+        Next
+
+        ' x軸の印刷
+        txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
+        xScale.Drawtext(XMemo, n / 2 * 0.95, YMinData - 1.3, Color.WhiteSmoke, txtFont, 0, -5)
+
+        ' タイトルの印刷
+        txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
+        xScale.Drawtext(YMaxMemo, n / 2, YMaxData, Color.WhiteSmoke, txtFont, 120, 20)
+
     End Sub
+
     ''' <summary>
-    ''' Only kx and ky change; the origin set in New keeps the old scale.
+    ''' The graph is drawn after the first display, not in Load.
     ''' </summary>
-    Public Sub SetScale(ByVal sx As Single, ByVal sy As Single)
-        kx = sx
-        ky = sy
-    End Sub
-    ''' <summary>
-    ''' Applied after the flip, so a positive dy moves the origin up.
-    ''' </summary>
-    Public Sub MoveOrign(ByVal dx As Single, ByVal dy As Single)
-        g.TranslateTransform(dx, dy)
-    End Sub
-    Public Sub Axis(ByVal x1 As Double, ByVal x2 As Double, _
-                     ByVal y1 As Double, ByVal y2 As Double, _
-                     ByVal cl As Color, ByVal index As Integer)
-        Select Case index
-            Case 1          '横軸左下　原点から１本、直線を書く
-                MyPen.Color = cl  'グラフ表示のときGraphのときはpen色入れる
-                ' y = 0 here is data value 0, which is on the bottom edge only when ymin is 0.
-                g.DrawLine(MyPen, CSng(kx * x1), ky * 0, CSng(kx * x2), ky * 0)'横線書
-                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * x1), CSng(ky * y2))'縦線書
-                Exit Sub
-            Case 2          '横軸左上　天高から降りて行く
-                MyPen.Color = cl  'グラフのときpen色入れる
-                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * (x2 - 1)), CSng(ky * y1))'横線書
-                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x1), CSng(ky * y1))'縦線書
-            Case 3          '比較グラフ　前年度グラフがあり
-                MyPen.Color = cl  'グラフのときpen色入れる
-                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x2), CSng(ky * y2))'横線書
-                g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y2), CSng(kx * x1), CSng(ky * y1))'縦線書
-            Case 4          '全て原点に向かいグラフが書いてある
-                MyPen.Color = cl
-                g.DrawLine(MyPen, CSng(kx * x1), ky * 0, CSng(kx * x2), ky * 0) '横線書
-                g.DrawLine(MyPen, kx * 0, CSng(ky * y1), kx * 0, CSng(ky * y2)) '縦線書
+    Private Sub Frm_GraphView_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
-        End Select
-    End Sub
-    Public Sub PutAPoint(ByVal x As Double, ByVal y As Double, _
-                            ByVal cl As Color)
-        MyBrush.Color = cl
-        g.FillRectangle(MyBrush, CSng(kx * x), CSng(ky * y), 1, 1)
-        ' Sets where the next LineTo starts; before any PutAPoint or Line that start is 0, 0.
-        xOld = x
-        yOld = y
-    End Sub
-    ' 直線グラフ作成
-    Public Sub LineTo(ByVal x As Double, ByVal y As Double, _
-                            ByVal cl As Color, _
-                            Optional ByVal pStyle As Integer = 0, _
-                            Optional ByVal pWidth As Integer = 1)
-        MyPen.Color = cl
-
-        ChangeMyPen(pStyle, pWidth)
-        g.DrawLine(MyPen, kx * xOld, ky * yOld, CSng(kx * x), CSng(ky * y))
-
-        xOld = x
-        yOld = y
-        ' Puts the pen back to solid, width 1, so later calls are not drawn dashed or thick.
-        ChangeMyPen()
-    End Sub
-    Public Sub Line(ByVal x1 As Double, ByVal y1 As Double, _
-                            ByVal x2 As Double, ByVal y2 As Double, _
-                            ByVal cl As Color, _
-                            Optional ByVal pStyle As Integer = 0, _
-                            Optional ByVal pWidth As Integer = 1)
-        MyPen.Color = cl
-        ChangeMyPen(pStyle, pWidth)
-        g.DrawLine(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
-
-        xOld = x2
-        yOld = y2
-        ChangeMyPen()
-    End Sub
-    Public Sub Drawtext(ByVal s As String, ByVal x As Double, ByVal y As Double, _
-                         ByVal cl As Color, ByVal fsize As Integer)
-        Dim myFont As New Font("MS明朝", fsize, FontStyle.Regular)
-        MyBrush.Color = cl
-        ' Text is flipped back upright for drawing, so y is negated; the second flip must follow
-        ' or all later drawing is upside down.
-        g.ScaleTransform(1, -1)
-        g.DrawString(s, myFont, MyBrush, kx * x, -ky * y)
-        g.ScaleTransform(1, -1)
-    End Sub
-    Public Sub ChangeMyPen(Optional ByVal pStyle As Integer = 0, _
-                            Optional ByVal pWidth As Integer = 1)
-        MyPen.Width = pWidth
-        ' A style outside 0 to 4 keeps the previous dash style.
-        Select Case pStyle
-            Case 0
-                MyPen.DashStyle = Drawing2D.DashStyle.Solid
-            Case 1
-                MyPen.DashStyle = Drawing2D.DashStyle.Dash
-            Case 2
-                MyPen.DashStyle = Drawing2D.DashStyle.DashDot
-            Case 3
-                MyPen.DashStyle = Drawing2D.DashStyle.DashDotDot
-            Case 4
-                MyPen.DashStyle = Drawing2D.DashStyle.Dot
-        End Select
-    End Sub
-    Public Sub Rectangle(ByVal x1 As Double, ByVal y1 As Double, _
-                          ByVal x2 As Double, ByVal y2 As Double, _
-                          ByVal cl As System.Drawing.Brush, _
-                          Optional ByVal pStyle As Integer = 0, _
-                          Optional ByVal pWidth As Integer = 1)
-        ' x2 and y2 are the width and height, not a corner; the rectangle grows upward from y1.
-        g.FillRectangle(cl, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
+        AVG_Graph()
 
     End Sub
-    '1.rectangleへグラーディエント
-    Public Sub RectangleGre(ByVal x1 As Double, ByVal y1 As Double, _
-                          ByVal x2 As Double, ByVal y2 As Double, _
-                          ByVal cl As System.Drawing.Drawing2D.LinearGradientBrush, _
-                          Optional ByVal pStyle As Integer = 0, _
-                          Optional ByVal pWidth As Integer = 1)
-        g.FillRectangle(cl, CSng(kx * x1), CSng(ky * y1), CSng(kx * x2), CSng(ky * y2))
+
+    Private Sub But_Close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles But_Close.Click
+
+        Me.Close()
 
     End Sub
-    Public Sub BackColor(ByRef pic As PictureBox, _
-                         ByVal cl As System.Drawing.Drawing2D.LinearGradientBrush)
-        g.FillRectangle(cl, 0, 0, pic.Width, pic.Height)
+
+    Private Sub But_Graph_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles But_Graph.Click
+
+        AVG_Graph()
+
     End Sub
 
-End Class
-Public Class Graph2
-    Inherits Graph
-    Public Sub New(ByRef pic As PictureBox, _
-                   ByVal xmin As Single, ByVal xmax As Single, _
-                   ByVal ymin As Single, ByVal ymax As Single, _
-                   ByVal dx As Single, ByVal dy As Single, _
-                   ByVal cl As System.Drawing.Drawing2D.LinearGradientBrush, _
-                   Optional ByVal bBack As Boolean = True)
-        MyBase.New(pic, xmin, xmax, ymin, ymax, dx, dy, cl, bBack)
-    End Sub
-    Public Sub Plot(ByVal index As Integer, ByVal x As Double, ByVal y As Double, _
-                        ByVal cl As Color, ByVal size As Integer)
 
-        MyBrush.Color = cl
-        MyPen.Color = cl
-        Select Case index
-
-            Case 1          '　linear 1
-                ' Points are rounded to whole pixels first; size is a half-width in pixels, not
-                ' data units.
-                g.DrawLine(MyPen, CInt(kx * x) - size, CInt(ky * y), CInt(kx * x) + size, CInt(ky * y))
-                g.DrawLine(MyPen, CInt(kx * x), CInt(ky * y) + size, CInt(kx * x), CInt(ky * y) - size)
-            Case 2          '　reverse 2
-                g.DrawLine(MyPen, CInt(kx * x) - size, CInt(ky * y) - size, _
-                                   CInt(kx * x) + size, CInt(ky * y) + size)
-                g.DrawLine(MyPen, CInt(kx * x) - size, CInt(ky * y) + size, _
-                                   CInt(kx * x) + size, CInt(ky * y) - size)
-            Case 3          '　square  3
-                g.DrawRectangle(MyPen, CInt(kx * x) - size, CInt(ky * y) - size, _
-                                        2 * size, 2 * size)
-            Case 4          '   square 2 4　blackpoints
-                g.FillRectangle(MyBrush, CInt(kx * x) - size, CInt(ky * y) - size, _
-                                          2 * size, 2 * size)
-            Case 5          '   circle 5
-                g.DrawEllipse(MyPen, CInt(kx * x) - size, CInt(ky * y) - size, _
-                                      2 * size, 2 * size)
-            Case 6          '   circle2 6  blackpoints
-                g.FillEllipse(MyBrush, CInt(kx * x) - size, CInt(ky * y) - size, _
-                                       2 * size, 2 * size)
-            ' Index 7 draws nothing.
-            Case 7
-
-            ' Unknown indexes draw the same cross as index 1.
-            Case Else
-                g.DrawLine(MyPen, CInt(kx * x) - size, CInt(ky * y), CInt(kx * x) + size, CInt(ky * y))
-                g.DrawLine(MyPen, CInt(kx * x), CInt(ky * y) + size, CInt(kx * x), CInt(ky * y) - size)
-
-        End Select
-    End Sub
-    Public Overloads Sub Axis(ByVal x1 As Double, ByVal x2 As Double, _
-                                ByVal y1 As Double, ByVal y2 As Double, _
-                                ByVal cl As Color, ByVal index As Integer)
-
-        Select Case index
-            Case 1, 2, 3, 4 '直線、矩形、三角など　左下、左上、怪我右下、他
-                MyBase.Axis(x1, x2, y1, y2, cl, index)
-            Case 5          '矩形四角　左下座標は(x1,y1)、長座は(x2,y2-x1,y1)
-                ' Takes two corners; the pen keeps the color of the previous call, as none is set
-                ' here.
-                g.DrawRectangle(MyPen, CSng(kx * x1), CSng(ky * y1), CSng(kx * (x2 - x1)), CSng(ky * (y2 - y1)))
-        End Select
-    End Sub
-
-    Public Overloads Sub Drawtext(ByVal s As String, ByVal x As Double, ByVal y As Double, _
-                            ByVal cl As Color, ByVal myFont As Font, Optional ByVal x1 As Double = 0, Optional ByVal y1 As Double = 0)
-        MyBrush.Color = cl 'Brush クラスは、色およびスタイルの指定を行います。
-        g.ScaleTransform(1, -1)
-        ' x1 and y1 are pixel offsets, taken away after scaling.
-        g.DrawString(s, myFont, MyBrush, kx * x - x1, -ky * y - y1)
-        g.ScaleTransform(1, -1)
-    End Sub
 End Class
 End Namespace
