@@ -17,7 +17,7 @@ Public Class DataTests
         rs.Close()
     End Sub
 
-    ' A history row saved as Frm_Main.SaveRirekiTable does (the line mended at Frm_Main.5.vb:61).
+    ' A history row saved as Frm_Main.SaveRirekiTable does.
     Private Sub SaveWeight(ByVal key As Integer, ByVal day As Date, ByVal weight As Double)
         Dim rs As New ADODB.Recordset
         rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = " & key & " AND 年 = " & Format(day, "yyyy") & " AND 月 = " & Format(day, "MM") & " AND 日 = " & Format(day, "dd"), m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -35,7 +35,7 @@ Public Class DataTests
         rs.Close()
     End Sub
 
-    ' L5: the login screen shows the last user's latest weight, or ？ while that user hides it.
+    ' The login screen shows the last user's latest weight, or ？ while that user hides it.
     <Fact>
     Public Sub LoginScreenShowsTheLastUsersLatestWeight()
         AddUser(1, "taro", #5/3/1980#)
@@ -76,7 +76,7 @@ Public Class DataTests
             SaveWeight(2, start.AddDays(i), 60 + i)
         Next
         SaveWeight(2, start.AddDays(3), 70)
-        ' Frm_Main.5.vb:410 and :318, with the dates in the current culture's text.
+        ' As Frm_Main.GetSeiseki counts and But_Delete_Click deletes, with the dates in the current culture's text.
         Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 >= #" & start.AddDays(1) & "#")))
         m_Cn.Execute("DELETE FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 = #" & CStr(start.AddDays(2)) & "#")
         Dim rs As New ADODB.Recordset

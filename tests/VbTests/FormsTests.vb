@@ -1,6 +1,6 @@
-' Main-screen jobs M7-M9 through the forms' own code, on a copy of the seed database opened as
-' Frm_Login.DataBaseOpen does. Forms are made without being shown; Friend and Private members are
-' reached by reflection.
+' The graph view, graph settings and goal settings screens through the forms' own code, on a copy
+' of the seed database opened as Frm_Login.DataBaseOpen does. Forms are made without being shown;
+' Friend and Private members are reached by reflection.
 Public Class FormsTests
     Inherits TestBase
 
@@ -13,7 +13,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub M7_GraphViewAveragesEachOfTheLast12Months()
+    Public Sub GraphViewAveragesEachOfTheLast12Months()
         Dim first As New Date(Today.Year, Today.Month, 1)
         AddWeight(first, 70)
         AddWeight(first.AddDays(1), 71)
@@ -56,7 +56,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub M9_FirstGoalSettingWritesTheBasicRowForEachGoalKind()
+    Public Sub FirstGoalSettingWritesTheBasicRowForEachGoalKind()
         ' 0 diet: target weight; 1 keep: base weight and range; 2 body fat: target %; 3 free.
         Dim fills As Action(Of Object)() = {
             Sub(f) SetValue(f, "Txt_Weight", 65),
@@ -92,7 +92,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub M9_GoalSavedAgainUpdatesTheOneRowAndMarksTheChange()
+    Public Sub GoalSavedAgainUpdatesTheOneRowAndMarksTheChange()
         SaveGoal(0, Sub(f) SetValue(f, "Txt_Weight", 65))
         SaveGoal(0, Sub(f) SetValue(f, "Txt_Weight", 66))
         Assert.True(CBool(GetG("g_MokuhyouChange")))
@@ -100,7 +100,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub M8_DefaultThenOkStoresTheDefaultsInMySettings()
+    Public Sub DefaultThenOkStoresTheDefaultsInMySettings()
         Dim settings As Object = App.GetType("My.MySettings", True).GetProperty("Default").GetValue(Nothing)
         Dim setting As PropertyInfo = settings.GetType().GetProperty("g1_Config_Set")
         setting.SetValue(settings, 1)
@@ -114,7 +114,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub M9_GoalIsNotSavedWithoutHeightKeepWeightOrALaterEndDate()
+    Public Sub GoalIsNotSavedWithoutHeightKeepWeightOrALaterEndDate()
         m_Cn.Execute("DELETE FROM 基本情報")
         ' The message But_OK_Click shows last (choosing a kind may first ask for its value).
         Dim refused As Func(Of Integer, Action(Of Object), String) = Function(kind, fill) Answering(Sub() SaveGoal(kind, fill).Dispose()).Last()

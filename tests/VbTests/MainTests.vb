@@ -37,7 +37,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M1_SaveWritesOneRowPerDayAndOverwrites()
+    Public Sub SaveWritesOneRowPerDayAndOverwrites()
         Enter(#3/5/2024#, 70.4D, 19.8D, "晴れ" & vbCrLf & "a, b")
         Assert.Equal("24.4", C(Of Label)("Lbl_BMI").Text)
         Assert.True(CBool(Run(m_Main, "SaveRirekiTable")))
@@ -62,14 +62,14 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M1_SaveRefusesAMissingWeight()
+    Public Sub SaveRefusesAMissingWeight()
         Enter(Today, 0D, 0D)
         Assert.Contains(":入力ｴﾗｰ:", Assert.Single(Answering(Sub() Assert.False(CBool(Run(m_Main, "SaveRirekiTable"))))))
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル")))
     End Sub
 
     <Fact>
-    Public Sub M4_DeleteRemovesTheSelectedDay()
+    Public Sub DeleteRemovesTheSelectedDay()
         For Each d As Date In {#3/5/2024#, #3/6/2024#}
             Enter(d, 70D, 0D)
             Run(m_Main, "SaveRirekiTable")
@@ -83,7 +83,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M5_FiltersRecallAndSortCompare()
+    Public Sub FiltersRecallAndSortCompare()
         Dim days As Date() = {Today, Today.AddDays(-20), Today.AddMonths(-3), Today.AddMonths(-13)}
         For i As Integer = 0 To 3
             Enter(days(i), 70D + i, 20D, "line1" & vbCrLf & "line" & i)
@@ -126,7 +126,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M5_ChartLimitsFollowTheShownRows()
+    Public Sub ChartLimitsFollowTheShownRows()
         For Each w As Integer In {60, 80}
             Enter(Today.AddYears(-2).AddDays(w), w, 0D)
             Run(m_Main, "SaveRirekiTable")
@@ -135,12 +135,12 @@ Public Class MainTests
         Run(m_Main, "SaveRirekiTable")
         C(Of RadioButton)("Rad_ALL").Checked = True
         C(Of RadioButton)("Rad_Month").Checked = True
-                Assert.Equal(70.0, Member(m_Main, "dWeightMax"))
+        Assert.Equal(70.0, Member(m_Main, "dWeightMax"))
         Assert.Equal(70.0, Member(m_Main, "dWeightMin"))
     End Sub
 
     <Fact>
-    Public Sub M2_M3_LiveValuesAndJudgement()
+    Public Sub LiveValuesAndJudgement()
         Dim txtW As NumericUpDown = C(Of NumericUpDown)("Txt_Weight")
         txtW.Value = 70D
         Assert.Equal("24.2", C(Of Label)("Lbl_BMI").Text)
@@ -172,7 +172,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M13_GetSeisekiPerGoal()
+    Public Sub GetSeisekiPerGoal()
         Enter(Today, 70.4D, 0D)
         Assert.Equal(3.6, CDbl(Run(m_Main, "GetSeiseki", 0, False)), 6)
         Assert.Equal(5.4, CDbl(Run(m_Main, "GetSeiseki", 0, True)), 6)
@@ -194,7 +194,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M13_InterimReportOnceAWeek()
+    Public Sub InterimReportOnceAWeek()
         Enter(Today, 70.4D, 0D)
         Dim seen As String = Assert.Single(Answering(Sub() Run(m_Main, "But_Save_Click", Nothing, EventArgs.Empty)))
         Assert.StartsWith("Frm_CheckMsg:途中経過の報告です:", seen)
@@ -207,7 +207,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub M11_OutputWritesTheShownRowsToTheChosenCsv()
+    Public Sub OutputWritesTheShownRowsToTheChosenCsv()
         For Each d As Date In {#3/5/2024#, #3/6/2024#}
             Enter(d, 70.4D, 20D, "晴れ")
             Run(m_Main, "SaveRirekiTable")
