@@ -186,8 +186,7 @@ Partial Public Class Frm_Main
             If g_Msg = False Then
                 Frm_OpeningMsg.ShowDialog()
             End If
-            ' ShowDialog shows the form once Load returns. Showing it here, inside Load, never
-            ' returned under Mono, and every later Visible change then hung.
+            ' ShowDialog shows the form once Load returns.
         End With
     End Sub
 

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Runtime.InteropServices
 Namespace HealthCare
 Public Class Frm_OpeningMsg
 

@@ -2,7 +2,6 @@ Imports Microsoft.VisualBasic
 Imports System
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports System.Runtime.InteropServices
 
 Namespace HealthCare
 Public Class Frm_Print
@@ -107,27 +106,13 @@ Public Class Frm_Print
     End Sub
 
 #Region "印刷"
-    Private Declare Function BitBlt Lib "gdi32.dll" _
-     (ByVal hdcDest As IntPtr, _
-     ByVal nXDest As Int32, _
-     ByVal nYDest As Int32, _
-     ByVal nWidth As Int32, _
-     ByVal nHeight As Int32, _
-     ByVal hdcSrc As IntPtr, _
-     ByVal nXSrc As Int32, _
-     ByVal nYSrc As Int32, _
-     ByVal dwRop As Int32) _
-     As Boolean
-
-    Private Const SRCCOPY As Int32 = &HCC0020
-
     Private memoryImage As Bitmap
 
     ''' <summary>
     ''' frmの印刷
     ''' </summary>
     Public Sub PrintForm(ByVal frm As Form)
-        ' The capture is taken before the print dialog opens. BitBlt copies screen pixels, so a
+        ' The capture is taken before the print dialog opens. CopyFromScreen copies screen pixels, so a
         ' dialog over the form would be copied too.
         memoryImage = CaptureControl(frm)
 
