@@ -7,7 +7,7 @@ Public Class Frm_Login
     '　戻値：
     '　備考：
     '///////////////////////////////////////////////////////////////////////////////
-    Private Sub Txt_UserID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_Password.KeyPress
+    Private Sub Txt_Password_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_Password.KeyPress
         If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
             Call Login()
         End If
@@ -191,7 +191,7 @@ ErrHandle:
         Resume Exit_FldChk
     End Sub
 
-    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim iX, iY As Integer
         Dim tmpDirName As String
         Dim workUserID As String

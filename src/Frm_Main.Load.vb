@@ -9,7 +9,7 @@ Partial Public Class Frm_Main
     '判定表示用
 
     'フォームが終了するとき   画面の大きさを記録する
-    Private Sub Frm_HLKSDRU_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Frm_Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'エラー処理開始
         Try
             ' Size and position are saved only in the normal state, because maximized or minimized

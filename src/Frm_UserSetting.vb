@@ -10,7 +10,7 @@ Public Class Frm_UserSetting
     '*/ 引    数：なし
     '*/ 処理説明：なし
     '*/ ==========================================================================================
-    Private Sub Frm_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_UserSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         g_PassOK = True
         LsV_User.Items.Clear()
         UserSetClear()
