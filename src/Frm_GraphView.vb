@@ -88,7 +88,7 @@ Public Class Frm_GraphView
 
                 '月計算
 
-                If CInt(GMonth - k) > 1 Then
+                If GMonth - k > 1 Then
                     YYOld = GYear
                     MMOld = GMonth - k - 1
                 Else

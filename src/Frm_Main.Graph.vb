@@ -31,9 +31,9 @@ Partial Public Class Frm_Main
         ' dyMax is set from the sex label before the empty check, so it is updated even when
         ' nothing is drawn.
         If Lbl_Sex.Text = "男" Then
-            dyMax = CInt(35)
+            dyMax = 35
         Else
-            dyMax = CInt(50)
+            dyMax = 50
         End If
         ' With no rows nothing is drawn at all, and the pictures keep their previous contents.
         If m_Cnt <= 0 Then Exit Sub
@@ -172,12 +172,12 @@ Partial Public Class Frm_Main
                     ' Padding is 20% of the span plus 1. For example a maximum of 70, a minimum of
                     ' 60 and a standard weight of 65 give 71 and 59, a pad of Round(2.4) + 1 = 3,
                     ' and an axis of 56 to 74. Math.Round rounds .5 to the even number.
-                    Dim dWeight As Single = Math.Round(CDbl((sWeightMax - sWeightMin) * 0.2), 0) + 1
+                    Dim dWeight As Single = Math.Round((sWeightMax - sWeightMin) * 0.2, 0) + 1
                     sWeightMax += dWeight
                     sWeightMin -= dWeight
                     ' The body-fat pad uses the unrounded extremes. For example 25 and 20 give
                     ' Round(1.0) + 1 = 2 and an axis of 18 to 27.
-                    dWeight = Math.Round(CDbl((dBodyFatPerMax - dBodyFatPerMin) * 0.2), 0) + 1
+                    dWeight = Math.Round((dBodyFatPerMax - dBodyFatPerMin) * 0.2, 0) + 1
                     sBodyFatPerMax = Math.Round(dBodyFatPerMax, 0) + dWeight
                     sBodyFatPerMin = Math.Round(dBodyFatPerMin, 0) - dWeight
                 Else

@@ -373,8 +373,8 @@ Err_Handle:
     Private Sub ImageChangeMove(ByVal ctlName As String, Optional ByVal blnFlg As Boolean = True)
 
         Select Case ctlName
-            Case "But_OK" : But_ImageChange(But_OK, CStr(19), blnFlg)
-            Case "But_Cancel" : But_ImageChange(But_Cancel, CStr(20), blnFlg)
+            Case "But_OK" : But_ImageChange(But_OK, 19, blnFlg)
+            Case "But_Cancel" : But_ImageChange(But_Cancel, 20, blnFlg)
 
         End Select
 

@@ -114,7 +114,7 @@ Public Class Frm_OpeningMsg
         Dim iVectorAward As Integer
 
         ' A missing award key reads as 0, which hides the banner.
-        iVectorAward = CInt(ReadIniStr("vector", "award", CStr(0), 256, g_sInfoPath, True))
+        iVectorAward = CInt(ReadIniStr("vector", "award", "0", 256, g_sInfoPath, True))
 
         'award=1  　　　常に表示する
         'award=0　　　　常に表示しない
@@ -132,7 +132,7 @@ Public Class Frm_OpeningMsg
 
             If GetInternetConnected = True Then
                 ' The ini value is one line, so tabs stand in for line breaks.
-                Lbl_Vector.Text = Replace(ReadIniStr("vector", "msg", CStr(0), 256, g_sInfoPath, True), vbTab, vbCr)
+                Lbl_Vector.Text = Replace(ReadIniStr("vector", "msg", "0", 256, g_sInfoPath, True), vbTab, vbCr)
 
                 Try
                     ' The button image is downloaded again on every start while online. If the
