@@ -481,13 +481,11 @@ ErrHandle:
     End Sub
 
     Private Sub But_Setting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Setting.Click
-        Dim wkUserLoginID As String = ""
-
         If ConnectionMdb() Then
             Call DataBaseOpen()
             Frm_UserSetting.ShowDialog(Me)
             Frm_UserSetting.Dispose()
-            wkUserLoginID = SetUserList()
+            SetUserList()
         Else
             Call MsgBox("データベースの接続設定が正しく行われていません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "ﾛｸﾞｲﾝｴﾗｰ")
         End If

@@ -292,7 +292,6 @@ ERR_PROC:
 #Region "ファイル出力イベント"
     'ｆテーブルのデータをＣＳＶで出力
     Private Sub But_Output_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Output.Click
-        Dim sfd As New SaveFileDialog
         On Error GoTo ERR_PROC2
         'DataGridViewにデータがあるか？
         If (DGrid_Health.Rows.Count - 1) <= 0 Then

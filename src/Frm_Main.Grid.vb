@@ -342,7 +342,6 @@ Partial Public Class Frm_Main
         ' handler at lblError and leaves the remaining fields as they are.
         On Error GoTo lblError
         Dim oRow As DataGridViewRow
-        Dim oDgrid As DataGridView
 
         'データグリッドビューのカーソル移動中にクリックイベントにて再読み込みが行われる
         '対策
@@ -350,9 +349,6 @@ Partial Public Class Frm_Main
 
         '選択された行と列を取得して該当行のデータをテキストにセット
         oRow = DGrid_Health.SelectedRows(0)
-
-        'メンバ変数を設定
-        oDgrid = DGrid_Health
 
         DtePic_Date.Value = oRow.Cells(0).Value
         Txt_Stand.Value = oRow.Cells(8).Value
@@ -383,9 +379,6 @@ Partial Public Class Frm_Main
         ' Cmb_StandardWeight.
         Cmb_StandardWeight.SelectedIndex = oRow.Cells(15).Value     '標準体重計算選択対象
         Lbl_StandardWeight.Text = oRow.Cells(9).Value               '標準体重（再計算）表示
-
-        'メンバ変数を初期化
-        oDgrid = Nothing
 
         m_DGridClic = False
 

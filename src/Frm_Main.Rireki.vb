@@ -342,7 +342,6 @@ But_Delete_Click_ERR:
 
         Dim rsA As ADODB.Recordset
         Dim strSQL As String = ""
-        Dim iKonkai As Integer = 0
         Dim dRtn As Double = 0
         Dim iCnt As Integer
         Dim iIjiCnt As Integer

@@ -17,43 +17,42 @@ Public Class Frm_UpDate
         '変数宣言-----------------------------------------------------
         Dim blnRet As Boolean = False
         Dim strSql As String = ""
-        Dim sngWeigt, sngRatio As Double
-        Dim rcdst05 As New ADODB.Recordset
+        Dim sngRatio As Double
+        Dim rcdst As New ADODB.Recordset
         Dim intCnt As Integer
         Dim intCnt2 As Integer
         '-------------------------------------------------------------
         
         intCnt = 0
         intCnt2 = 0
-        sngWeigt = 0
         sngRatio = 0
 
 
         strSql = "SELECT COUNT(*) AS CNT FROM 履歴テーブル" ' レコード数取得
-        rcdst05.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+        rcdst.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
         ' The count only sizes the progress bar; rows added after it are still processed.
-        intCnt = CType(rcdst05.Fields("CNT").Value, Integer)
-        rcdst05.Close()
+        intCnt = CType(rcdst.Fields("CNT").Value, Integer)
+        rcdst.Close()
         ProBar_Update.Maximum = intCnt
         ProBar_Update.Value = 0
 
 
         strSql = "SELECT * FROM 履歴テーブル"
-        rcdst05.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
-        If rcdst05.EOF = False Then
-            Do Until rcdst05.EOF
-                If rcdst05.Fields("体脂肪率").Value = Nothing Or rcdst05.Fields("体脂肪率").Value = 0 Then
+        rcdst.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
+        If rcdst.EOF = False Then
+            Do Until rcdst.EOF
+                If rcdst.Fields("体脂肪率").Value = Nothing Or rcdst.Fields("体脂肪率").Value = 0 Then
                     sngRatio = 0
                 Else
-                    sngRatio = CType(rcdst05.Fields("体脂肪率").Value, Double)
+                    sngRatio = CType(rcdst.Fields("体脂肪率").Value, Double)
                 End If
 
 
                 If sngRatio > 0 Then
                     ' For example, weight 60 and ratio 25 give 60 × 25 / 100 = 15.00, rounded to
                     ' two decimals. Rows with no ratio or a zero ratio are left unchanged.
-                    rcdst05.Fields("体脂肪量").Value = Math.Round((CType(rcdst05.Fields("体重").Value, Double) * CType(rcdst05.Fields("体脂肪率").Value, Double)) / 100, 2)
-                    rcdst05.Update()
+                    rcdst.Fields("体脂肪量").Value = Math.Round((CType(rcdst.Fields("体重").Value, Double) * CType(rcdst.Fields("体脂肪率").Value, Double)) / 100, 2)
+                    rcdst.Update()
                 End If
 
                 intCnt2 = intCnt2 + 1
@@ -62,18 +61,18 @@ Public Class Frm_UpDate
                 If ProBar_Update.Maximum >= intCnt2 Then
                     ProBar_Update.Value = intCnt2
                 End If
-                rcdst05.MoveNext()
+                rcdst.MoveNext()
 
             Loop
         End If
 
-        rcdst05.Close()
+        rcdst.Close()
 
         blnRet = True
 
 ExitClose:
         '----
-        rcdst05 = Nothing
+        rcdst = Nothing
 
         '----
         Return blnRet
@@ -97,7 +96,6 @@ Err_Proc:
         Dim blnRet As Boolean = False
         Dim strSql As String = ""
         Dim strSql2 As String = ""
-        Dim sngWeigt, sngRatio As Double
         Dim rcdst As New ADODB.Recordset
         Dim rcdst2 As New ADODB.Recordset
         Dim intCnt As Integer
@@ -106,8 +104,6 @@ Err_Proc:
 
         intCnt = 0
         intCnt2 = 0
-        sngWeigt = 0
-        sngRatio = 0
 
 
         strSql = "SELECT COUNT(*) AS CNT FROM 基本情報" ' レコード数取得

@@ -50,14 +50,7 @@ ERR_:
 
         OpenDB = False
 
-        Dim Pass As String
         Dim Database As String
-        Dim DataSourceType As Integer
-        Dim IPADDRESS As String
-
-        Pass = ""
-
-        IPADDRESS = ""
 
         Database = sFilePath
 
