@@ -151,7 +151,7 @@ Partial Public Class Frm_Main
             Txt_Stand.Value = 150
             g_Stand = 150
             g_Keisan = 0
-            g_MokuhyouID = 0
+            g_MokuhyouID = enuMokuhyou.Taijyuu
             g_MokuhyouTaijyuu = 0
             g_IjiTaijyuu = 0
             g_IjiHanni = 0
@@ -397,7 +397,7 @@ Partial Public Class Frm_Main
         ' body fat percentage, 3 no target. For any other value the controls are left unchanged,
         ' but the title is still set.
         Select Case g_MokuhyouID
-            Case 0
+            Case enuMokuhyou.Taijyuu
                 Pic_Mokuhyou.Image = My.Resources._目指せダイエット
                 Lbl_MokuhyouData.Image = My.Resources._目標体重
                 Txt_Mokuhyou.Text = g_MokuhyouTaijyuu
@@ -406,7 +406,7 @@ Partial Public Class Frm_Main
                 Txt_Mokuhyou.Visible = True
                 Lbl_MokuhyouTanni.Visible = True
                 Lbl_IjiTaijyuu.Visible = False
-            Case 2
+            Case enuMokuhyou.Taishibou
                 Pic_Mokuhyou.Image = My.Resources._体脂肪を燃焼したい
                 Lbl_MokuhyouData.Image = My.Resources._目標体脂肪率
                 Txt_Mokuhyou.Text = g_MokuhyouTaishibou
@@ -415,13 +415,13 @@ Partial Public Class Frm_Main
                 Txt_Mokuhyou.Visible = True
                 Lbl_MokuhyouTanni.Visible = True
                 Lbl_IjiTaijyuu.Visible = False
-            Case 3
+            Case enuMokuhyou.Nashi
                 Pic_Mokuhyou.Image = My.Resources._きままに体重管理
                 Lbl_MokuhyouData.Visible = False
                 Txt_Mokuhyou.Visible = False
                 Lbl_MokuhyouTanni.Visible = False
                 Lbl_IjiTaijyuu.Visible = False
-            Case 1
+            Case enuMokuhyou.Ijiji
                 Pic_Mokuhyou.Image = My.Resources._現状維持に努めます
                 Txt_Mokuhyou.Text = "± " & g_IjiHanni
                 Lbl_MokuhyouTanni.Text = "%"

@@ -100,9 +100,9 @@ Partial Public Class Frm_Main
         If g_Kaishichi = 0 Then
             '登録が初回の場合は基本情報の開始値に入力値を設定
             Select Case g_MokuhyouID
-                Case 0
+                Case enuMokuhyou.Taijyuu
                     g_Kaishichi = Txt_Weight1.Text
-                Case 2
+                Case enuMokuhyou.Taishibou
                     If Txt_BodyFatPer1.Text <> "" Then
                         g_Kaishichi = Txt_BodyFatPer1.Text
                     End If
@@ -123,9 +123,9 @@ Partial Public Class Frm_Main
             '開始と登録が同じ場合は開始値を更新
             If Format(g_KikanDateS, "yyyy/MM/dd") = Format(DtePic_Date.Value, "yyyy/MM/dd") Then
                 Select Case g_MokuhyouID
-                    Case 0
+                    Case enuMokuhyou.Taijyuu
                         g_Kaishichi = Txt_Weight1.Text
-                    Case 2
+                    Case enuMokuhyou.Taishibou
                         If Txt_BodyFatPer1.Text <> "" Then
                             g_Kaishichi = Txt_BodyFatPer1.Text
                         End If
@@ -350,14 +350,14 @@ But_Delete_Click_ERR:
 
         Select Case iGetID
 
-            Case 0, 2
+            Case enuMokuhyou.Taijyuu, enuMokuhyou.Taishibou
                 If g_Kaishichi <> 0 Then
                     If Not bNokori Then
-                        If iGetID = 0 Then
+                        If iGetID = enuMokuhyou.Taijyuu Then
                             dRtn = g_Kaishichi - CDbl(Txt_Weight1.Text)
                         End If
 
-                        If iGetID = 2 Then
+                        If iGetID = enuMokuhyou.Taishibou Then
 
                             If CDbl(Txt_BodyFatPer.Text) > 0 Then
                                 dRtn = Math.Round(g_Kaishichi - CDbl(Txt_BodyFatPer.Text), 1)
@@ -380,11 +380,11 @@ But_Delete_Click_ERR:
 
                         End If
                     Else
-                        If iGetID = 0 Then
+                        If iGetID = enuMokuhyou.Taijyuu Then
                             dRtn = CDbl(Txt_Weight1.Text) - g_MokuhyouTaijyuu
                         End If
 
-                        If iGetID = 2 Then
+                        If iGetID = enuMokuhyou.Taishibou Then
 
                             If CDbl(Txt_BodyFatPer.Text) > 0 Then
                                 dRtn = Math.Round(CDbl(Txt_BodyFatPer.Text) - g_MokuhyouTaishibou, 1)
@@ -405,7 +405,7 @@ But_Delete_Click_ERR:
                         End If
                     End If
                 End If
-            Case 1
+            Case enuMokuhyou.Ijiji
                 strSQL = "SELECT COUNT(*) AS CNT FROM 履歴テーブル WHERE Insdkey = " & g_Insdkey & " AND 測定日 >= #" & g_KikanDateS & "#"
                 rsA.Open(strSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 

@@ -77,16 +77,16 @@ Partial Public Class Frm_Main
                 Case enuMokuhyou.Taijyuu, enuMokuhyou.Taishibou
                     '目標達成を確認
                     Select Case g_MokuhyouID
-                        ' The goal IDs are matched here as the literals 0 and 2. Any other value
+                        ' Only the weight and body-fat goals are matched here. Any other value
                         ' leaves i False, which skips both the achievement check and the
                         ' end-of-period failure message.
-                        Case 0      '目標体重の時
+                        Case enuMokuhyou.Taijyuu      '目標体重の時
                             Teisuu_T = g_MokuhyouTaijyuu
 
                             wf = CDbl(Txt_Weight1.Text)
                             i = True
 
-                        Case 2      '目標体脂肪率の時
+                        Case enuMokuhyou.Taishibou      '目標体脂肪率の時
 
                             Teisuu_T = g_MokuhyouTaishibou
 
@@ -270,9 +270,9 @@ Partial Public Class Frm_Main
                 '期間が終了したが未達成の時のメッセージを出す
 
                 Select Case g_MokuhyouID
-                    Case 0
+                    Case enuMokuhyou.Taijyuu
                         kg_per = "kg"
-                    Case 2
+                    Case enuMokuhyou.Taishibou
                         kg_per = "％"
                 End Select
 
