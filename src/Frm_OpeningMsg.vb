@@ -224,7 +224,7 @@ Public Class Frm_OpeningMsg
         ' so the history query and day count are skipped.
         If bFMsg() = False Then
             sSQL = "SELECT 測定日 FROM 履歴テーブル WHERE Insdkey = " & g_Insdkey & " ORDER BY 測定日"
-            objRS.Open(sSQL, g_AppDB, 2, 1)
+            objRS.Open(sSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 
             If objRS.EOF = False Then
                 objRS.MoveLast()
@@ -331,7 +331,7 @@ Public Class Frm_OpeningMsg
 
         sSQL = "SELECT * FROM 基本情報 WHERE Insdkey = " & g_Insdkey
 
-        objRS.Open(sSQL, g_AppDB, 2, 1)
+        objRS.Open(sSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 
         If objRS.EOF = False Then
             'レコードがある場合は日付を確認する。
@@ -358,7 +358,7 @@ Public Class Frm_OpeningMsg
 
         sSQL = "SELECT * FROM 基本情報 WHERE Insdkey = " & g_Insdkey
 
-        objRS.Open(sSQL, g_AppDB, 2, 1)
+        objRS.Open(sSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 
         If objRS.EOF = False Then
             'レコードがある場合は日付を確認する。
@@ -393,8 +393,8 @@ Public Class Frm_OpeningMsg
 
         sSQL = "SELECT * FROM 基本情報 WHERE Insdkey = " & g_Insdkey
 
-        ' Lock type 2 (pessimistic) is needed to write; the read-only queries use 1.
-        objRS.Open(sSQL, g_AppDB, 2, 2)
+        ' adLockPessimistic is needed to write; the read-only queries use adLockReadOnly.
+        objRS.Open(sSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
 
         ' This assumes the user's 基本情報 record exists. If it does not, the assignment raises an
         ' error and the error handler shows the save-error box.

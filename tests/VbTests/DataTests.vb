@@ -80,7 +80,7 @@ Public Class DataTests
         Assert.Equal(3, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 >= #" & start.AddDays(1) & "#")))
         m_Cn.Execute("DELETE FROM 履歴テーブル WHERE Insdkey = " & 2 & " AND 測定日 = #" & CStr(start.AddDays(2)) & "#")
         Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = 2 ORDER BY 測定日", m_Cn, 2, 1)
+        rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = 2 ORDER BY 測定日", m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
         rs.MoveLast()
         Assert.Equal(start.AddDays(3), rs.Fields("測定日").Value)
         Assert.Equal(70.0, rs.Fields("体重").Value)
@@ -113,7 +113,7 @@ Public Class DataTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE 体脂肪量 = 0")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 基本情報 WHERE 一言日付 = #2000/01/01# AND 期間設定 = 3 AND 期間日付 = #" & DateAdd(DateInterval.Year, 1, Today) & "#")))
         Dim rs As New ADODB.Recordset
-        rs.Open("基本情報", m_Cn, 2, 3)
+        rs.Open("基本情報", m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.AddNew()
         rs.Fields("Insdkey").Value = 2
         rs.Update()

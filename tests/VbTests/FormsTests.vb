@@ -70,7 +70,7 @@ Public Class FormsTests
             m_Cn.Execute("DELETE FROM 基本情報")
             SaveGoal(kind, fills(kind))
             Dim rs As New ADODB.Recordset
-            rs.Open("SELECT * FROM 基本情報 WHERE Insdkey = 2", m_Cn, 2, 1)
+            rs.Open("SELECT * FROM 基本情報 WHERE Insdkey = 2", m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
             Assert.False(rs.EOF)
             Assert.Equal(kind, CInt(rs.Fields("目標設定").Value))
             Assert.Equal(170.0, CDbl(rs.Fields("身長").Value))

@@ -44,7 +44,7 @@ Public Class MainTests
         Enter(#3/5/2024#, 70.2D, 0D)
         Assert.True(CBool(Run(m_Main, "SaveRirekiTable")))
         Dim rs As New ADODB.Recordset
-        rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = 1", m_Cn, 2, 1)
+        rs.Open("SELECT * FROM 履歴テーブル WHERE Insdkey = 1", m_Cn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
         Assert.Equal(#3/5/2024#, rs.Fields("測定日").Value)
         Assert.Equal("2024/03", rs.Fields("年月").Value)
         Assert.Equal(70.2, rs.Fields("体重").Value)
