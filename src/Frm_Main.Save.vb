@@ -6,15 +6,15 @@ Partial Public Class Frm_Main
 
     Private Sub But_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Save.Click
         Dim sSQL As String = "" 'SQL格納用
-        Dim g_Rs As New Recordset
-        Dim i As Boolean
+        Dim rs As New Recordset
+        Dim bHasValue As Boolean
         Dim wf As Double
         Dim Pointmsg As String
         Dim hanni As Double
-        Dim g_Tassei2 As Boolean
-        Dim g_Tassei_HM As Boolean
-        Dim g_Msg_Hentou As Boolean
-        Dim g_CyuukanMsg As Boolean
+        Dim bKikanEnd As Boolean
+        Dim bTassei As Boolean
+        Dim bMsgShown As Boolean
+        Dim bCyuukanMsg As Boolean
         Dim DiffKikan
         Dim Seiseki_T As Double
         Dim Teisuu_T As Double
@@ -26,11 +26,11 @@ Partial Public Class Frm_Main
         Teisuu_T = 0
         wf = 0
         Pointmsg = ""
-        i = False
-        g_Tassei_HM = False
-        g_Tassei2 = False
-        g_CyuukanMsg = False
-        g_Msg_Hentou = False
+        bHasValue = False
+        bTassei = False
+        bKikanEnd = False
+        bCyuukanMsg = False
+        bMsgShown = False
 
 
         ' Days from today to the goal end date: positive before it, 0 on the end day, negative
@@ -68,7 +68,7 @@ Partial Public Class Frm_Main
                 ' The interim report is due when at least 7 days have passed since the last report
                 ' and the end date has not been reached. It is shown only if no other message
                 ' appears during this save.
-                g_CyuukanMsg = True
+                bCyuukanMsg = True
             End If
 
 
@@ -78,31 +78,31 @@ Partial Public Class Frm_Main
                     '目標達成を確認
                     Select Case g_MokuhyouID
                         ' Only the weight and body-fat goals are matched here. Any other value
-                        ' leaves i False, which skips both the achievement check and the
+                        ' leaves bHasValue False, which skips both the achievement check and the
                         ' end-of-period failure message.
                         Case enuMokuhyou.Taijyuu      '目標体重の時
                             Teisuu_T = g_MokuhyouTaijyuu
 
                             wf = CDbl(Txt_Weight1.Text)
-                            i = True
+                            bHasValue = True
 
                         Case enuMokuhyou.Taishibou      '目標体脂肪率の時
 
                             Teisuu_T = g_MokuhyouTaishibou
 
-                            ' A body-fat value of 0 counts as not recorded. i stays False, so that
-                            ' day gives no achievement change and no end-of-period failure
-                            ' message.
+                            ' A body-fat value of 0 counts as not recorded. bHasValue stays False,
+                            ' so that day gives no achievement change and no end-of-period
+                            ' failure message.
                             If Txt_BodyFatPer.Text > 0 Then
 
                                 wf = CDbl(Txt_BodyFatPer.Text)
-                                i = True
+                                bHasValue = True
 
                             End If
 
                     End Select
 
-                    If i Then
+                    If bHasValue Then
                         ' Lower is better. For example, with a target of 60.0 and a reading of
                         ' 59.8, the goal is achieved; a reading exactly equal to the target also
                         ' counts.
@@ -111,18 +111,18 @@ Partial Public Class Frm_Main
                             g_Tassei = 1  '目標達成フラグを達成に変更
 
                             sSQL = "SELECT * FROM ユーザ情報 WHERE Insdkey = " & g_Insdkey
-                            g_Rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                            rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                             ' The flag is written back at once, so it holds even if no settings
                             ' change follows.
-                            g_Rs.Fields("目標達成").Value = g_Tassei
-                            g_Rs.Update()
-                            g_Rs.Close()
+                            rs.Fields("目標達成").Value = g_Tassei
+                            rs.Update()
+                            rs.Close()
 
                             Frm_Msg.g_MsgView = 1
                             Frm_Msg.ShowDialog(Me)
                             Frm_Msg.Dispose()
 
-                            g_Tassei_HM = True
+                            bTassei = True
                         ElseIf g_Tassei = 1 And Teisuu_T < wf Then  '目標達成フラグが達成なのに、目標数値を満たしていない
 
                             ' The goal was achieved earlier, but the reading is now above the
@@ -130,10 +130,10 @@ Partial Public Class Frm_Main
                             g_Tassei = 0                        '目標達成フラグを未達成に変更
 
                             sSQL = "SELECT * FROM ユーザ情報 WHERE Insdkey = " & g_Insdkey
-                            g_Rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
-                            g_Rs.Fields("目標達成").Value = g_Tassei
-                            g_Rs.Update()
-                            g_Rs.Close()
+                            rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                            rs.Fields("目標達成").Value = g_Tassei
+                            rs.Update()
+                            rs.Close()
 
                             Frm_CheckMsg.g_Furidashi = True
                             Frm_CheckMsg.g_CheckMsg = "目標達成できたのに…" & vbCr & _
@@ -180,9 +180,9 @@ Partial Public Class Frm_Main
                         ' weight was in the band.
                         g_OK = True
 
-                        g_Tassei2 = True
+                        bKikanEnd = True
                         ' This suppresses the interim report for this save.
-                        g_Msg_Hentou = True
+                        bMsgShown = True
 
                     Else
                         If CDbl(Txt_Weight1.Text) > Math.Round((g_IjiTaijyuu * (1 + (g_IjiHanni / 100))), 1) Then
@@ -210,7 +210,7 @@ Partial Public Class Frm_Main
                     ' g_OK is set locally only in the period-end case above. Otherwise the
                     ' settings open only if the dialog set it.
                     If g_OK Then
-                        Call MokuhyouSetOpen(g_Tassei2, False)
+                        Call MokuhyouSetOpen(bKikanEnd, False)
                     End If
 
                 Case enuMokuhyou.Nashi
@@ -218,7 +218,7 @@ Partial Public Class Frm_Main
             End Select
 
             '目標を達成した時
-            If g_Tassei_HM Then
+            If bTassei Then
 
                 Frm_CheckMsg.g_Tassei = True
 
@@ -230,7 +230,7 @@ Partial Public Class Frm_Main
                     Frm_CheckMsg.g_CheckMsg = "おめでとうございます。" & vbCr & _
                                  "目標期間ギリギリで達成できましたね。" & vbCr & _
                                  "次の目標に向かって目標設定を変更してください。"
-                    g_Tassei2 = True
+                    bKikanEnd = True
                     g_OK = True
 
                 ElseIf DiffKikan < 0 Then
@@ -238,7 +238,7 @@ Partial Public Class Frm_Main
                     Frm_CheckMsg.g_CheckMsg = "おめでとうございます。" & vbCr & _
                                  "目標を達成できましたね。" & vbCr & _
                                  "次の目標に向かって目標設定を変更してください。"
-                    g_Tassei2 = True
+                    bKikanEnd = True
                     g_OK = True
 
                 Else '前に達成している
@@ -249,7 +249,7 @@ Partial Public Class Frm_Main
                                   "次の目標に向かって目標設定を変更してみますか？"
                     ' g_OK is not set here. The settings open only if it is True after the dialog
                     ' returns, and in that case the goal is not treated as ended.
-                    g_Tassei2 = False
+                    bKikanEnd = False
 
                 End If
 
@@ -260,13 +260,13 @@ Partial Public Class Frm_Main
                 '変更する OK を選択した時
                 If g_OK Then
 
-                    Call MokuhyouSetOpen(g_Tassei2, False)
+                    Call MokuhyouSetOpen(bKikanEnd, False)
 
                 End If
 
-                g_Msg_Hentou = True
+                bMsgShown = True
 
-            ElseIf i And g_KikanDate <= Today Then
+            ElseIf bHasValue And g_KikanDate <= Today Then
                 '期間が終了したが未達成の時のメッセージを出す
 
                 Select Case g_MokuhyouID
@@ -308,12 +308,12 @@ Partial Public Class Frm_Main
                 ' A failed goal at period end always opens the settings, without asking first.
                 Call MokuhyouSetOpen(True, False)
 
-                g_Msg_Hentou = True
+                bMsgShown = True
 
             End If
 
             '中間メッセージの表示（他のメッセージを表示していない時）
-            If g_CyuukanMsg And Not g_Msg_Hentou Then
+            If bCyuukanMsg And Not bMsgShown Then
 
                 Frm_CheckMsg.g_Cyuukan = True
 
@@ -384,10 +384,10 @@ Partial Public Class Frm_Main
                 sSQL = "SELECT * FROM 基本情報 WHERE Insdkey = " & g_Insdkey
                 ' Storing today's date restarts the 7-day interval. It is written only when an
                 ' interim report was actually shown.
-                g_Rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
-                g_Rs.Fields("途中経過報告日付").Value = Today
-                g_Rs.Update()
-                g_Rs.Close()
+                rs.Open(sSQL, g_AppDB, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                rs.Fields("途中経過報告日付").Value = Today
+                rs.Update()
+                rs.Close()
                 g_CyuukanDate = Today
             End If
 
@@ -414,7 +414,7 @@ Partial Public Class Frm_Main
         End If
 
         ' The graph is redrawn even when the save fails.
-        g_Rs = Nothing
+        rs = Nothing
 
         'グラフ再表示
         GraphView()
