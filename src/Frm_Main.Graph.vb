@@ -172,14 +172,14 @@ Partial Public Class Frm_Main
                     ' Padding is 20% of the span plus 1. For example a maximum of 70, a minimum of
                     ' 60 and a standard weight of 65 give 71 and 59, a pad of Round(2.4) + 1 = 3,
                     ' and an axis of 56 to 74. Math.Round rounds .5 to the even number.
-                    Dim dWeight As Single = Math.Round((sWeightMax - sWeightMin) * 0.2, 0) + 1
-                    sWeightMax += dWeight
-                    sWeightMin -= dWeight
+                    Dim sMargin As Single = Math.Round((sWeightMax - sWeightMin) * 0.2, 0) + 1
+                    sWeightMax += sMargin
+                    sWeightMin -= sMargin
                     ' The body-fat pad uses the unrounded extremes. For example 25 and 20 give
                     ' Round(1.0) + 1 = 2 and an axis of 18 to 27.
-                    dWeight = Math.Round((dBodyFatPerMax - dBodyFatPerMin) * 0.2, 0) + 1
-                    sBodyFatPerMax = Math.Round(dBodyFatPerMax, 0) + dWeight
-                    sBodyFatPerMin = Math.Round(dBodyFatPerMin, 0) - dWeight
+                    sMargin = Math.Round((dBodyFatPerMax - dBodyFatPerMin) * 0.2, 0) + 1
+                    sBodyFatPerMax = Math.Round(dBodyFatPerMax, 0) + sMargin
+                    sBodyFatPerMin = Math.Round(dBodyFatPerMin, 0) - sMargin
                 Else
                     Exit Sub
                 End If

@@ -36,7 +36,7 @@ Partial Public Class Frm_Main
         Dim strWork As String         'メモ文字列作業用
         Dim strWhere As String        '抽出条件
         Dim i As Integer              '処理行数カウント用
-        Dim sWheel As Single          '標準値
+        Dim sMargin As Single         '目盛りの余白
 
         rs = New Recordset
 
@@ -269,20 +269,20 @@ Partial Public Class Frm_Main
             End If
 
             'サイズ調整
-            sWheel = Math.Round((sWeightMax - sWeightMin) * 0.2, 0) + 1
+            sMargin = Math.Round((sWeightMax - sWeightMin) * 0.2, 0) + 1
             ' The extra margin is 20% of the span plus 1: bounds 71 and 59 give round(2.4) + 1 =
             ' 3, so the axis runs 56 to 74.
-            sWeightMax = sWeightMax + sWheel
-            sWeightMin = sWeightMin - sWheel
+            sWeightMax = sWeightMax + sMargin
+            sWeightMin = sWeightMin - sMargin
 
             '体脂肪率
-            sWheel = Math.Round((dBodyFatPerMax - dBodyFatPerMin) * 0.2, 0) + 1
-            sBodyFatPerMax = System.Math.Round(dBodyFatPerMax, 0) + sWheel
-            sBodyFatPerMin = System.Math.Round(dBodyFatPerMin, 0) - sWheel
+            sMargin = Math.Round((dBodyFatPerMax - dBodyFatPerMin) * 0.2, 0) + 1
+            sBodyFatPerMax = System.Math.Round(dBodyFatPerMax, 0) + sMargin
+            sBodyFatPerMin = System.Math.Round(dBodyFatPerMin, 0) - sMargin
 
             '体脂肪量
-            sWheel = Math.Round((dBodyFatWeightMax - dBodyFatWeightMin) * 0.2, 0) + 1
-            sBodyFatWeightMax = System.Math.Round(dBodyFatWeightMax, 0) + sWheel
+            sMargin = Math.Round((dBodyFatWeightMax - dBodyFatWeightMin) * 0.2, 0) + 1
+            sBodyFatWeightMax = System.Math.Round(dBodyFatWeightMax, 0) + sMargin
             ' The body fat mass axis always starts at 0.
             sBodyFatWeightMin = 0
         Else
