@@ -300,7 +300,7 @@ ERR_PROC:
         End If
         Dim iFNo As Short
         'ファイル出力
-        Dim iWeightRowCnt As Integer, Strdgrv As String
+        Dim iRow As Integer, Strdgrv As String
         Dim dgrv As DataGridViewRow
         Dim sFileName As String = My.Application.Info.DirectoryPath & "\体重管理.csv"
         With SaveFileDialog
@@ -321,19 +321,17 @@ ERR_PROC:
         ' Output mode replaces any existing file of that name.
         FileOpen(iFNo, sFileName, OpenMode.Output, OpenAccess.Write, OpenShare.Default)
         With DGrid_Health
-            ' The local iWeightRowCnt shadows the field, so the loop end is taken from
-            ' Me.iWeightRowCnt.
-            For iWeightRowCnt = 0 To Me.iWeightRowCnt
+            For iRow = 0 To iWeightRowCnt
                 ' The name, sex, birthday and column header lines are written once, ahead of the
                 ' first data row.
-                If iWeightRowCnt = 0 Then
+                If iRow = 0 Then
                     PrintLine(iFNo, "氏名," & Lbl_Name.Text)
                     PrintLine(iFNo, "性別," & Lbl_Sex.Text)
                     PrintLine(iFNo, "生年月日," & Lbl_Birthday.Text)
                     PrintLine(iFNo, "")
                     PrintLine(iFNo, "日付,年齢,体重,BMI,体脂肪率,体脂肪量,判定,肥満度,身長,標準体重,日記")
                 End If
-                dgrv = .Rows(iWeightRowCnt)
+                dgrv = .Rows(iRow)
                 Strdgrv = dgrv.Cells(0).Value & ","
                 Strdgrv = Strdgrv & dgrv.Cells(1).Value & ","
                 Strdgrv = Strdgrv & dgrv.Cells(2).Value & "," '体重
