@@ -43,7 +43,7 @@ Public Class Frm_GraphView
         GYear = ToDate.Year
         GMonth = ToDate.Month
 
-        Dim XMemo As String
+        Dim xTitle As String
 
         'X軸、目盛りを表示する履歴件数
         Const CYear As Integer = 11
@@ -61,11 +61,11 @@ Public Class Frm_GraphView
         Dim AnyColor As Color, TextColor As Color
         Dim txtFont As Font
         Dim TextColor2 As Color
-        Dim YLowLimit As String, YHighLimit As String, s_C_Weight As String
+        Dim sFormat As String, sLineText As String, s_C_Weight As String
         Dim YMaxData As Single, YMinData As Single, YPlusMinusData As Single
 
-        Dim YMaxMemo As String
-        Dim YMinMemo As String
+        Dim gTitle As String
+        Dim yTitle As String
 
         Dim xCount As Integer = 1
 
@@ -198,32 +198,30 @@ Public Class Frm_GraphView
         TextColor = Color.LightGray
         TextColor2 = Color.Gold
 
-        YLowLimit = "###.0"         ' 表示する目盛り形式
-        YHighLimit = "標準体重"
+        sFormat = "###.0"           ' 表示する目盛り形式
+        sLineText = "標準体重"
 
-        YMinMemo = "体重(kg)"
-        XMemo = "年 月"
-        YMaxMemo = sTitle + " の月平均体重グラフ"
+        yTitle = "体重(kg)"
+        xTitle = "年 月"
+        gTitle = sTitle + " の月平均体重グラフ"
         n = CYear
 
         txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
 
-        Dim s_LoadPictureBoxHeight As Drawing.Point = New Drawing.Point(0, 0)
+        Dim ptStart As Drawing.Point = New Drawing.Point(0, 0)
 
-        Dim s_LoadPictureBoxHeight2 As Drawing.Point = s_LoadPictureBoxHeight
-
-        Dim s_LoadPictureBoxHeight3 As Drawing.Point = New Drawing.Point(0, Pic_Graph1Y.Height)
+        Dim ptEnd As Drawing.Point = New Drawing.Point(0, Pic_Graph1Y.Height)
 
         Dim LoadPicDraw As Drawing.Drawing2D.LinearGradientBrush
 
         ' Both gradient stops are white, so the brush fills a uniform white.
-        LoadPicDraw = New Drawing.Drawing2D.LinearGradientBrush(s_LoadPictureBoxHeight2, s_LoadPictureBoxHeight3, Color.White, Color.White)
+        LoadPicDraw = New Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.White, Color.White)
 
         xScale = New Graph2(Pic_Graph1Y, 0, n, YMinData, YMaxData, 40, 40, LoadPicDraw, True)
         xScale.Axis(0, n + 1, YMinData, YMaxData, Color.Black, 2)
         '標準体重の数値を変更できるように、ここに書き込む
         txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
-        xScale.Drawtext(Format(YMinData, YLowLimit), -(n * 0.05), YMinData, TextColor, txtFont, 0, 6)
+        xScale.Drawtext(Format(YMinData, sFormat), -(n * 0.05), YMinData, TextColor, txtFont, 0, 6)
         ' y軸の印刷間隔を指定する
         For j = YMinData To YMaxData
             ' 5単位ごとにテキストを印刷する
@@ -232,15 +230,15 @@ Public Class Frm_GraphView
                     xScale.Line(0, j, n + 0.5, j, Color.White, 4, 2)
                 End If
 
-                xScale.Drawtext(Format(j, YLowLimit), -(n * 0.05), j, TextColor, txtFont, 0, 4)
+                xScale.Drawtext(Format(j, sFormat), -(n * 0.05), j, TextColor, txtFont, 0, 4)
             End If
 
             ' The top of the axis always gets its value and the unit caption, even when it is not
             ' a multiple of 5.
             If j = YMaxData Then
-                xScale.Drawtext(Format(YMaxData, YLowLimit), -(n * 0.05), YMaxData, TextColor, txtFont, 0, 4)
+                xScale.Drawtext(Format(YMaxData, sFormat), -(n * 0.05), YMaxData, TextColor, txtFont, 0, 4)
                 txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
-                xScale.Drawtext(YMinMemo, -(n * 0.06), YMaxData, TextColor, txtFont, 0, 20)
+                xScale.Drawtext(yTitle, -(n * 0.06), YMaxData, TextColor, txtFont, 0, 20)
                 txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
             End If
         Next
@@ -260,12 +258,12 @@ Public Class Frm_GraphView
             xScale.Line(0, CDbl(s_C_Weight), n + 0.5, CDbl(s_C_Weight), Color.DeepSkyBlue, 2, 1)
 
             txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
-            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 39, 8)
-            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 41, 8)
-            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 7)
-            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 9)
+            xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 39, 8)
+            xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 41, 8)
+            xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 7)
+            xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 9)
             txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
-            xScale.Drawtext(YHighLimit & " " & Format(CDbl(s_C_Weight), YLowLimit), n / 2, CDbl(s_C_Weight), Color.LightSkyBlue, txtFont, 40, 8)
+            xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.LightSkyBlue, txtFont, 40, 8)
             txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
 
         End If
@@ -307,12 +305,12 @@ Public Class Frm_GraphView
                 txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
                 ' Four black copies offset by one pixel, with a white copy on top, give the value
                 ' an outline. The standard weight label uses the same trick.
-                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 16, 20)
-                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 14, 20)
-                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 15, 19)
-                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.Black, txtFont, 15, 21)
+                xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 16, 20)
+                xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 14, 20)
+                xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 15, 19)
+                xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 15, 21)
                 txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
-                xScale.Drawtext(Format(d_yData(j), YLowLimit), j, d_yData(j), Color.White, txtFont, 15, 20)
+                xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.White, txtFont, 15, 20)
             End If
         Next
 
@@ -341,11 +339,11 @@ Public Class Frm_GraphView
 
         ' x軸の印刷
         txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
-        xScale.Drawtext(XMemo, n / 2 * 0.95, YMinData - 1.3, Color.WhiteSmoke, txtFont, 0, -5)
+        xScale.Drawtext(xTitle, n / 2 * 0.95, YMinData - 1.3, Color.WhiteSmoke, txtFont, 0, -5)
 
         ' タイトルの印刷
         txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
-        xScale.Drawtext(YMaxMemo, n / 2, YMaxData, Color.WhiteSmoke, txtFont, 120, 20)
+        xScale.Drawtext(gTitle, n / 2, YMaxData, Color.WhiteSmoke, txtFont, 120, 20)
 
     End Sub
 
