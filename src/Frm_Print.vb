@@ -43,23 +43,23 @@ Public Class Frm_Print
     Private Sub setDgridMainData()
         Dim i As Integer
         Dim dgridData(16) As String
-        Dim rows As DataGridViewRow
+        Dim dgrv As DataGridViewRow
         With Frm_Main.DGrid_Health
             If (.Rows.Count > 0) Then
                 ' At most 31 rows (0 to 30) are copied. The loop stops early when the main grid
                 ' has fewer.
                 For i = 0 To 30
-                    rows = .Rows(i)
-                    dgridData(0) = rows.Cells(0).Value
-                    dgridData(1) = rows.Cells(1).Value
-                    dgridData(2) = rows.Cells(2).Value
-                    dgridData(3) = rows.Cells(3).Value
-                    dgridData(4) = rows.Cells(4).Value
-                    dgridData(5) = rows.Cells(5).Value
-                    dgridData(6) = rows.Cells(6).Value
-                    dgridData(7) = rows.Cells(7).Value
-                    dgridData(8) = rows.Cells(8).Value
-                    dgridData(9) = rows.Cells(9).Value
+                    dgrv = .Rows(i)
+                    dgridData(0) = dgrv.Cells(0).Value
+                    dgridData(1) = dgrv.Cells(1).Value
+                    dgridData(2) = dgrv.Cells(2).Value
+                    dgridData(3) = dgrv.Cells(3).Value
+                    dgridData(4) = dgrv.Cells(4).Value
+                    dgridData(5) = dgrv.Cells(5).Value
+                    dgridData(6) = dgrv.Cells(6).Value
+                    dgridData(7) = dgrv.Cells(7).Value
+                    dgridData(8) = dgrv.Cells(8).Value
+                    dgridData(9) = dgrv.Cells(9).Value
                     DGrid_Health.Rows.Add(dgridData)
                     ' A row lower than the text line shows no text under Mono. With the Windows font this
                     ' stays 16.
