@@ -390,21 +390,18 @@ namespace HealthCare.ViewModels.Account
                             {
                                 data_medical_card_show.Tinhtrang = "Đã Hết Hạn";
                             }
+
+                            // Details are fetched only for a card that is shown, so a skipped card
+                            // gets no bills.
+                            await Get_List_MedicalCard_Detail();
+
+                            // Copied right after the fetch, because the next card overwrites these
+                            // shared properties.
+                            data_medical_card_show.DaSuDung = DaSuDung;
+                            data_medical_card_show.Conlai = Conlai;
+                            data_medical_card_show.ListDataMedicalDetail = ListDataMedicalDetail;
+                            data_medical_card_show.ListDataMedical_PhieuThu = ListDataMedical_PhieuThu;
                         }
-                    }
-
-                    // Details are fetched only for a card that was shown, so a skipped card gets
-                    // no bills.
-                    if (item != null && int.Parse(item.StatusID) < 4)
-                    {
-                        await Get_List_MedicalCard_Detail();
-
-                        // Copied right after the fetch, because the next card overwrites these shared
-                        // properties.
-                        data_medical_card_show.DaSuDung = DaSuDung;
-                        data_medical_card_show.Conlai = Conlai;
-                        data_medical_card_show.ListDataMedicalDetail = ListDataMedicalDetail;
-                        data_medical_card_show.ListDataMedical_PhieuThu = ListDataMedical_PhieuThu;
                     }
 
                     list_data_medical_card_show.Add(data_medical_card_show);
