@@ -85,10 +85,9 @@ namespace HealthCare.Data
         }
 
         /// <summary>
-        /// async void: callers cannot await it, and exceptions from it cannot be caught by a
-        /// caller.
+        /// Like Init_Book, for the relatives table.
         /// </summary>
-        async void Init_Add_Info_Family()
+        async Task Init_Add_Info_Family()
         {
             if (Database != null)
             {
@@ -97,14 +96,9 @@ namespace HealthCare.Data
             Database = new SQLiteAsyncConnection(Constants.DatabasePath, Constants.Flags);
             await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
         }
-        /// <summary>
-        /// This calls Init_Book, which creates only the booking table, so Info_Nguoi_Than_Table is
-        /// created here before the query.
-        /// </summary>
         public async Task< List<Info_Nguoi_Than_Table>> GetItems_Info_Family_Async()
         {
-            await Init_Book();
-            await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
+            await Init_Add_Info_Family();
             return await Database.Table<Info_Nguoi_Than_Table>().ToListAsync();
         }
         /// <summary>
@@ -124,14 +118,9 @@ namespace HealthCare.Data
             await Database.DeleteAllAsync<Info_Nguoi_Than_Table>();
         }
 
-        /// <summary>
-        /// Creates the relatives table here, since Init_Book creates only the booking
-        /// table.
-        /// </summary>
         public async Task Save_Info_Family(Info_Nguoi_Than data)
         {
-            await Init_Book();
-            await Database.CreateTableAsync<Info_Nguoi_Than_Table>();
+            await Init_Add_Info_Family();
 
             Info_Nguoi_Than_Table item = new Info_Nguoi_Than_Table();
 
