@@ -96,12 +96,7 @@ namespace HealthCare.Data
 
         public async Task<History_Visit_Data> GetLast_Item_History_Visit_Async()
         {
-            await Init_History_Visit();
-            var items = await Database.Table<History_Visit_Data>().ToListAsync();
-            return items
-                .OrderByDescending(r => r.ID_History_Visit?.Length ?? 0)
-                .ThenByDescending(r => r.ID_History_Visit, StringComparer.Ordinal)
-                .FirstOrDefault();
+            return (await GetDatas_History_Visit_Async()).FirstOrDefault();
         }
 
         public async Task Delete_History_Visit()
@@ -114,7 +109,14 @@ namespace HealthCare.Data
         public async Task<List<History_Visit_Data>> GetDatas_History_Visit_Async()
         {
             await Init_History_Visit();
-            var items = await Database.Table<History_Visit_Data>().ToListAsync();
+            return Newest_First(await Database.Table<History_Visit_Data>().ToListAsync());
+        }
+
+        /// <summary>
+        /// Newest visit first: the ids are numbers kept as text, so a longer id is the larger one.
+        /// </summary>
+        internal static List<History_Visit_Data> Newest_First(IEnumerable<History_Visit_Data> items)
+        {
             return items
                 .OrderByDescending(r => r.ID_History_Visit?.Length ?? 0)
                 .ThenByDescending(r => r.ID_History_Visit, StringComparer.Ordinal)

@@ -22,7 +22,7 @@ namespace HealthCare.Data
         {
             Init_BMI_Info();
             var d = await Database.Table<History_Visit_Data>().ToListAsync();
-            return d?.OrderByDescending(r => r.ID_History_Visit?.Length ?? 0).ThenByDescending(r => r.ID_History_Visit, StringComparer.Ordinal).ToList();
+            return d == null ? null : LoginDatabase.Newest_First(d);
         }
     }
 }
