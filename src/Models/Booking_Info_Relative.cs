@@ -22,13 +22,6 @@ namespace HealthCare.Models
     }
 
     /// <summary>
-    /// Empty class with no members.
-    /// </summary>
-    public class Booking_Info_Relative
-    {
-    }
-
-    /// <summary>
     /// Local row of a booking's relative.
     /// </summary>
     public class Booking_Info_Relative_Table

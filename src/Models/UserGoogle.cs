@@ -1,9 +1,0 @@
-namespace HealthCare.Models
-{
-    /// <summary>
-    /// Empty class with no members.
-    /// </summary>
-    public class UserGoogle
-    {
-    }
-}
