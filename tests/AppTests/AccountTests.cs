@@ -157,10 +157,15 @@ namespace AppTests
             // StatusID 1 is a written prescription, anything else a paid one
             Assert.Equal(new[] { "Đã Kê Toa", "Đã Thanh Toán" }, vm.List_Prescription_Info.Select(p => p.Status));
 
-            Phone.Do(vm.DetailCommand, vm.List_Prescription_Info[1]);
-            Phone.Until(() => Phone.Current is DrugsDetailView, "the drugs page");
-            var drugs = Phone.Vm<DrugsDetailViewModel>();
-            Phone.Until(() => drugs.Done_Load, "the drugs");
+            DrugsDetailViewModel Open(int index)
+            {
+                Phone.Do(vm.DetailCommand, vm.List_Prescription_Info[index]);
+                Phone.Until(() => Phone.Current is DrugsDetailView, "the drugs page");
+                var page = Phone.Vm<DrugsDetailViewModel>();
+                Phone.Until(() => page.Done_Load, "the drugs");
+                return page;
+            }
+            var drugs = Open(1);
             // the name is the text between "- " and the first '<'
             Assert.Equal(new[] { "Omeprazol 20mg", "Gaviscon" }, drugs.List_Prescription_Detail_Info.Select(d => d.Product_Name));
             Assert.Equal("Uống 1 gói sau ăn trưa", drugs.List_Prescription_Detail_Info[1].Dosage);
@@ -168,10 +173,7 @@ namespace AppTests
             // a name with no '<' runs to its end
             Phone.Do(drugs.TapBackCommand);
             Phone.Until(() => Phone.Current is DrugsView, "the prescriptions");
-            Phone.Do(vm.DetailCommand, vm.List_Prescription_Info[0]);
-            Phone.Until(() => Phone.Current is DrugsDetailView, "the drugs page");
-            drugs = Phone.Vm<DrugsDetailViewModel>();
-            Phone.Until(() => drugs.Done_Load, "the drugs");
+            drugs = Open(0);
             Assert.Equal(new[] { "Paracetamol 500mg", "Vitamin C 500mg" }, drugs.List_Prescription_Detail_Info.Select(d => d.Product_Name));
         }
 
