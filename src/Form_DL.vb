@@ -80,11 +80,15 @@ Public Class Form_DL
     Private Sub downloadClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
         Try
             If Not e.Error Is Nothing Then
+                File.Delete(sParam)
+                Close()
             ElseIf e.Cancelled Then
+                File.Delete(sParam)
+                Close()
             Else
                 Lbl_State.Text = "ダウンロードが完了しました。"
+                Call RunSetUP()
             End If
-            Call RunSetUP()
         Catch ex As Exception
             Close()
         End Try
