@@ -633,6 +633,7 @@ Public Class Frm_GraphSetting
                 End If
             Next
         End With
+        cd.Dispose()
 
         'グラフ表示
         If (g_FrmGraphSettingLoad = False) Then
