@@ -242,8 +242,8 @@ Partial Public Class Frm_Main
                         Select Case BodyFatPer(i)
                             Case Is < 20 : dy(i) = BodyFatPer(i) * 0.5
                             Case Is < 30 : dy(i) = (BodyFatPer(i) - 20) * 2 + 10
-                            Case Is > 35 : dy(i) = (BodyFatPer(i) - 30) * 2 + 20
                             Case Is > 40 : dy(i) = 40
+                            Case Is > 35 : dy(i) = (BodyFatPer(i) - 30) * 2 + 20
                             Case Else : dy(i) = (BodyFatPer(i) - 35) * 2 + 30
                         End Select
                     End If
