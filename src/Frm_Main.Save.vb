@@ -428,9 +428,9 @@ Partial Public Class Frm_Main
         Dim iRowIdx As Integer = -1
 
         For iRowCnt As Long = 0 To DGrid_Health.Rows.Count - 1
-            DGrid_Health.Rows(iRowCnt).Selected = True
             With DGrid_Health.Rows(iRowCnt)
                 If .Cells(0).Value = sDate Then
+                    DGrid_Health.Rows(iRowCnt).Selected = True
                     iRowIdx = iRowCnt
                     Exit For
                 End If
