@@ -304,7 +304,8 @@ ERR_PROC:
         Dim dgrv As DataGridViewRow
         Dim sFileName As String = My.Application.Info.DirectoryPath & "\体重管理.csv"
         With SaveFileDialog
-            .DefaultExt = "CSV(*.csv)|*.csv"
+            .DefaultExt = "csv"
+            .Filter = "CSV(*.csv)|*.csv"
             .FileName = sFileName
             .Title = "出力ﾌｧｲﾙ名の設定"
             If .ShowDialog() = DialogResult.OK Then
@@ -344,7 +345,10 @@ ERR_PROC:
                 Strdgrv = Strdgrv & dgrv.Cells(9).Value & "," '標準体重
                 ' Column 10 is skipped, so the diary text comes from column 11 and the output has
                 ' 11 columns.
-                Strdgrv = Strdgrv & dgrv.Cells(11).Value & "" '日記
+                Dim sDiary As String = dgrv.Cells(11).Value & ""
+                ' カンマ・引用符・改行を含む日記だけを引用符で囲む
+                If sDiary.IndexOfAny(("," & """" & vbCrLf).ToCharArray()) >= 0 Then sDiary = """" & Replace(sDiary, """", """""") & """"
+                Strdgrv = Strdgrv & sDiary '日記
                 PrintLine(iFNo, Strdgrv)
             Next
         End With
