@@ -284,6 +284,7 @@ Err_Handle:
                "詳細：" & Err.Description, _
                 vbExclamation, _
                 "保存ｴﾗｰ")
+        CloseRecordset(rsSet)
         rsSet = Nothing
 
         '初期設定時については保存してない場合には閉じる

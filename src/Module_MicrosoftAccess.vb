@@ -69,6 +69,17 @@ ERR_:
 ERR_:   MsgBox("データベースに接続できません。" & vbCr & vbCr & "データベース設定を確認して下さい。", MsgBoxStyle.Exclamation, "接続エラー")
     End Function
 
+    ''' <summary>レコードセットが開いていれば、編集中の変更を取り消して閉じる</summary>
+    ''' <param name="rs">レコードセット</param>
+    Public Sub CloseRecordset(ByVal rs As ADODB.Recordset)
+        If Not rs Is Nothing Then
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
+        End If
+    End Sub
+
     ''' <summary>Microsoft Access データベース プレス関数</summary>
     ''' <param name="sPath">ファイルパス</param>
     ''' <returns>{MDB_COMPACT_NOTFILE, MDB_COMPACT, MDB_COMPACT_ERROR}</returns>

@@ -16,6 +16,17 @@ Namespace ADODB
         adLockOptimistic = 3
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     Public Class Connection
         Private m_Db As SqliteConnection
 
@@ -59,6 +70,8 @@ Namespace ADODB
         Private m_Ids As List(Of Long)
         Private m_Pos As Integer
         Private m_Adding As Boolean
+        Private m_PosBefore As Integer
+        Private m_Saved As Object()
         Private ReadOnly m_Changed As New List(Of Integer)
 
         Public Sub Open(ByVal Source As Object, ByVal ActiveConnection As Connection, ByVal CursorType As CursorTypeEnum, ByVal LockType As LockTypeEnum)
@@ -142,6 +155,7 @@ Namespace ADODB
             For i As Integer = 0 To row.Length - 1
                 row(i) = DBNull.Value
             Next
+            m_PosBefore = m_Pos
             Rows.Add(row)
             m_Ids.Add(0L)
             m_Pos = Rows.Count - 1
@@ -190,6 +204,32 @@ Namespace ADODB
             m_Changed.Clear()
         End Sub
 
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(m_Rows Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
+
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                If m_Adding Then Return EditModeEnum.adEditAdd
+                Return If(m_Changed.Count > 0, EditModeEnum.adEditInProgress, EditModeEnum.adEditNone)
+            End Get
+        End Property
+
+        ' Drops the row being added, or puts back the values changed since the last Update.
+        Public Sub CancelUpdate()
+            If m_Adding Then
+                Rows.RemoveAt(m_Pos)
+                m_Ids.RemoveAt(m_Pos)
+                m_Pos = m_PosBefore
+            ElseIf m_Changed.Count > 0 Then
+                m_Rows(m_Pos) = m_Saved
+            End If
+            m_Adding = False
+            m_Changed.Clear()
+        End Sub
+
         Public Sub Close()
             m_Rows = Nothing
             m_Conn = Nothing
@@ -225,6 +265,7 @@ Namespace ADODB
             End Get
             Set(ByVal v As Object)
                 Dim row As Object() = CurrentRow()
+                If m_Changed.Count = 0 AndAlso Not m_Adding Then m_Saved = CType(row.Clone(), Object())
                 row(index) = JetStore.FromStored(JetStore.ToStored(v, m_Kinds(index)), m_Kinds(index))
                 If Not m_Changed.Contains(index) Then m_Changed.Add(index)
             End Set
