@@ -264,6 +264,8 @@ Public Class Frm_UserSetting
     '*/ ==========================================================================================
     Private Sub But_Clear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles But_Clear.Click
 
+        LsV_User.SelectedItems.Clear()
+        g_PassOK = True
         UserSetClear()
         CtlEnabled(True)
 
@@ -407,6 +409,7 @@ Public Class Frm_UserSetting
         rs.Fields("体重表示").Value = Chk_Himitu.Checked
         rs.Fields("メッセージ").Value = Chk_Msg.Checked
         rs.Update()
+        rs.Close()
         ' 一覧リストの再表示
         UserLiseSet()
         Exit Sub
@@ -556,6 +559,13 @@ UserDel_Error:
             intKey = CType(.Items(intRow).SubItems.Item(6).Text, Integer)
         End With
         Lsv = Nothing
+        ' ログインIDが他のユーザと同一の場合更新を行わない
+        For Each LvItem As ListViewItem In LsV_User.Items
+            If LvItem.Index <> intRow AndAlso LvItem.Text = Txt_UserID.Text Then
+                MsgBox("同一名称のログインIDが既に作成されています。更新は行えません。", MsgBoxStyle.Exclamation, "保存ｴﾗｰ")
+                Exit Sub
+            End If
+        Next
         ' 取得したキーから対象レコードのオープン
         strSQL = "SELECT * FROM ユーザ情報 WHERE Insdkey = " & intKey
         rs.Open(strSQL, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
