@@ -37,6 +37,7 @@ Module Mdl_Graph
 
         'グラフ描画域の初期設定/軸を描く
         Ga = New Graph2(Pic, 0, iRowCnt, sMin, sMax, 40, 30, bshBrush, bBack)
+        bshBrush.Dispose()
 
         'X軸を表示する
         Ga.Axis(0, iRowCnt + 1, sMin, sMax, Color.Black, gStyle)
@@ -78,6 +79,7 @@ Module Mdl_Graph
             If d_yData(i) <> 0 Then Ga.Plot(MStyle, i, d_yData(i), MCr, Mw)
         Next i
 
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
         'グラフの表示
 
@@ -97,8 +99,10 @@ Module Mdl_Graph
                 Ga.Line(0, sLine, iRowCnt, sLine, Color.DeepSkyBlue, 2, 1)
                 Ga.Drawtext(Format(sLine, sFormat), -(iRowCnt * 0.07), sLine, Color.DodgerBlue, TextFnt, 0, 4)
                 '指定名
+                TextFnt.Dispose()
                 TextFnt = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)        'グラフ用フォント作成
                 Ga.Drawtext(sLineText, iRowCnt / 2, sLine, Color.DodgerBlue, TextFnt, 25, 6)
+                TextFnt.Dispose()
                 TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
             End If
 
@@ -113,8 +117,10 @@ Module Mdl_Graph
                 If i = sMax Then
                     Ga.Line(0, i, iRowCnt * 0.02, i, Color.Black, 0, 1) '最大値
                     Ga.Drawtext(Format(sMax, sFormat), -(iRowCnt * 0.07), sMax, PCr, TextFnt, 0, 4)
+                    TextFnt.Dispose()
                     TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Bold)
                     Ga.Drawtext(yTitle, -(iRowCnt * 0.08), sMax, PCr, TextFnt, 0, 20)
+                    TextFnt.Dispose()
                     TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
                 End If
             Next
@@ -142,8 +148,10 @@ Module Mdl_Graph
             Next i
 
             'タイトル描く
+            TextFnt.Dispose()
             TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Bold)
             Ga.Drawtext(xTitle, iRowCnt / 2, sMin - 0.5, Color.Black, TextFnt, 0, -10)
+            TextFnt.Dispose()
             TextFnt = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
             Ga.Drawtext(gTitle, iRowCnt / 2, sMax, Color.Black, TextFnt, 120, 20)
         Else
@@ -166,12 +174,14 @@ Module Mdl_Graph
                 If i = sMax Then
                     Ga.Line(iRowCnt, i, iRowCnt - iRowCnt * 0.02, i, Color.Black, 0, 1) '最大値
                     Ga.Drawtext(Format(sMax, sFormat), iRowCnt, sMax, PCr, TextFnt, -8, 4)
+                    TextFnt.Dispose()
                     TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Bold)
                     Ga.Drawtext(yTitle, iRowCnt, sMax, PCr, TextFnt, 25, 20)
                 End If
             Next
 
         End If
+        TextFnt.Dispose()
 
     End Sub
     ''' <summary>
@@ -209,20 +219,27 @@ Module Mdl_Graph
         ptStart = New Point(0, 0)
         ptEnd = New Point(20, 20)
         '赤の範囲
+        bshBrush.Dispose()
         bshBrush = New System.Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.LightSalmon, Color.DarkSalmon)
         Ga.RectangleGre(0, 20, 20, 19.9, bshBrush, 0, 1)
+        bshBrush.Dispose()
         bshBrush = New System.Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.LightPink, Color.LightCoral)
         Ga.RectangleGre(20.1, 20, 20, 19.9, bshBrush, 0, 1)
         '緑の範囲
+        bshBrush.Dispose()
         bshBrush = New System.Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.PaleTurquoise, Color.MediumTurquoise)
         Ga.RectangleGre(0, 0, 10, 20, bshBrush, 0, 1)
+        bshBrush.Dispose()
         bshBrush = New System.Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.CornflowerBlue, Color.SteelBlue)
         Ga.RectangleGre(10, 0, 10, 20, bshBrush, 0, 1)
+        bshBrush.Dispose()
         bshBrush = New System.Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.PaleGreen, Color.YellowGreen)
         Ga.RectangleGre(20.1, 0, 20, 20, bshBrush, 0, 1)
+        bshBrush.Dispose()
 
         'X軸を表示する
         Ga.Axis(0, 41, 0, 40, Color.Black, gStyle)
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
         '区切り横線
         Ga.Line(0, 10, 40, 10, Color.Gray, 4, 1)
@@ -233,9 +250,11 @@ Module Mdl_Graph
         Ga.Drawtext("やや高い", 0, 25, Color.Black, TextFnt, 50, 4)
         Ga.Line(0, 40, 40, 40, Color.Black, 0, 1)
         Ga.Drawtext("高い", 0, 35, Color.Black, TextFnt, 30, 4)
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Bold)
         Ga.Drawtext("体脂肪率", 0, 40, Color.Red, TextFnt, 40, 20)
 
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
 
         '区切り縦線
@@ -248,14 +267,17 @@ Module Mdl_Graph
         Ga.Drawtext("肥満1度", 25, -0.6, Color.Black, TextFnt, 15, 0)
         Ga.Line(40, 0, 40, 40, Color.Black, 0, 1)
         Ga.Drawtext("肥満2度", 35, -0.6, Color.Black, TextFnt, 15, 0)
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Bold)
         Ga.Drawtext("ＢＭＩ", 20, -0.5, Color.Blue, TextFnt, 0, -10)
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
         Ga.Drawtext("かくれ肥満", 10, 30, Color.OrangeRed, TextFnt, 35, 6)
         Ga.Drawtext("肥満", 30, 30, Color.Red, TextFnt, 12, 6)
         Ga.Drawtext("やせ", 5, 10, Color.DodgerBlue, TextFnt, 12, 6)
         Ga.Drawtext("標準", 15, 10, Color.Blue, TextFnt, 12, 6)
         Ga.Drawtext("かた太り", 30, 10, Color.Green, TextFnt, 27, 6)
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 8, FontStyle.Regular)        'グラフ用フォント作成
 
         ' BMI・体脂肪率の場合、X軸コメントを表示しない
@@ -282,8 +304,10 @@ Module Mdl_Graph
         Next i
 
         'タイトル描く
+        TextFnt.Dispose()
         TextFnt = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
         Ga.Drawtext(gTitle, 25, 40, Color.Black, TextFnt, 140, 40)
+        TextFnt.Dispose()
 
     End Sub
 
