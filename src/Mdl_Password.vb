@@ -43,6 +43,7 @@ ERR_:
 	'*** 作成日   :？／？
 	Public Function PasswordChange(ByRef strPassword As String) As String
 		Dim iWork As Short
+		Dim lngCode As Integer
 		Dim strRtresult As String
 		Dim lngLength As Integer
 		Dim strText As String
@@ -52,7 +53,12 @@ ERR_:
 
 		If strPassword.Length > 0 Then
 			For iWork = 1 To strPassword.Length
-				strText = Hex(Asc(Mid(strPassword, iWork, 1)))
+				lngCode = Asc(Mid(strPassword, iWork, 1))
+				If lngCode >= 0 And lngCode <= 255 Then
+					strText = Hex(lngCode)
+				Else
+					strText = "G" & Hex(AscW(Mid(strPassword, iWork, 1))).PadLeft(4, "0"c)
+				End If
 				strRtresult = strRtresult & strText
 			Next
 			lngLength = strRtresult.ToString().Length
@@ -80,7 +86,12 @@ ERR_:
 			strText = Mid(strPassword, 2, lngLength - 1) & Mid(strPassword, 1, 1)
 
 			For iWork = 1 To strText.Length Step 2
-				strRtresult = strRtresult & Chr(Val("&H" & Mid(strText, iWork, 2)))
+				If Mid(strText, iWork, 1) = "G" Then
+					strRtresult = strRtresult & ChrW(Convert.ToInt32(Mid(strText, iWork + 1, 4), 16))
+					iWork = iWork + 3S
+				Else
+					strRtresult = strRtresult & Chr(Val("&H" & Mid(strText, iWork, 2)))
+				End If
 			Next
 			PasswordUndo = strRtresult
 		End If
