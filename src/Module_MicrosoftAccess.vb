@@ -122,6 +122,14 @@ ERR_:   MsgBox("データベースに接続できません。" & vbCr & vbCr & "
                 Compact_mdb = MDB_COMPACT
             Catch ex As Exception
 
+                ' 退避したファイルを元に戻す
+                Try
+                    If System.IO.File.Exists(sWork) AndAlso Not System.IO.File.Exists(sPath) Then
+                        System.IO.File.Move(sWork, sPath)
+                    End If
+                Catch
+                End Try
+
                 Compact_mdb = MDB_COMPACT_ERROR
             End Try
         End If
