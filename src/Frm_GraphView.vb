@@ -218,8 +218,10 @@ Public Class Frm_GraphView
         LoadPicDraw = New Drawing.Drawing2D.LinearGradientBrush(ptStart, ptEnd, Color.White, Color.White)
 
         xScale = New Graph2(Pic_Graph1Y, 0, n, YMinData, YMaxData, 40, 40, LoadPicDraw, True)
+        LoadPicDraw.Dispose()
         xScale.Axis(0, n + 1, YMinData, YMaxData, Color.Black, 2)
         '標準体重の数値を変更できるように、ここに書き込む
+        txtFont.Dispose()
         txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
         xScale.Drawtext(Format(YMinData, sFormat), -(n * 0.05), YMinData, TextColor, txtFont, 0, 6)
         ' y軸の印刷間隔を指定する
@@ -237,8 +239,10 @@ Public Class Frm_GraphView
             ' a multiple of 5.
             If j = YMaxData Then
                 xScale.Drawtext(Format(YMaxData, sFormat), -(n * 0.05), YMaxData, TextColor, txtFont, 0, 4)
+                txtFont.Dispose()
                 txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
                 xScale.Drawtext(yTitle, -(n * 0.06), YMaxData, TextColor, txtFont, 0, 20)
+                txtFont.Dispose()
                 txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
             End If
         Next
@@ -257,13 +261,16 @@ Public Class Frm_GraphView
         If CDbl(s_C_Weight) <> 0 Then
             xScale.Line(0, CDbl(s_C_Weight), n + 0.5, CDbl(s_C_Weight), Color.DeepSkyBlue, 2, 1)
 
+            txtFont.Dispose()
             txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
             xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 39, 8)
             xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 41, 8)
             xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 7)
             xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.DarkBlue, txtFont, 40, 9)
+            txtFont.Dispose()
             txtFont = New Font("ＭＳ Ｐゴシック", 12, FontStyle.Bold)
             xScale.Drawtext(sLineText & " " & Format(CDbl(s_C_Weight), sFormat), n / 2, CDbl(s_C_Weight), Color.LightSkyBlue, txtFont, 40, 8)
+            txtFont.Dispose()
             txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Regular)
 
         End If
@@ -296,12 +303,14 @@ Public Class Frm_GraphView
             End If
         Next
 
+        txtFont.Dispose()
         txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
 
         For j = 0 To n
             If d_yData(j) <> 0 Then
                 xScale.Plot(6, j, d_yData(j), Color.SaddleBrown, 5)
                 xScale.Plot(6, j, d_yData(j), TextColor2, 4)
+                txtFont.Dispose()
                 txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
                 ' Four black copies offset by one pixel, with a white copy on top, give the value
                 ' an outline. The standard weight label uses the same trick.
@@ -309,6 +318,7 @@ Public Class Frm_GraphView
                 xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 14, 20)
                 xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 15, 19)
                 xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.Black, txtFont, 15, 21)
+                txtFont.Dispose()
                 txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Regular)
                 xScale.Drawtext(Format(d_yData(j), sFormat), j, d_yData(j), Color.White, txtFont, 15, 20)
             End If
@@ -338,12 +348,15 @@ Public Class Frm_GraphView
         Next
 
         ' x軸の印刷
+        txtFont.Dispose()
         txtFont = New Font("ＭＳ Ｐゴシック", 9, FontStyle.Bold)
         xScale.Drawtext(xTitle, n / 2 * 0.95, YMinData - 1.3, Color.WhiteSmoke, txtFont, 0, -5)
 
         ' タイトルの印刷
+        txtFont.Dispose()
         txtFont = New Font("ＭＳ Ｐゴシック", 10, FontStyle.Bold)
         xScale.Drawtext(gTitle, n / 2, YMaxData, Color.WhiteSmoke, txtFont, 120, 20)
+        txtFont.Dispose()
 
     End Sub
 
