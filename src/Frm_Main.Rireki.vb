@@ -150,6 +150,7 @@ SaveRirekiTable_EXT:
 
 SaveRirekiTable_ERR:
         MsgBox("保存中にエラーが発生しました。" & vbCr & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "保存ｴﾗｰ")
+        CloseRecordset(rsA)
         rsA = Nothing
         GoTo SaveRirekiTable_EXT
 

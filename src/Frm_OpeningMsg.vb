@@ -387,8 +387,7 @@ Public Class Frm_OpeningMsg
 
         sSQL = ""
 
-        ' On any error the message box is shown and Close is skipped; only the reference is
-        ' released.
+        ' On any error the message box is shown and the recordset is closed unsaved.
         On Error GoTo PROC_NO
 
         sSQL = "SELECT * FROM 基本情報 WHERE Insdkey = " & g_Insdkey
@@ -415,6 +414,7 @@ PROC_NO:
 
         MsgBox("保存中にエラーが発生しました。" & vbCr & _
                "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "保存ｴﾗｰ")
+        CloseRecordset(objRS)
 
         GoTo PROC_END
 

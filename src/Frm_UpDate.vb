@@ -81,6 +81,7 @@ ExitClose:
 ' their values, because each row is saved by its own Update.
 Err_Proc:
         MsgBox("アップデート中にエラーが発生しました。" & vbCr & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "更新ｴﾗｰ")
+        CloseRecordset(rcdst)
         GoTo ExitClose
 
     End Function
@@ -160,6 +161,8 @@ ExitClose:
 
 Err_Proc:
         MsgBox("アップデート中にエラーが発生しました。" & vbCr & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "更新ｴﾗｰ")
+        CloseRecordset(rcdst)
+        CloseRecordset(rcdst2)
         GoTo ExitClose
 
     End Function

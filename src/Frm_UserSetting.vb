@@ -416,6 +416,7 @@ Public Class Frm_UserSetting
 UserAdd_Error:
 
         MsgBox("保存中にエラーが発生しました。" & Chr(13) & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "保存ｴﾗｰ")
+        CloseRecordset(rs)
         rs = Nothing
 
     End Sub
@@ -594,6 +595,7 @@ UserDel_Error:
 
 UserEdit_Error:
         MsgBox("保存中にエラーが発生しました。" & Chr(13) & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "保存ｴﾗｰ")
+        CloseRecordset(rs)
         rs = Nothing
 
     End Sub
