@@ -133,5 +133,10 @@ Public Class DataTests
         Connect()
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ユーザ情報 WHERE ログインID = ""taro""")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM 履歴テーブル WHERE 体重 = 65.5")))
+        ' A damaged file that cannot be compacted is put back at its path
+        Dim bad As String = Path.Combine(m_Dir, "Bad.hcr")
+        File.WriteAllText(bad, "not a database")
+        Assert.Equal(1, Run("Module_MicrosoftAccess", "Compact_mdb", bad))
+        Assert.Equal("not a database", File.ReadAllText(bad))
     End Sub
 End Class

@@ -22,15 +22,20 @@ Public Class LoginTests
         Assert.Equal("0", ini.GetMethod("ReadIniStr").Invoke(Nothing, New Object() {"DlgView", "HealthCare", "0", 256, sFile, True}))
     End Sub
 
-    ' Adds, edits and deletes a user with Frm_UserSetting's buttons; returns the form, still open.
-    Private Function AddUser(ByVal id As String, ByVal pass As String) As HealthCare.Frm_UserSetting
-        Dim frm As New HealthCare.Frm_UserSetting
-        frm.Show()
+    ' Fills in a user and presses Frm_UserSetting's add button; returns what the dialogs said.
+    Private Shared Function Add(ByVal frm As Form, ByVal id As String, ByVal pass As String) As List(Of String)
         SetText(frm, "Txt_UserID", id)
         SetText(frm, "Txt_Password", pass)
         SetText(frm, "Txt_PasswordAgain", pass)
         SetText(frm, "Txt_Name", "山田")
-        Assert.Empty(Answering(Sub() Run(frm, "But_UserAdd_Click", frm, EventArgs.Empty)))
+        Return Answering(Sub() Run(frm, "But_UserAdd_Click", frm, EventArgs.Empty))
+    End Function
+
+    ' Adds a user on a new Frm_UserSetting; returns the form, still open.
+    Private Function AddUser(ByVal id As String, ByVal pass As String) As HealthCare.Frm_UserSetting
+        Dim frm As New HealthCare.Frm_UserSetting
+        frm.Show()
+        Assert.Empty(Add(frm, id, pass))
         Return frm
     End Function
 
@@ -48,6 +53,21 @@ Public Class LoginTests
         lsv.Items(0).Selected = True
         Assert.Contains("削除してもよろしいですか", Assert.Single(Answering(Sub() Run(frm, "But_UserDel_Click", frm, EventArgs.Empty))))
         Assert.Equal(0, lsv.Items.Count)
+        ' Editing a user's ID to another user's is refused as adding it is
+        Assert.Empty(Add(frm, "jiro", "pwパス"))
+        Assert.Empty(Add(frm, "saburo", ""))
+        ' The stored password is read back whole, full-width characters too, as the login compares it
+        Assert.Equal("pwパス", lsv.Items(0).SubItems(1).Text)
+        lsv.Items(1).Selected = True
+        SetText(frm, "Txt_UserID", "jiro")
+        Assert.Contains("同一名称のログインID", Assert.Single(Answering(Sub() Run(frm, "But_UserEdit_Click", frm, EventArgs.Empty))))
+        Assert.Equal({"jiro", "saburo"}, lsv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+        ' A protected user whose password check is left unanswered, then Clear: a new user can be added
+        lsv.SelectedItems.Clear()
+        Assert.Contains("Frm_PasswordCheck", Assert.Single(Answering(Sub() lsv.Items(0).Selected = True)))
+        Run(frm, "But_Clear_Click", frm, EventArgs.Empty)
+        Assert.Empty(Add(frm, "shiro", ""))
+        Assert.Equal(3, lsv.Items.Count)
         frm.Close()
     End Sub
 

@@ -212,11 +212,15 @@ Public Class MainTests
             Enter(d, 70.4D, 20D, "晴れ")
             Run(m_Main, "SaveRirekiTable")
         Next
+        ' A diary with a comma stays one field
+        Enter(#3/7/2024#, 70.4D, 20D, "晴れ, 散歩")
+        Run(m_Main, "SaveRirekiTable")
         C(Of RadioButton)("Rad_ALL").Checked = True
         C(Of Label)("Lbl_Name").Text = "山田" : C(Of Label)("Lbl_Sex").Text = "男" : C(Of Label)("Lbl_Birthday").Text = "1980/05/03"
         Dim csv As String = Path.Combine(m_Dir, "out.csv")
         Assert.Contains(":完了:ファイル出力が完了しました。", Answering(Sub() Run(m_Main, "But_Output_Click", Nothing, EventArgs.Empty), fileName:=csv).Last())
         Assert.Equal({"氏名,山田", "性別,男", "生年月日,1980/05/03", "", "日付,年齢,体重,BMI,体脂肪率,体脂肪量,判定,肥満度,身長,標準体重,日記",
-                      "2024/03/05,43,70.4,24.4,20,14.08,,,170,63.6,晴れ", "2024/03/06,43,70.4,24.4,20,14.08,,,170,63.6,晴れ"}, File.ReadAllLines(csv))
+                      "2024/03/05,43,70.4,24.4,20,14.08,,,170,63.6,晴れ", "2024/03/06,43,70.4,24.4,20,14.08,,,170,63.6,晴れ",
+                      "2024/03/07,43,70.4,24.4,20,14.08,,,170,63.6,""晴れ, 散歩"""}, File.ReadAllLines(csv))
     End Sub
 End Class
