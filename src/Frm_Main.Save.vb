@@ -430,7 +430,7 @@ Partial Public Class Frm_Main
         For iRowCnt As Long = 0 To DGrid_Health.Rows.Count - 1
             With DGrid_Health.Rows(iRowCnt)
                 If .Cells(0).Value = sDate Then
-                    DGrid_Health.Rows(iRowCnt).Selected = True
+                    .Selected = True
                     iRowIdx = iRowCnt
                     Exit For
                 End If
