@@ -188,6 +188,7 @@ Exit_FldChk:
         Exit Sub
 
 ErrHandle:
+        MsgBox("アップデート中にエラーが発生しました。" & vbCr & "詳細：" & Err.Description, MsgBoxStyle.Exclamation, "更新ｴﾗｰ")
         Resume Exit_FldChk
     End Sub
 

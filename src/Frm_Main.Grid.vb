@@ -124,7 +124,7 @@ Partial Public Class Frm_Main
 
                 ' An unmeasured value is stored as zero, so it is shown as an empty cell rather
                 ' than 0.
-                If rs.Fields("体脂肪率").Value = 0 Then
+                If IsDBNull(rs.Fields("体脂肪率").Value) OrElse rs.Fields("体脂肪率").Value = 0 Then
                     sData(4) = Nothing                                    '体脂肪率
                 Else
                     sData(4) = CStr(CEmpty(rs.Fields("体脂肪率").Value))  '体脂肪率
@@ -185,7 +185,7 @@ Partial Public Class Frm_Main
                 If i = iWeightRowCnt Then sTitle = sTitle & "～" & CEmpty(rs.Fields("測定日").Value)
 
                 '体脂肪率が未登録か体脂肪率が０に設定されている場合はスキップ
-                If rs.Fields("体脂肪率").Value = Nothing Or rs.Fields("体脂肪率").Value = 0 Then
+                If IsDBNull(rs.Fields("体脂肪率").Value) OrElse rs.Fields("体脂肪率").Value = 0 Then
                     BodyFatPer(i) = 0
                 Else
                     '体脂肪率をデータグリッドビューに表示

@@ -200,7 +200,7 @@ SaveRirekiTable_ERR:
 
         ' The choice is saved to the settings before the tooltip text is rebuilt from it.
         My.Settings.APPconfig_StandardWeight = Cmb_StandardWeight.SelectedIndex
-        SetStandardWeight(g_Keisan)
+        SetStandardWeight(Cmb_StandardWeight.SelectedIndex)
 
         Select Case My.Settings.APPconfig_StandardWeight
             Case 0

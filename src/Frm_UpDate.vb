@@ -41,7 +41,7 @@ Public Class Frm_UpDate
         rcdst.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
         If rcdst.EOF = False Then
             Do Until rcdst.EOF
-                If rcdst.Fields("体脂肪率").Value = Nothing Or rcdst.Fields("体脂肪率").Value = 0 Then
+                If IsDBNull(rcdst.Fields("体脂肪率").Value) OrElse rcdst.Fields("体脂肪率").Value = 0 Then
                     sngRatio = 0
                 Else
                     sngRatio = CType(rcdst.Fields("体脂肪率").Value, Double)
@@ -119,7 +119,7 @@ Err_Proc:
         rcdst.Open(strSql, g_AppDB, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
         If rcdst.EOF = False Then
             Do Until rcdst.EOF
-                If rcdst.Fields("目標体重").Value = Nothing Or rcdst.Fields("目標体重").Value = 0 Then
+                If IsDBNull(rcdst.Fields("目標体重").Value) OrElse rcdst.Fields("目標体重").Value = 0 Then
                     ' A missing or zero target weight gives mode 3, and any other target gives 0.
                     rcdst.Fields("目標設定").Value = 3
                     rcdst.Update()

@@ -98,8 +98,10 @@ Public Class DataTests
         Next
         m_Cn.Execute("ALTER TABLE ユーザ情報 DROP COLUMN 体重表示")
         m_Cn.Execute("ALTER TABLE ユーザ情報 DROP COLUMN メッセージ")
-        m_Cn.Execute("INSERT INTO 基本情報 (Insdkey, 身長) VALUES (1, 170)")
+        ' A null target weight and a null body-fat ratio, as an old database can hold.
+        m_Cn.Execute("INSERT INTO 基本情報 (Insdkey, 身長, 目標体重) VALUES (1, 170, NULL)")
         SaveWeight(1, Today, 65)
+        m_Cn.Execute("UPDATE 履歴テーブル SET 体脂肪率 = NULL")
 
         SetG("g_bV102", False) : SetG("g_bV200", False) : SetG("g_DBOpen", False)
         ' Built without its constructor, so that Me.Visible = True after the update does not start the login screen.
@@ -121,6 +123,11 @@ Public Class DataTests
         Assert.Equal(0.0, rs.Fields("開始値").Value)
         Assert.IsType(Of DBNull)(rs.Fields("期間日付").Value)
         rs.Close()
+        ' A column that cannot be added (one left by a half-done upgrade) is reported, not passed over.
+        m_Cn.Execute("ALTER TABLE 基本情報 DROP COLUMN 目標体脂肪率")
+        SetG("g_bV200", False)
+        seen = Answering(Sub() Run(login, "FldChk", m_Path))
+        Assert.Contains(":更新ｴﾗｰ:アップデート中にエラーが発生しました。", Assert.Single(seen))
     End Sub
 
     <Fact>

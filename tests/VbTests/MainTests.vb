@@ -133,6 +133,8 @@ Public Class MainTests
         Next
         Enter(Today, 70D, 0D)
         Run(m_Main, "SaveRirekiTable")
+        ' A null body-fat ratio, as an old database can hold, is shown as unmeasured.
+        m_Cn.Execute("UPDATE 履歴テーブル SET 体脂肪率 = NULL")
         C(Of RadioButton)("Rad_ALL").Checked = True
         C(Of RadioButton)("Rad_Month").Checked = True
         Assert.Equal(70.0, Member(m_Main, "dWeightMax"))
@@ -144,8 +146,9 @@ Public Class MainTests
         Dim txtW As NumericUpDown = C(Of NumericUpDown)("Txt_Weight")
         txtW.Value = 70D
         Assert.Equal("24.2", C(Of Label)("Lbl_BMI").Text)
-        For Each k As Object() In {New Object() {0, "63.6"}, New Object() {1, "63.9"}, New Object() {2, "63"}}
-            Run(m_Main, "SetStandardWeight", k(0))
+        ' The method picked in the list gives the standard weight.
+        For Each k As Object() In {New Object() {1, "63.9"}, New Object() {2, "63"}, New Object() {0, "63.6"}}
+            C(Of ComboBox)("Cmb_StandardWeight").SelectedIndex = k(0)
             Assert.Equal(k(1), C(Of Label)("Lbl_StandardWeight").Text)
         Next
         C(Of DateTimePicker)("DtePic_Date").Value = #5/2/2024#
