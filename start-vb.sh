@@ -15,7 +15,7 @@ grep -qs '^\[hcrInfo\]' $out/HealthCare.ini || printf '[hcrInfo]\nurl=http://127
 mkdir -p $out/Temp
 root=$PWD; cd $out
 # the sponsor offer's downloads (an ad service, not rebuilt) would leave this machine: a closed local port refuses them
-export http_proxy=http://127.0.0.1:9 no_proxy=127.0.0.1,localhost
+export http_proxy=http://127.0.0.1:9 https_proxy=http://127.0.0.1:9 no_proxy=127.0.0.1,localhost
 export MONO_IOMAP=all LANG=ja_JP.UTF-8 ALSA_CONFIG_PATH="$root/stubs/Sound/asound.conf"
 if [ -n "${DISPLAY:-}" ]; then
     mono HealthCare.exe

@@ -29,7 +29,7 @@ Public Class Form_DL
         Try
             sParam = Application.StartupPath
 
-            Dim myUri As New Uri("http://download.kingsoft.jp/download.php?file=kso2010.4.114.exe&type=kso")
+            Dim myUri As New Uri("https://download.kingsoft.jp/download.php?file=kso2010.4.114.exe&type=kso")
 
             Application.DoEvents()
 
@@ -40,10 +40,10 @@ Public Class Form_DL
                     Exit Sub
                 Case 1
                     sParam += "\Temp\kso2010.4.114.exe"
-                    myUri = New Uri("http://download.kingsoft.jp/download.php?file=kso2010.4.114.exe&type=kso")
+                    myUri = New Uri("https://download.kingsoft.jp/download.php?file=kso2010.4.114.exe&type=kso")
                 Case 2
                     sParam += "\Temp\kis2011_391_205.exe"
-                    myUri = New Uri("http://download.kingsoft.jp/download.php?file=kis2011_391_205.exe&type=kis")
+                    myUri = New Uri("https://download.kingsoft.jp/download.php?file=kis2011_391_205.exe&type=kis")
             End Select
 
             If downloadClient Is Nothing Then
