@@ -93,6 +93,14 @@ namespace AppTests
             Assert.StartsWith("Cảm ơn", Phone.Alert(edit.Them_Lich_Kham));
             Phone.Show();
             Assert.Equal(Shown(day, "09:15 AM"), Row(list, r => r.ID == row.ID && r.Ngay_Hen_Kham != row.Ngay_Hen_Kham).Ngay_Hen_Kham);
+
+            // a booking later today can still be changed (at 23:00 itself, that hour has come)
+            var info = new Item_Book_Info_Input { Visit_TypeID = 6, Type = "7", BookingTime = DateTime.Today.ToString("yyyy-M-d") + " 23:00:00" };
+            Assert.Equal(Thanks, new HealthCare.Services.Book.BookService().Dang_ky_lich_kham(new Book_Info_Input { info = info }, false, false, null).GetAwaiter().GetResult());
+            Run(list.ReloadCommand);
+            edit = Push<BookAddViewModel>(list.DetailCommand, Row(list, r => r.Ngay_Hen_Kham == Shown(DateTime.Today, "11:00 PM")));
+            Phone.Until(() => edit.Chon_Goi_Kham != null);
+            Assert.Equal(DateTime.Now.Hour < 23, Ui(() => edit.Duoc_Chinh_Sua));
         }
 
         [Fact]
@@ -154,6 +162,11 @@ namespace AppTests
             int y = DateTime.Now.Year, other = Enumerable.Range(1, 12).First(m => DateTime.DaysInMonth(y, m) != DateTime.DaysInMonth(y, DateTime.Now.Month));
             Ui(() => book.Select_thang = other);
             Assert.Equal(DateTime.DaysInMonth(y, other), Ui(() => Phone.Current.GetVisualTreeDescendants().OfType<CollectionView>().Single().ItemsSource.Cast<object>().Count()));
+            // a day the newly chosen month lacks is not kept
+            Ui(() => book.Select_thang = 1);
+            Run(book.Chon_Ngay_Command, Ui(() => book.List_Ngay_Thu.Last()));
+            Ui(() => book.Select_thang = 2);
+            Assert.Equal("Vui lòng chọn ngày ", Phone.Alert(book.BookDoctorCommand));
             Ui(() => book.Select_thang = DateTime.Now.Month);
             var dayOfMonth = Ui(() => book.List_Ngay_Thu.Last());
             Run(book.Chon_Ngay_Command, dayOfMonth);
@@ -168,6 +181,12 @@ namespace AppTests
             Ui(() => confirm.Ly_Do = "Đau dạ dày");
             Assert.Equal(Thanks, Phone.Alert(confirm.ConfirmCommand));
             Phone.Until(() => HostPlatform.Popups.OfType<BookDoctorSuccessView>().Any());
+
+            // a refused booking shows the server's message and no success popup
+            var refused = Ui(() => new DetailBookDoctorViewModel(doctor, $"{y} - 2 - 30", time, 5));
+            Assert.Equal("Thời gian hẹn không hợp lệ", Phone.Alert(refused.ConfirmCommand));
+            HostPlatform.WaitIdle();
+            Assert.Equal(1, Ui(() => HostPlatform.Popups.OfType<BookDoctorSuccessView>().Count()));
         }
 
         [Fact]
@@ -182,6 +201,8 @@ namespace AppTests
                 (Workday(1), 7.0, OutOfHours),
                 (Workday(1), 10.5, OutOfHours),
                 (Workday(1), 12.0, OutOfHours),
+                (Workday(1), 6.75, OutOfHours),
+                (Workday(1), 18.0, OutOfHours),
             })
             {
                 Ui(() => { add.Chonngay = day; add.Chongio = TimeSpan.FromHours(hour); });
@@ -195,6 +216,9 @@ namespace AppTests
             var sunday = DateTime.Today.AddDays(7 - (int)DateTime.Today.DayOfWeek);
             Ui(() => { add.Chonngay = sunday; add.Chongio = TimeSpan.FromHours(9); });
             Assert.Equal("Vui lòng chọn giờ khám từ T2 - T7 ", Phone.Alert(add.Them_Lich_Kham));
+            // an afternoon time with minutes is within the hours
+            Ui(() => { add.Chonngay = Workday(1); add.Chongio = new TimeSpan(13, 30, 0); });
+            Assert.Equal(Thanks, Phone.Alert(add.Them_Lich_Kham));
         }
 
         [Fact]

@@ -162,6 +162,9 @@ namespace AppTests
             Assert.Equal("Gói tầm soát tim mạch", detail.Ten_Goi_Kham);
             Assert.True(detail.Co_Thong_Tin);
             Assert.NotEmpty(detail.List_Hinh_Anh_Goi_Kham);
+            // a package without banners is shown too
+            var bare = HostPlatform.Run(() => new ServicePackageDetailViewModel(new ServicePackageViewModel.List_Goi_Kham { Id = 99, Ten_Goi_Kham = "Gói không ảnh" }));
+            Phone.Until(() => bare.Data && !bare.Load && bare.List_Hinh_Anh_Goi_Kham.Count == 0, "the package without banners");
 
             Phone.Do(detail.WebviewCommand);
             Phone.Until(() => Phone.Current is PackageWebView, "the description");

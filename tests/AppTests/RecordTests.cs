@@ -106,6 +106,9 @@ namespace AppTests
             Assert.Equal("Siêu âm bụng tổng quát Bất Thường", detail.Title);
             Assert.Equal(2, detail.List_IMG.Count);
             Assert.Contains("nhu mô tăng âm nhẹ", detail.Content);
+            Assert.Equal("Gan nhiễm mỡ độ I", detail.Chan_Doan);
+            // a result without images still shows its diagnosis
+            Assert.Equal("Gan nhiễm mỡ độ I", new SieuAmDetailViewModel(new SieuAmViewModel.SieuAm_Group { Chan_Doan = result.Chan_Doan }).Chan_Doan);
         }
 
         [Fact]
@@ -138,9 +141,9 @@ namespace AppTests
         {
             var vm = Phone.Vm<XetNghiemViewModel>(Group<XetNghiemView>("Xét Nghiệm"));
             Phone.Until(() => vm.Data, "the lab results");
-            // HbA1c's test code is disabled; Abnormal 2 or more is orange, 1 green, 0 keeps the default
-            Assert.Equal(new[] { "Bạch cầu", "Đường huyết", "Cholesterol" }, vm.list_item_lab.Select(l => l.TestName));
-            Assert.Equal(new[] { "#FFFFF", "#f97e17", "#038C48" }, vm.list_item_lab.Select(l => l.Mau_Sac));
+            // HbA1c's test code is disabled; Abnormal 2 or more is orange, 1 green, 0 or empty keeps the default
+            Assert.Equal(new[] { "Bạch cầu", "Đường huyết", "Cholesterol", "Huyết sắc tố" }, vm.list_item_lab.Select(l => l.TestName));
+            Assert.Equal(new[] { "#FFFFF", "#f97e17", "#038C48", "#FFFFF" }, vm.list_item_lab.Select(l => l.Mau_Sac));
             Assert.Equal("mmol/L", vm.list_item_lab[1].Unit);
         }
 

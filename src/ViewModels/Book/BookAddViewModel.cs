@@ -316,9 +316,9 @@ namespace HealthCare.ViewModels.Book
                         Load = false;
                         return;
                     }
-                    // Hour and minute are tested separately, not as a combined time, so e.g. 07:45
-                    // passes the first part (mm > 30) while 07:15 fails it.
-                    if (Chonngay.Date.DayOfWeek.ToString() != "Sunday" && hh <= 7 && mm <= 30 || (hh >= 10 && mm > 0 || (hh > 10 && hh < 13 || hh >= 15 && mm > 0)))
+                    // Hours are open after 07:30 up to 10:00 and from 13:00 up to 15:00; e.g. 07:45
+                    // and 13:30 pass while 06:45, 10:15 and 16:00 fail.
+                    if (Chonngay.Date.DayOfWeek.ToString() != "Sunday" && (hh < 7 || hh == 7 && mm <= 30) || (hh == 10 && mm > 0 || (hh > 10 && hh < 13 || hh == 15 && mm > 0 || hh > 15)))
                     {
                         await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng chọn giờ khám trong giờ làm việc", "Ok");
                         ShowData = true;
@@ -337,7 +337,7 @@ namespace HealthCare.ViewModels.Book
                     // after hour 10 is rejected.
                     if(Chonngay.Date.DayOfWeek.ToString() == "Sunday" && !GoiKham_Cty)
                     {
-                        if ((hh <= 7 && mm <= 30) || (hh > 10 && mm >= 0))
+                        if ((hh < 7 || hh == 7 && mm <= 30) || (hh > 10 && mm >= 0))
                         {
                             await Microsoft.Maui.Controls.Application.Current.MainPage.DisplayAlert("Thông báo", "Vui lòng chọn giờ khám trong giờ làm việc", "Ok");
                             ShowData = true;
@@ -472,15 +472,15 @@ namespace HealthCare.ViewModels.Book
                     // from being pre-selected.
                     Chon_Goi_Kham = list_goi_kham.FirstOrDefault(r => r.Ten_Loai_Kham == item.VisitName);
                     int gio_hien_tai = DateTime.Now.TimeOfDay.Hours;
-                    // Past bookings are read-only; Chonngay has no time part, so a booking earlier
-                    // today also counts as past.
-                    if (Chonngay < datenow)
+                    // Past bookings are read-only; Chonngay has no time part, so it is compared with
+                    // today's date and a booking today is read-only from its hour on.
+                    if (Chonngay < datenow.Date)
                     {
                         Duoc_Chinh_Sua = false;
                     }
                     else
                     {
-                        if (Chonngay == datenow && int.Parse(chh) <= gio_hien_tai)
+                        if (Chonngay == datenow.Date && int.Parse(chh) <= gio_hien_tai)
                         {
                             Duoc_Chinh_Sua = false;
                         }

@@ -45,11 +45,9 @@ namespace HealthCare.ViewModels.FileUser
             List_IMG = new List<byte[]>();
             // For example, Muc_Kham "Gan" with Tinh_Trang "Bình thường" gives "Gan Bình thường".
             Title = data.Muc_Kham + " " + data.Tinh_Trang;
+            Chan_Doan = data.Chan_Doan;
             if (data.List_IMG != null && data.List_IMG.Count > 0)
             {
-                // The diagnosis is only set when there is at least one image; without images
-                // Chan_Doan stays null.
-                Chan_Doan = data.Chan_Doan;
                 foreach (var item in data.List_IMG)
                 {
                     if (!string.IsNullOrEmpty(item))

@@ -100,14 +100,14 @@ namespace HealthCare.ViewModels.FileUser
                     if (list_test_code_data.FirstOrDefault(r => r.TestCode == item_convert.TestCode) == null)
                     {
                         var mau_sac = "#FFFFF";
-                        // Abnormal must parse as an integer, otherwise int.Parse throws and the
-                        // whole load stops. Values of 2 or more are orange, 1 is green, and
-                        // anything else keeps the default colour.
-                        if (int.Parse(item_convert.Abnormal) >= 2)
+                        // An Abnormal that is empty, missing or not an integer counts as 0. Values
+                        // of 2 or more are orange, 1 is green, and anything else keeps the default
+                        // colour.
+                        if (int.TryParse(item_convert.Abnormal, out int bat_thuong) && bat_thuong >= 2)
                         {
                             mau_sac = "#f97e17";
                         }
-                        else if (int.Parse(item_convert.Abnormal) == 1)
+                        else if (bat_thuong == 1)
                         {
                             mau_sac = "#038C48";
                         }

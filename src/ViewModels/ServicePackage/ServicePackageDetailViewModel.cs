@@ -153,11 +153,10 @@ namespace HealthCare.ViewModels.ServicePackage
                     // Assigned as a new list so PropertyChanged fires once after all banners are
                     // decoded.
                     List_Hinh_Anh_Goi_Kham = list_hinh_anh_tam;
-                    Load = false;
-                    // When res is null, Load stays true and Data false, so the loading state
-                    // remains.
-                    Data = true;
                 }
+                // Without banners (res is null) the package is still shown, with no banner images.
+                Load = false;
+                Data = true;
 
             }
             else

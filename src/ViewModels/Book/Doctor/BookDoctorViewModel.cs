@@ -157,6 +157,9 @@ namespace HealthCare.ViewModels.Book.Doctor
 
             // DaysInMonth accounts for leap years, e.g. February 2024 gives 29 days.
             int days = DateTime.DaysInMonth(nam, thang);
+            // A chosen day the new month lacks (e.g. 31 after switching to February) is dropped.
+            if (Ngay_kham > days)
+                Ngay_kham = 0;
 
             for (int i = 1; i <= days; i++)
             {
@@ -325,10 +328,11 @@ namespace HealthCare.ViewModels.Book.Doctor
                     string check = await bookService.Dang_ky_lich_kham(book_info_input,false,false,null);
 
 
-                    // The service's returned text is shown as-is, and the success popup opens
-                    // afterwards regardless of its content.
+                    // The service's returned text is shown as-is; the success popup opens
+                    // afterwards only when it is the service's success text.
                     await Application.Current.MainPage.DisplayAlert("Thông báo", check, "Ok");
-                    Application.Current.MainPage.ShowPopup(new BookDoctorSuccessView());
+                    if (check == "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !")
+                        Application.Current.MainPage.ShowPopup(new BookDoctorSuccessView());
 
                 }
                    
