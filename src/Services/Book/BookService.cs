@@ -15,6 +15,8 @@ namespace HealthCare.Services.Book
     /// </summary>
     class BookService
     {
+        // The text Dang_ky_lich_kham returns when a new booking is saved.
+        internal const string Dat_Lich_Thanh_Cong = "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !";
         private LoginDatabase loginDatabase = new LoginDatabase();
         private AccountService accountService = new AccountService();
         BookDatabase bookDatabase = new BookDatabase();
@@ -156,7 +158,7 @@ namespace HealthCare.Services.Book
                         }
                         else
                         {
-                            rs = "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !";
+                            rs = Dat_Lich_Thanh_Cong;
 
                         }
 

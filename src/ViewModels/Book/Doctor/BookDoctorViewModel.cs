@@ -331,7 +331,7 @@ namespace HealthCare.ViewModels.Book.Doctor
                     // The service's returned text is shown as-is; the success popup opens
                     // afterwards only when it is the service's success text.
                     await Application.Current.MainPage.DisplayAlert("Thông báo", check, "Ok");
-                    if (check == "Cảm ơn bạn đã đặt lịch hẹn tại phòng khám !")
+                    if (check == BookService.Dat_Lich_Thanh_Cong)
                         Application.Current.MainPage.ShowPopup(new BookDoctorSuccessView());
 
                 }
